@@ -1,0 +1,306 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class A1
+    Inherits System.Windows.Forms.Form
+
+    'Form 1g sottolineato nella procedura Dispose per pulire le risorse.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Segue il 1g richiesto da Progettazione Windows
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: la procedura che segue 1g richiesta da Progettazione Windows
+    'Può essere modificata in Progettazione Windows.  
+    'Non modificarla nell'editor del codice.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim DataGridViewCellStyle6 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle7 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle8 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle9 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle10 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.LblHelp = New System.Windows.Forms.Label()
+        Me.BHide = New System.Windows.Forms.Button()
+        Me.Button5 = New System.Windows.Forms.Button()
+        Me.Button4 = New System.Windows.Forms.Button()
+        Me.LblSelect = New System.Windows.Forms.Label()
+        Me.Button3 = New System.Windows.Forms.Button()
+        Me.LblMigraine = New System.Windows.Forms.Label()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.LblSfondo = New System.Windows.Forms.Label()
+        Me.Column3 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.BDeseleziona = New System.Windows.Forms.Button()
+        Me.DGVsintomi = New System.Windows.Forms.DataGridView()
+        Me.SerialPort1 = New System.IO.Ports.SerialPort(Me.components)
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Look = New System.Windows.Forms.Button()
+        CType(Me.DGVsintomi, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'LblHelp
+        '
+        Me.LblHelp.AutoSize = True
+        Me.LblHelp.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LblHelp.ForeColor = System.Drawing.Color.ForestGreen
+        Me.LblHelp.Location = New System.Drawing.Point(1147, 611)
+        Me.LblHelp.Name = "LblHelp"
+        Me.LblHelp.Size = New System.Drawing.Size(57, 20)
+        Me.LblHelp.TabIndex = 127
+        Me.LblHelp.Text = "Label3"
+        Me.LblHelp.Visible = False
+        '
+        'BHide
+        '
+        Me.BHide.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BHide.Location = New System.Drawing.Point(895, 632)
+        Me.BHide.Name = "BHide"
+        Me.BHide.Size = New System.Drawing.Size(127, 33)
+        Me.BHide.TabIndex = 126
+        Me.BHide.Text = "Hide"
+        Me.BHide.UseVisualStyleBackColor = True
+        '
+        'Button5
+        '
+        Me.Button5.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button5.Location = New System.Drawing.Point(730, 1020)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(212, 33)
+        Me.Button5.TabIndex = 123
+        Me.Button5.Text = "Main menu"
+        Me.Button5.UseVisualStyleBackColor = True
+        '
+        'Button4
+        '
+        Me.Button4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button4.Location = New System.Drawing.Point(585, 1020)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(127, 33)
+        Me.Button4.TabIndex = 122
+        Me.Button4.Text = "Bibliography"
+        Me.Button4.UseVisualStyleBackColor = True
+        '
+        'LblSelect
+        '
+        Me.LblSelect.AutoSize = True
+        Me.LblSelect.BackColor = System.Drawing.Color.Moccasin
+        Me.LblSelect.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LblSelect.Location = New System.Drawing.Point(931, 518)
+        Me.LblSelect.Name = "LblSelect"
+        Me.LblSelect.Size = New System.Drawing.Size(63, 20)
+        Me.LblSelect.TabIndex = 121
+        Me.LblSelect.Text = "Label2"
+        '
+        'Button3
+        '
+        Me.Button3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button3.Location = New System.Drawing.Point(421, 1020)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(158, 33)
+        Me.Button3.TabIndex = 120
+        Me.Button3.Text = "Working groups"
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'LblMigraine
+        '
+        Me.LblMigraine.AutoSize = True
+        Me.LblMigraine.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LblMigraine.ForeColor = System.Drawing.Color.Firebrick
+        Me.LblMigraine.Location = New System.Drawing.Point(1183, 25)
+        Me.LblMigraine.Name = "LblMigraine"
+        Me.LblMigraine.Size = New System.Drawing.Size(323, 31)
+        Me.LblMigraine.TabIndex = 119
+        Me.LblMigraine.Text = "Appendix - A1. Migraine"
+        '
+        'Button2
+        '
+        Me.Button2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button2.Location = New System.Drawing.Point(288, 1020)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(127, 33)
+        Me.Button2.TabIndex = 118
+        Me.Button2.Text = "Chairman"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'Button1
+        '
+        Me.Button1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button1.Location = New System.Drawing.Point(22, 1020)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(127, 33)
+        Me.Button1.TabIndex = 116
+        Me.Button1.Text = "Diagnosis"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(1056, 25)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(54, 16)
+        Me.Label1.TabIndex = 115
+        Me.Label1.Text = "Label1"
+        Me.Label1.Visible = False
+        '
+        'LblSfondo
+        '
+        Me.LblSfondo.BackColor = System.Drawing.Color.Moccasin
+        Me.LblSfondo.Location = New System.Drawing.Point(820, 308)
+        Me.LblSfondo.Name = "LblSfondo"
+        Me.LblSfondo.Size = New System.Drawing.Size(128, 61)
+        Me.LblSfondo.TabIndex = 114
+        '
+        'Column3
+        '
+        Me.Column3.HeaderText = "Column3"
+        Me.Column3.Name = "Column3"
+        Me.Column3.Visible = False
+        '
+        'Column2
+        '
+        DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        DataGridViewCellStyle6.Font = New System.Drawing.Font("Wingdings", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+        Me.Column2.DefaultCellStyle = DataGridViewCellStyle6
+        Me.Column2.HeaderText = "Column2"
+        Me.Column2.Name = "Column2"
+        Me.Column2.Visible = False
+        Me.Column2.Width = 60
+        '
+        'Column1
+        '
+        Me.Column1.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        DataGridViewCellStyle7.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle7.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.Column1.DefaultCellStyle = DataGridViewCellStyle7
+        Me.Column1.HeaderText = "Column1"
+        Me.Column1.Name = "Column1"
+        Me.Column1.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
+        '
+        'BDeseleziona
+        '
+        Me.BDeseleziona.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BDeseleziona.Location = New System.Drawing.Point(155, 1020)
+        Me.BDeseleziona.Name = "BDeseleziona"
+        Me.BDeseleziona.Size = New System.Drawing.Size(127, 33)
+        Me.BDeseleziona.TabIndex = 117
+        Me.BDeseleziona.Text = "Clear"
+        Me.BDeseleziona.UseVisualStyleBackColor = True
+        '
+        'DGVsintomi
+        '
+        Me.DGVsintomi.AllowUserToAddRows = False
+        Me.DGVsintomi.AllowUserToDeleteRows = False
+        Me.DGVsintomi.AllowUserToResizeColumns = False
+        Me.DGVsintomi.AllowUserToResizeRows = False
+        DataGridViewCellStyle8.BackColor = System.Drawing.Color.White
+        Me.DGVsintomi.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle8
+        Me.DGVsintomi.BackgroundColor = System.Drawing.Color.Gray
+        Me.DGVsintomi.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.None
+        DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle9.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle9.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle9.ForeColor = System.Drawing.SystemColors.WindowText
+        DataGridViewCellStyle9.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DGVsintomi.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle9
+        Me.DGVsintomi.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DGVsintomi.ColumnHeadersVisible = False
+        Me.DGVsintomi.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column1, Me.Column2, Me.Column3})
+        DataGridViewCellStyle10.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle10.BackColor = System.Drawing.SystemColors.Window
+        DataGridViewCellStyle10.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle10.ForeColor = System.Drawing.SystemColors.ControlText
+        DataGridViewCellStyle10.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle10.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle10.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.DGVsintomi.DefaultCellStyle = DataGridViewCellStyle10
+        Me.DGVsintomi.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.DGVsintomi.Location = New System.Drawing.Point(19, 122)
+        Me.DGVsintomi.Name = "DGVsintomi"
+        Me.DGVsintomi.RowHeadersVisible = False
+        Me.DGVsintomi.Size = New System.Drawing.Size(1880, 862)
+        Me.DGVsintomi.TabIndex = 113
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 21.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(489, 523)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(940, 33)
+        Me.Label2.TabIndex = 140
+        Me.Label2.Text = "The International Classification of Headache Disorders, 3rd edition"
+        '
+        'Look
+        '
+        Me.Look.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Look.Location = New System.Drawing.Point(960, 1020)
+        Me.Look.Name = "Look"
+        Me.Look.Size = New System.Drawing.Size(212, 33)
+        Me.Look.TabIndex = 145
+        Me.Look.Text = "Look for diagnosis"
+        Me.Look.UseVisualStyleBackColor = True
+        '
+        'A1
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1918, 1078)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.DGVsintomi)
+        Me.Controls.Add(Me.Look)
+        Me.Controls.Add(Me.LblHelp)
+        Me.Controls.Add(Me.BHide)
+        Me.Controls.Add(Me.Button5)
+        Me.Controls.Add(Me.Button4)
+        Me.Controls.Add(Me.LblSelect)
+        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.LblMigraine)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.LblSfondo)
+        Me.Controls.Add(Me.BDeseleziona)
+        Me.Controls.Add(Me.Label2)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Name = "A1"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        CType(Me.DGVsintomi, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents LblHelp As Label
+    Friend WithEvents BHide As Button
+    Friend WithEvents Button5 As Button
+    Friend WithEvents Button4 As Button
+    Friend WithEvents LblSelect As Label
+    Friend WithEvents Button3 As Button
+    Friend WithEvents LblMigraine As Label
+    Friend WithEvents Button2 As Button
+    Friend WithEvents Button1 As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents LblSfondo As Label
+    Friend WithEvents Column3 As DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As DataGridViewTextBoxColumn
+    Friend WithEvents BDeseleziona As Button
+    Friend WithEvents DGVsintomi As DataGridView
+    Friend WithEvents SerialPort1 As IO.Ports.SerialPort
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Look As Button
+End Class

@@ -1,0 +1,323 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Withdrawal
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.BHelp0 = New System.Windows.Forms.Button()
+        Me.Button5 = New System.Windows.Forms.Button()
+        Me.Button4 = New System.Windows.Forms.Button()
+        Me.LblSelect = New System.Windows.Forms.Label()
+        Me.Button3 = New System.Windows.Forms.Button()
+        Me.LblMigraine = New System.Windows.Forms.Label()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.BDeseleziona = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.LblSfondo = New System.Windows.Forms.Label()
+        Me.Column3 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.DGVsintomi = New System.Windows.Forms.DataGridView()
+        Me.SerialPort1 = New System.IO.Ports.SerialPort(Me.components)
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.BHide = New System.Windows.Forms.Button()
+        Me.LblHelp = New System.Windows.Forms.Label()
+        Me.Look = New System.Windows.Forms.Button()
+        CType(Me.DGVsintomi, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'BHelp0
+        '
+        Me.BHelp0.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BHelp0.Location = New System.Drawing.Point(895, 510)
+        Me.BHelp0.Name = "BHelp0"
+        Me.BHelp0.Size = New System.Drawing.Size(127, 33)
+        Me.BHelp0.TabIndex = 93
+        Me.BHelp0.Text = "?"
+        Me.BHelp0.UseVisualStyleBackColor = True
+        '
+        'Button5
+        '
+        Me.Button5.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button5.Location = New System.Drawing.Point(730, 1020)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(212, 33)
+        Me.Button5.TabIndex = 91
+        Me.Button5.Text = "Main menu"
+        Me.Button5.UseVisualStyleBackColor = True
+        '
+        'Button4
+        '
+        Me.Button4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button4.Location = New System.Drawing.Point(585, 1020)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(127, 33)
+        Me.Button4.TabIndex = 90
+        Me.Button4.Text = "Bibliography"
+        Me.Button4.UseVisualStyleBackColor = True
+        '
+        'LblSelect
+        '
+        Me.LblSelect.AutoSize = True
+        Me.LblSelect.BackColor = System.Drawing.Color.LightCoral
+        Me.LblSelect.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LblSelect.Location = New System.Drawing.Point(931, 518)
+        Me.LblSelect.Name = "LblSelect"
+        Me.LblSelect.Size = New System.Drawing.Size(63, 20)
+        Me.LblSelect.TabIndex = 89
+        Me.LblSelect.Text = "Label2"
+        '
+        'Button3
+        '
+        Me.Button3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button3.Location = New System.Drawing.Point(421, 1020)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(158, 33)
+        Me.Button3.TabIndex = 88
+        Me.Button3.Text = "Working groups"
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'LblMigraine
+        '
+        Me.LblMigraine.AutoSize = True
+        Me.LblMigraine.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LblMigraine.ForeColor = System.Drawing.Color.Firebrick
+        Me.LblMigraine.Location = New System.Drawing.Point(1183, 25)
+        Me.LblMigraine.Name = "LblMigraine"
+        Me.LblMigraine.Size = New System.Drawing.Size(697, 31)
+        Me.LblMigraine.TabIndex = 87
+        Me.LblMigraine.Text = "Headache attributed to a substance or its withdrawal"
+        '
+        'Button2
+        '
+        Me.Button2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button2.Location = New System.Drawing.Point(288, 1020)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(127, 33)
+        Me.Button2.TabIndex = 86
+        Me.Button2.Text = "Chairman"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'BDeseleziona
+        '
+        Me.BDeseleziona.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BDeseleziona.Location = New System.Drawing.Point(155, 1020)
+        Me.BDeseleziona.Name = "BDeseleziona"
+        Me.BDeseleziona.Size = New System.Drawing.Size(127, 33)
+        Me.BDeseleziona.TabIndex = 85
+        Me.BDeseleziona.Text = "Clear"
+        Me.BDeseleziona.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(1056, 25)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(54, 16)
+        Me.Label1.TabIndex = 83
+        Me.Label1.Text = "Label1"
+        Me.Label1.Visible = False
+        '
+        'LblSfondo
+        '
+        Me.LblSfondo.BackColor = System.Drawing.Color.LightCoral
+        Me.LblSfondo.Location = New System.Drawing.Point(606, 304)
+        Me.LblSfondo.Name = "LblSfondo"
+        Me.LblSfondo.Size = New System.Drawing.Size(128, 61)
+        Me.LblSfondo.TabIndex = 82
+        '
+        'Column3
+        '
+        Me.Column3.HeaderText = "Column3"
+        Me.Column3.Name = "Column3"
+        Me.Column3.Visible = False
+        '
+        'Column2
+        '
+        DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        DataGridViewCellStyle1.Font = New System.Drawing.Font("Wingdings", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+        Me.Column2.DefaultCellStyle = DataGridViewCellStyle1
+        Me.Column2.HeaderText = "Column2"
+        Me.Column2.Name = "Column2"
+        Me.Column2.Visible = False
+        Me.Column2.Width = 60
+        '
+        'Column1
+        '
+        Me.Column1.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        DataGridViewCellStyle2.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.Column1.DefaultCellStyle = DataGridViewCellStyle2
+        Me.Column1.HeaderText = "Column1"
+        Me.Column1.Name = "Column1"
+        Me.Column1.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
+        '
+        'Button1
+        '
+        Me.Button1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button1.Location = New System.Drawing.Point(22, 1020)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(127, 33)
+        Me.Button1.TabIndex = 84
+        Me.Button1.Text = "Diagnosis"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'DGVsintomi
+        '
+        Me.DGVsintomi.AllowUserToAddRows = False
+        Me.DGVsintomi.AllowUserToDeleteRows = False
+        Me.DGVsintomi.AllowUserToResizeColumns = False
+        Me.DGVsintomi.AllowUserToResizeRows = False
+        DataGridViewCellStyle3.BackColor = System.Drawing.Color.White
+        Me.DGVsintomi.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle3
+        Me.DGVsintomi.BackgroundColor = System.Drawing.Color.Gray
+        Me.DGVsintomi.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.None
+        DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle4.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle4.ForeColor = System.Drawing.SystemColors.WindowText
+        DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DGVsintomi.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle4
+        Me.DGVsintomi.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DGVsintomi.ColumnHeadersVisible = False
+        Me.DGVsintomi.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column1, Me.Column2, Me.Column3})
+        DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle5.BackColor = System.Drawing.SystemColors.Window
+        DataGridViewCellStyle5.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle5.ForeColor = System.Drawing.SystemColors.ControlText
+        DataGridViewCellStyle5.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.DGVsintomi.DefaultCellStyle = DataGridViewCellStyle5
+        Me.DGVsintomi.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.DGVsintomi.Location = New System.Drawing.Point(19, 122)
+        Me.DGVsintomi.Name = "DGVsintomi"
+        Me.DGVsintomi.RowHeadersVisible = False
+        Me.DGVsintomi.Size = New System.Drawing.Size(1880, 862)
+        Me.DGVsintomi.TabIndex = 81
+        '
+        'SerialPort1
+        '
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 21.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(489, 523)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(940, 33)
+        Me.Label2.TabIndex = 94
+        Me.Label2.Text = "The International Classification of Headache Disorders, 3rd edition"
+        '
+        'BHide
+        '
+        Me.BHide.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BHide.Location = New System.Drawing.Point(1357, 1004)
+        Me.BHide.Name = "BHide"
+        Me.BHide.Size = New System.Drawing.Size(127, 33)
+        Me.BHide.TabIndex = 95
+        Me.BHide.Text = "Hide"
+        Me.BHide.UseVisualStyleBackColor = True
+        '
+        'LblHelp
+        '
+        Me.LblHelp.AutoSize = True
+        Me.LblHelp.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LblHelp.ForeColor = System.Drawing.Color.ForestGreen
+        Me.LblHelp.Location = New System.Drawing.Point(931, 529)
+        Me.LblHelp.Name = "LblHelp"
+        Me.LblHelp.Size = New System.Drawing.Size(57, 20)
+        Me.LblHelp.TabIndex = 112
+        Me.LblHelp.Text = "Label3"
+        Me.LblHelp.Visible = False
+        '
+        'Look
+        '
+        Me.Look.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Look.Location = New System.Drawing.Point(988, 1020)
+        Me.Look.Name = "Look"
+        Me.Look.Size = New System.Drawing.Size(212, 33)
+        Me.Look.TabIndex = 117
+        Me.Look.Text = "Look for diagnosis"
+        Me.Look.UseVisualStyleBackColor = True
+        '
+        'Withdrawal
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.Gainsboro
+        Me.ClientSize = New System.Drawing.Size(1918, 1078)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.Look)
+        Me.Controls.Add(Me.LblHelp)
+        Me.Controls.Add(Me.BHide)
+        Me.Controls.Add(Me.DGVsintomi)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.BHelp0)
+        Me.Controls.Add(Me.Button5)
+        Me.Controls.Add(Me.Button4)
+        Me.Controls.Add(Me.LblSelect)
+        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.LblMigraine)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.BDeseleziona)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.LblSfondo)
+        Me.Controls.Add(Me.Button1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Name = "Withdrawal"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        CType(Me.DGVsintomi, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents BHelp0 As Button
+    Friend WithEvents Button5 As Button
+    Friend WithEvents Button4 As Button
+    Friend WithEvents LblSelect As Label
+    Friend WithEvents Button3 As Button
+    Friend WithEvents LblMigraine As Label
+    Friend WithEvents Button2 As Button
+    Friend WithEvents BDeseleziona As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents LblSfondo As Label
+    Friend WithEvents Column3 As DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As DataGridViewTextBoxColumn
+    Friend WithEvents Button1 As Button
+    Friend WithEvents DGVsintomi As DataGridView
+    Friend WithEvents SerialPort1 As IO.Ports.SerialPort
+    Friend WithEvents Label2 As Label
+    Friend WithEvents BHide As Button
+    Friend WithEvents LblHelp As Label
+    Friend WithEvents Look As Button
+End Class
