@@ -29,6 +29,7 @@ Friend Module DiagnosticState
     ''' </summary>
     <STAThread>
     Sub Main()
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then AddHandler System.Windows.Forms.Application.Idle, AddressOf GridRows.Fit
         Dim disclaimerForm As New Headache.Disclaimer
         disclaimerForm.ShowDialog()
     End Sub

@@ -1,0 +1,36 @@
+''' <summary>Appendix A11 (AppendixElevenForm).</summary>
+Public Class AppendixElevenTests
+
+    <Fact>
+    Sub TheMainMenuOpensTheA11FormWithItsCriteria()
+        Run(Sub()
+                Dim menu = Open(Of Indice)()
+                App.DiagnosticState.ResetPending = True
+                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("Appendix - A11."))
+                Dialog(Of AppendixElevenForm)(Sub() ClickControl(entry),
+                    Sub(f)
+                        Assert.False(App.DiagnosticState.ResetPending)
+                        Assert.StartsWith("B. Clinical or imaging signs", f.DGVsintomi.Rows(5).Cells(0).Value)
+                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                    End Sub)
+                Assert.True(menu.Visible)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub TickingTheRowsOfADiagnosisListsIt()
+        Run(Sub()
+                Dim f = Open(Of AppendixElevenForm)()
+                Assert.Equal("A11.3.5 Headache attributed to heterophoria or heterotropia", Diagnose(f.DGVsintomi, f.Button1, 24, 26, 28).Trim())
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub NothingTickedSaysNoCriteria()
+        Run(Sub()
+                Dim f = Open(Of AppendixElevenForm)()
+                Assert.Equal("You have not entered any diagnostic criteria.", Diagnose(f.DGVsintomi, f.Button1))
+            End Sub)
+    End Sub
+
+End Class
