@@ -764,6 +764,8 @@ Public Class Ricerca
             Dim FDiag As New DiagnosiT
 
             App.DiagnosticState.InitializeTexts()
+            ' DiagnosiT lists the criteria of a chapter's last diagnosis while any are counted.
+            App.DiagnosticState.CriteriaCount = 0
             FDiag.LblDiagnosi.Text = App.DiagnosticState.NoCriteriaMessage
             FDiag.ShowDialog()
             Exit Sub
