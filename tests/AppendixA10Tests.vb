@@ -1,0 +1,36 @@
+''' <summary>Appendix A10 (AppendixA10Form).</summary>
+Public Class AppendixA10Tests
+
+    <Fact>
+    Sub TheMainMenuOpensTheA10FormWithItsCriteria()
+        Run(Sub()
+                Dim menu = Open(Of Indice)()
+                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("Appendix - A10."))
+                Dialog(Of AppendixA10Form)(Sub() ClickControl(entry),
+                    Sub(f)
+                        Assert.StartsWith("B. Orthostatic (postural) hypotension", f.DGVsintomi.Rows(4).Cells(0).Value)
+                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    End Sub)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub TickingTheRowsOfADiagnosisListsIt()
+        Run(Sub()
+                Dim f = Open(Of AppendixA10Form)()
+                Assert.Equal("A10.7 Head and/or neck pain attributed to orthostatic (postural) hypotension", Diagnose(f.DGVsintomi, f.Button1, 4, 6, 8).Trim())
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub UnmetCriteriaGreyRowsAndRedHeadings()
+        Run(Sub()
+                Dim f = Open(Of AppendixA10Form)()
+                ClickCell(f.DGVsintomi, 5)
+                Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(5).Cells(0).Style.ForeColor)
+                Assert.Equal("The diagnostic criteria entered do not satisfy any diagnosis.", Diagnose(f.DGVsintomi, f.Button1, 4, 6, 15, 17))
+                Assert.Contains("space flight", ReadBook(Sub() ClickCell(f.DGVsintomi, 12)))
+            End Sub)
+    End Sub
+
+End Class
