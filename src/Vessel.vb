@@ -441,7 +441,7 @@ Public Class Vessel
             If iB = 1 Then
                 If iC = 1 Then
                     'diagnosi Past Ischaemic stroke
-                    Call AggiungiElenco("6.1.1.2 Acute headache attributed to past ischaemic stroke (cerebral infarction)")
+                    Call AggiungiElenco("6.1.1.2 Persistent headache attributed to past ischaemic stroke (cerebral infarction)")
                 End If
             End If
         End If
@@ -843,7 +843,7 @@ Public Class Vessel
         If iD = 1 Then bolD = True
         If iE = 1 Then bolE = True
         If bolA And bolE And bolC And bolB And bolD Then bolAnessuno = True
-        If bolAnessuno Then Call AggiungiElenco("6.7.3.2 Headache probably attributed to an intracranial endarterial procedure (RCVS)")
+        If bolAnessuno Then Call AggiungiElenco("6.7.3.2 Acute headache probably attributed to reversible cerebral vasoconstriction syndrome (RCVS)")
     End Sub
     Private Sub YYY()
         'diagnosi Persistent headache attributed to past reversible cerebral vasoconstriction syndrome 6.7.3.3
