@@ -1,8 +1,9 @@
 Namespace Global.App
 ''' <summary>
 ''' Mono gives a grid row no more than the bare height of its text, and its text cells then clip
-''' 12-point text away. On Mono the rows of the open forms' grids get the height that shows their
-''' wrapped text, as .NET gives them.
+''' 12-point text away; nor does it repaint a cell whose colour changes. On Mono the rows of the
+''' open forms' grids get the height that shows their wrapped text, as .NET gives them, and a row
+''' whose values change is repainted with its new colours.
 ''' </summary>
 Friend Module GridRows
     Dim Seen As New List(Of DataGridView)
@@ -32,6 +33,7 @@ Friend Module GridRows
             End If
         Next
         If g.Rows(R).Height < H Then g.Rows(R).Height = H
+        g.InvalidateRow(R)
     End Sub
 End Module
 End Namespace
