@@ -1,0 +1,50 @@
+''' <summary>Chapter 1, Migraine (Classificazione).</summary>
+Public Class ClassificazioneTests
+
+    <Fact>
+    Sub TheMainMenuOpensTheMigraineFormWithItsCriteria()
+        Run(Sub()
+                Dim menu = Open(Of Indice)()
+                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("1. Migraine"))
+                Dialog(Of Classificazione)(Sub() ClickControl(entry),
+                    Sub(f)
+                        Assert.StartsWith("A. Five or more attacks", f.DGVsintomi.Rows(3).Cells(0).Value)
+                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                        Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                    End Sub)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub TickingTheRowsOfMigraineWithoutAuraListsIt()
+        Run(Sub()
+                Dim f = Open(Of Classificazione)()
+                Assert.Equal("1.1 Migraine without aura", Diagnose(f.DGVsintomi, f.Button1, 3, 4, 6, 7, 11).Trim())
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub AChildFollowsItsParentAndANearMissIsProbable()
+        Run(Sub()
+                Dim f = Open(Of Classificazione)()
+                ' 1.2 met: the B rows of 1.2.1 suffice without its own A row.
+                Assert.Equal("1.2 Migraine with aura" & vbCrLf & "1.2.1 Migraine with typical aura",
+                             Diagnose(f.DGVsintomi, f.Button1, 16, 18, 25, 26, 27, 36, 37).Trim())
+                f.BDeseleziona.PerformClick()
+                ' 1.1 with only one of the four pain features.
+                Assert.Equal("1.5.1 Probable migraine without aura", Diagnose(f.DGVsintomi, f.Button1, 3, 4, 6, 11).Trim())
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub RowsThatMeetNothingGreyRowsAndRedHeadings()
+        Run(Sub()
+                Dim f = Open(Of Classificazione)()
+                ClickCell(f.DGVsintomi, 2)
+                Assert.Null(f.DGVsintomi.Rows(2).Cells(1).Value)
+                Assert.Equal("The diagnostic criteria entered do not satisfy any diagnosis.", Diagnose(f.DGVsintomi, f.Button1, 3))
+                Assert.Contains("Status migrainosus", ReadBook(Sub() ClickCell(f.DGVsintomi, 112)))
+            End Sub)
+    End Sub
+
+End Class
