@@ -376,8 +376,8 @@ Public Class Tensive
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Flags and the result list are cleared first so a previous press leaves nothing behind.
         Void_Diag_To()
-        ' The order matters. DiagC_TS and Diag_2_3_Chronic_TenTY set the flags read by their 2.2.x
-        ' and 2.3.x subtypes, and DiagA_TS, DiagC_TS and Diag_2_3_Chronic_TenTY set the probable
+        ' The order matters. DiagA_TS, DiagC_TS and Diag_2_3_Chronic_TenTY set the flags read by
+        ' their 2.1.x, 2.2.x and 2.3.x subtypes, and DiagA_TS, DiagC_TS and Diag_2_3_Chronic_TenTY set the probable
         ' flags read by the 2.4.x checks, so each check must run after the one that sets its flag.
         DiagA_TS()
         DiagB_TS()
@@ -423,6 +423,7 @@ Public Class Tensive
             If CriteriB_C >= 2 Then
                 If CriteriC_C = 2 Then ' ""2.1 Infrequent episodic tension type headache""
                     TS_PASTE("2.1 Infrequent episodic tension type headache")
+                    PericranialTenderness = True
                 Else
                     If CriteriC_C = 1 Then
                         ProbabileInfreq = True
@@ -447,8 +448,8 @@ Public Class Tensive
     Private Sub DiagB_TS()
         SearchSymp("AB")
         SearchCode("1011")
-        ' Here A comes from the row coded "10" and B from the row coded "11", and both must be
-        ' ticked.
+        ' Here A comes from the row coded "10", or from 2.1 being met, and B from the row coded
+        ' "11".
         If (CriteriA_C = 1 Or PericranialTenderness) And CriteriB_C = 1 Then
             TS_PASTE("2.1.1 Infrequent episodic tension type headache associated with pericranial tenderness")
         End If
