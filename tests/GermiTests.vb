@@ -1,0 +1,47 @@
+''' <summary>Chapter 9, headache attributed to infection (Germi).</summary>
+Public Class GermiTests
+
+    <Fact>
+    Sub TheMainMenuOpensGermiWithItsCriteria()
+        Run(Sub()
+                Dim menu = Open(Of Indice)()
+                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("9. "))
+                Dialog(Of Germi)(Sub() ClickControl(entry),
+                    Sub(f)
+                        Assert.StartsWith("B. A bacterial meningitis", f.DGVsintomi.Rows(6).Cells(0).Value)
+                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                    End Sub)
+                Assert.True(menu.Visible)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub TickingTheRowsOfBacterialMeningitisListsIt()
+        Run(Sub()
+                Dim f = Open(Of Germi)()
+                Assert.Equal("9.1.1 Headache attributed to bacterial meningitis or meningoencephalitis", Diagnose(f.DGVsintomi, f.Button1, 6, 8, 9).Trim())
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub OneCourseItemWithTheHeadacheFeaturesMeetsTheParentAndTheAcuteChildFollowsItsFlag()
+        Run(Sub()
+                Dim f = Open(Of Germi)()
+                Dim listed = Diagnose(f.DGVsintomi, f.Button1, 6, 8, 12, 18).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+                Assert.Equal({"9.1.1 Headache attributed to bacterial meningitis or meningoencephalitis",
+                              "9.1.1.1 Acute headache attributed to bacterial meningitis or meningoencephalitis"}, listed)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub OneCourseItemAloneMeetsNothingAGreyRowDoesNotTickAndARedHeadingOpensItsText()
+        Run(Sub()
+                Dim f = Open(Of Germi)()
+                ClickCell(f.DGVsintomi, 4)
+                Assert.Null(f.DGVsintomi.Rows(4).Cells(1).Value)
+                Assert.Equal("The diagnostic criteria entered do not satisfy any diagnosis.", Diagnose(f.DGVsintomi, f.Button1, 6, 8))
+                Assert.StartsWith("9.1.1 Headache attributed to bacterial", ReadBook(Sub() ClickCell(f.DGVsintomi, 3)))
+            End Sub)
+    End Sub
+
+End Class
