@@ -548,9 +548,9 @@ Public Class Trigemino
     Private Sub Chiusura5()
         Caratteristicadiagnosi1("ABB")
         IdCaratteristicadiagnosi1("4A4C4D")
-        ' a1 = 1 means exactly one of 4C and 4D, so ticking both fails. D comes from Chiusura9, so
-        ' this must run after it.
-        If (Sintomo1 = 1 Or D = True) And a1 = 1 Then Ricerca2("3.3.2 SUNA") : BBOTOX = True
+        ' a1 = 1 means exactly one of 4C and 4D, so ticking both fails. Asuncta comes from
+        ' Chiusura4, so this must run after it.
+        If (Sintomo1 = 1 Or Asuncta = True) And a1 = 1 Then Ricerca2("3.3.2 SUNA") : BBOTOX = True
     End Sub
     Private Sub Chiusura12()
         Caratteristicadiagnosi1("AB")
