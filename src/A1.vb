@@ -698,7 +698,7 @@ Public Class A1
 
     Private Sub testoA2010NonMenstrualA()
         Sequenziador("AA")
-        Sintomiatore("1718")
+        Sintomiatore("1B1C")
         If contA = 2 Then
             CaricaIndietro("A1.2.0.3 Non-menstrual migraine with aura")
         End If
