@@ -1,0 +1,39 @@
+''' <summary>Appendix A12 (AppendixTwelveForm).</summary>
+Public Class AppendixTwelveTests
+
+    <Fact>
+    Sub TheMainMenuOpensTheA12FormWithItsCriteria()
+        Run(Sub()
+                Dim menu = Open(Of Indice)()
+                App.DiagnosticState.ResetPending = True
+                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("Appendix - A12. "))
+                Dialog(Of AppendixTwelveForm)(Sub() ClickControl(entry),
+                    Sub(f)
+                        Assert.False(App.DiagnosticState.ResetPending)
+                        Assert.StartsWith("C. The headache comes only during depressive episodes", f.DGVsintomi.Rows(5).Cells(0).Value)
+                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    End Sub)
+                Assert.True(menu.Visible)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub TickingTheRowsOfADiagnosisListsIt()
+        Run(Sub()
+                Dim f = Open(Of AppendixTwelveForm)()
+                Assert.Equal("A12.3 Headache attributed to depressive disorder", Diagnose(f.DGVsintomi, f.Button1, 4, 5).Trim())
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub RowsThatMeetNothingGreyRowsAndRedHeadings()
+        Run(Sub()
+                Dim f = Open(Of AppendixTwelveForm)()
+                Assert.Equal("The diagnostic criteria entered do not satisfy any diagnosis.", Diagnose(f.DGVsintomi, f.Button1, 4))
+                ClickCell(f.DGVsintomi, 2)
+                Assert.Null(f.DGVsintomi.Rows(2).Cells(1).Value)
+                Assert.Contains("depressive episode", ReadBook(Sub() ClickCell(f.DGVsintomi, 1)))
+            End Sub)
+    End Sub
+
+End Class
