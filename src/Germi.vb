@@ -766,7 +766,7 @@ Public Class Germi
         End If
     End Sub
     Private Sub Diagnosi91131()
-        Inizializer("ABBBBCC")
+        Inizializer("ABBBCC")
         Inizializer2("3A3C3D3E4041")
         If Q_A = 1 And ((Q_B = 1 And Q_C = 1) Or Q_B >= 2) Then
             Memorize("9.1.3 Headache attributed to intracranial fungal or other parasitic infection")

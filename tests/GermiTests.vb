@@ -44,4 +44,13 @@ Public Class GermiTests
             End Sub)
     End Sub
 
+    <Fact>
+    Sub BothPartsOfTheFourthFungalItemCountAsOneItem()
+        Run(Sub()
+                Dim f = Open(Of Germi)()
+                Assert.Equal("The diagnostic criteria entered do not satisfy any diagnosis.", Diagnose(f.DGVsintomi, f.Button1, 58, 64, 65))
+                Assert.Equal("9.1.3 Headache attributed to intracranial fungal or other parasitic infection", Diagnose(f.DGVsintomi, f.Button1, 65, 60).Trim())
+            End Sub)
+    End Sub
+
 End Class
