@@ -96,6 +96,18 @@ Public Class Withdrawal
 
         SElezionaFromfile()
 
+        ' Opened from a search result: QA8.txt lists the matched rows, one row index a line.
+        If DiagnosticState.ResetPending Then
+            FileOpen(2, "QA8.txt", OpenMode.Input)
+            Do Until EOF(2)
+                C = LineInput(2)
+                DGVsintomi.Rows(C).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(C).Cells(1).Value = Chr(252)
+            Loop
+            FileClose(2)
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        End If
+
     End Sub
 
     Private Sub SElezionaFromricerca()
