@@ -2,8 +2,8 @@ Namespace Global.App
 ''' <summary>
 ''' Mono gives a grid row no more than the bare height of its text, and its text cells then clip
 ''' 12-point text away; nor does it repaint a cell whose colour changes. On Mono the rows of the
-''' open forms' grids get the height that shows their wrapped text, as .NET gives them, and a row
-''' whose values change is repainted with its new colours.
+''' open forms' grids and their column headers get the height that shows their wrapped text, as
+''' .NET gives them, and a row whose values change is repainted with its new colours.
 ''' </summary>
 Friend Module GridRows
     Dim Seen As New List(Of DataGridView)
@@ -18,6 +18,12 @@ Friend Module GridRows
                     For R = 0 To g.Rows.Count - 1
                         FitRow(g, R)
                     Next R
+                    For Each c As DataGridViewColumn In g.Columns
+                        If g.ColumnHeadersVisible AndAlso c.Visible Then
+                            Dim Size = TextRenderer.MeasureText(c.HeaderText, g.ColumnHeadersDefaultCellStyle.Font, New Size(c.Width - 4, 0), TextFormatFlags.WordBreak)
+                            g.ColumnHeadersHeight = Math.Max(g.ColumnHeadersHeight, Size.Height + 8)
+                        End If
+                    Next
                 End If
             Next
         Next
