@@ -3,18 +3,11 @@ Public Class A1Tests
 
     <Fact>
     Sub TheMainMenuOpensTheA1FormWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                App.DiagnosticState.ResetPending = True
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("Appendix - A1. "))
-                Dialog(Of A1)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.False(App.DiagnosticState.ResetPending)
-                        Assert.StartsWith("B. Recorded prospectively", f.DGVsintomi.Rows(6).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
-                    End Sub)
-                Assert.True(menu.Visible)
-            End Sub)
+        Run(Sub() FromMenu(Of A1)("Appendix - A1. ",
+                Sub(f)
+                    Assert.StartsWith("B. Recorded prospectively", f.DGVsintomi.Rows(6).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

@@ -3,18 +3,11 @@ Public Class A5Tests
 
     <Fact>
     Sub TheMainMenuOpensTheA5FormWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                App.DiagnosticState.ResetPending = True
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("Appendix - A5. "))
-                Dialog(Of A5)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.False(App.DiagnosticState.ResetPending)
-                        Assert.StartsWith("1. Loss of consciousness", f.DGVsintomi.Rows(7).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
-                    End Sub)
-                Assert.True(menu.Visible)
-            End Sub)
+        Run(Sub() FromMenu(Of A5)("Appendix - A5. ",
+                Sub(f)
+                    Assert.StartsWith("1. Loss of consciousness", f.DGVsintomi.Rows(7).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

@@ -3,15 +3,11 @@ Public Class AppendixA10Tests
 
     <Fact>
     Sub TheMainMenuOpensTheA10FormWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("Appendix - A10."))
-                Dialog(Of AppendixA10Form)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("B. Orthostatic (postural) hypotension", f.DGVsintomi.Rows(4).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
-                    End Sub)
-            End Sub)
+        Run(Sub() FromMenu(Of AppendixA10Form)("Appendix - A10.",
+                Sub(f)
+                    Assert.StartsWith("B. Orthostatic (postural) hypotension", f.DGVsintomi.Rows(4).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

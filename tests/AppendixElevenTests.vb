@@ -3,18 +3,11 @@ Public Class AppendixElevenTests
 
     <Fact>
     Sub TheMainMenuOpensTheA11FormWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                App.DiagnosticState.ResetPending = True
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("Appendix - A11."))
-                Dialog(Of AppendixElevenForm)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.False(App.DiagnosticState.ResetPending)
-                        Assert.StartsWith("B. Clinical or imaging signs", f.DGVsintomi.Rows(5).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
-                    End Sub)
-                Assert.True(menu.Visible)
-            End Sub)
+        Run(Sub() FromMenu(Of AppendixElevenForm)("Appendix - A11.",
+                Sub(f)
+                    Assert.StartsWith("B. Clinical or imaging signs", f.DGVsintomi.Rows(5).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

@@ -3,18 +3,11 @@ Public Class AppendixTwelveTests
 
     <Fact>
     Sub TheMainMenuOpensTheA12FormWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                App.DiagnosticState.ResetPending = True
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("Appendix - A12. "))
-                Dialog(Of AppendixTwelveForm)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.False(App.DiagnosticState.ResetPending)
-                        Assert.StartsWith("C. The headache comes only during depressive episodes", f.DGVsintomi.Rows(5).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
-                    End Sub)
-                Assert.True(menu.Visible)
-            End Sub)
+        Run(Sub() FromMenu(Of AppendixTwelveForm)("Appendix - A12. ",
+                Sub(f)
+                    Assert.StartsWith("C. The headache comes only during depressive episodes", f.DGVsintomi.Rows(5).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

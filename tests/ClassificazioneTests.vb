@@ -3,16 +3,12 @@ Public Class ClassificazioneTests
 
     <Fact>
     Sub TheMainMenuOpensTheMigraineFormWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("1. Migraine"))
-                Dialog(Of Classificazione)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("A. Five or more attacks", f.DGVsintomi.Rows(3).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
-                        Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
-                    End Sub)
-            End Sub)
+        Run(Sub() FromMenu(Of Classificazione)("1. Migraine",
+                Sub(f)
+                    Assert.StartsWith("A. Five or more attacks", f.DGVsintomi.Rows(3).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

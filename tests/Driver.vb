@@ -74,6 +74,23 @@ Module Driver
         If seen Is Nothing Then Throw New Exception(GetType(T).Name & " did not open " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & ":" & f.Visible)))
     End Sub
 
+    ''' <summary>
+    ''' Opens a form through its main-menu entry (found by the start of its text), as a user does, and
+    ''' hands it to inside while it is open. The menu clears a search's pending ticks first, and shows
+    ''' again when the form closes.
+    ''' </summary>
+    Sub FromMenu(Of T As Form)(entry As String, inside As Action(Of T))
+        Dim menu = Open(Of Indice)()
+        App.DiagnosticState.ResetPending = True
+        Dim label = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith(entry))
+        Dialog(Of T)(Sub() ClickControl(label),
+                     Sub(f)
+                         Assert.False(App.DiagnosticState.ResetPending)
+                         inside(f)
+                     End Sub)
+        Assert.True(menu.Visible)
+    End Sub
+
     ''' <summary>Clicks a cell through the grid's own CellMouseClick.</summary>
     Sub ClickCell(grid As DataGridView, row As Integer, Optional column As Integer = 0)
         Dim args As New DataGridViewCellMouseEventArgs(column, row, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))

@@ -3,16 +3,11 @@ Public Class FacialCervicalTests
 
     <Fact>
     Sub TheMainMenuOpensFacialCervicalWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("11. "))
-                Dialog(Of FacialCervical)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("B. Clinical, laboratory and/or imaging signs of a disorder or lesion of a bone", f.DGVsintomi.Rows(4).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
-                    End Sub)
-                Assert.True(menu.Visible)
-            End Sub)
+        Run(Sub() FromMenu(Of FacialCervical)("11. ",
+                Sub(f)
+                    Assert.StartsWith("B. Clinical, laboratory and/or imaging signs of a disorder or lesion of a bone", f.DGVsintomi.Rows(4).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

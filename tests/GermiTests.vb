@@ -3,16 +3,11 @@ Public Class GermiTests
 
     <Fact>
     Sub TheMainMenuOpensGermiWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("9. "))
-                Dialog(Of Germi)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("B. A bacterial meningitis", f.DGVsintomi.Rows(6).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
-                    End Sub)
-                Assert.True(menu.Visible)
-            End Sub)
+        Run(Sub() FromMenu(Of Germi)("9. ",
+                Sub(f)
+                    Assert.StartsWith("B. A bacterial meningitis", f.DGVsintomi.Rows(6).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

@@ -3,15 +3,11 @@ Public Class NerviTests
 
     <Fact>
     Sub TheMainMenuOpensNerviWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("13. "))
-                Dialog(Of Nervi)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("A. Recurrent bouts of one-sided facial pain", f.DGVsintomi.Rows(5).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
-                    End Sub)
-            End Sub)
+        Run(Sub() FromMenu(Of Nervi)("13. ",
+                Sub(f)
+                    Assert.StartsWith("A. Recurrent bouts of one-sided facial pain", f.DGVsintomi.Rows(5).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

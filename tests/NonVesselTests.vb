@@ -3,19 +3,12 @@ Public Class NonVesselTests
 
     <Fact>
     Sub TheMainMenuOpensNonVesselWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                App.DiagnosticState.ResetPending = True
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("7. "))
-                Dialog(Of NonVessel)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.False(App.DiagnosticState.ResetPending)
-                        Assert.StartsWith("B. CSF pressure is raised", f.DGVsintomi.Rows(5).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
-                        Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
-                    End Sub)
-                Assert.True(menu.Visible)
-            End Sub)
+        Run(Sub() FromMenu(Of NonVessel)("7. ",
+                Sub(f)
+                    Assert.StartsWith("B. CSF pressure is raised", f.DGVsintomi.Rows(5).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                    Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

@@ -3,16 +3,11 @@ Public Class OmeostasiTests
 
     <Fact>
     Sub TheMainMenuOpensOmeostasiWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("10. "))
-                Dialog(Of Omeostasi)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("B. The patient has been exposed", f.DGVsintomi.Rows(4).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
-                    End Sub)
-                Assert.True(menu.Visible)
-            End Sub)
+        Run(Sub() FromMenu(Of Omeostasi)("10. ",
+                Sub(f)
+                    Assert.StartsWith("B. The patient has been exposed", f.DGVsintomi.Rows(4).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

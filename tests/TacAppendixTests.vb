@@ -3,18 +3,11 @@ Public Class TacAppendixTests
 
     <Fact>
     Sub TheMainMenuOpensTheA3FormWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                App.DiagnosticState.ResetPending = True
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("Appendix - A3. "))
-                Dialog(Of TacAppendixForm)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.False(App.DiagnosticState.ResetPending)
-                        Assert.StartsWith("D. Attacks come from one every other day", f.DGVsintomi.Rows(15).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
-                    End Sub)
-                Assert.True(menu.Visible)
-            End Sub)
+        Run(Sub() FromMenu(Of TacAppendixForm)("Appendix - A3. ",
+                Sub(f)
+                    Assert.StartsWith("D. Attacks come from one every other day", f.DGVsintomi.Rows(15).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

@@ -3,16 +3,12 @@ Public Class TensiveTests
 
     <Fact>
     Sub TheMainMenuOpensTheTensionTypeFormWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("2. Tension"))
-                Dialog(Of Tensive)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("A. Ten or more episodes", f.DGVsintomi.Rows(3).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
-                        Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
-                    End Sub)
-            End Sub)
+        Run(Sub() FromMenu(Of Tensive)("2. Tension",
+                Sub(f)
+                    Assert.StartsWith("A. Ten or more episodes", f.DGVsintomi.Rows(3).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

@@ -3,15 +3,11 @@ Public Class TraumaHeadTests
 
     <Fact>
     Sub TheMainMenuOpensTraumaHeadWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("5. "))
-                Dialog(Of TraumaHead)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("B. A traumatic injury to the head", f.DGVsintomi.Rows(4).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
-                    End Sub)
-            End Sub)
+        Run(Sub() FromMenu(Of TraumaHead)("5. ",
+                Sub(f)
+                    Assert.StartsWith("B. A traumatic injury to the head", f.DGVsintomi.Rows(4).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

@@ -3,15 +3,11 @@ Public Class VarieTests
 
     <Fact>
     Sub TheMainMenuOpensVarieWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("4. "))
-                Dialog(Of Varie)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("C. Sudden onset", f.DGVsintomi.Rows(5).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
-                    End Sub)
-            End Sub)
+        Run(Sub() FromMenu(Of Varie)("4. ",
+                Sub(f)
+                    Assert.StartsWith("C. Sudden onset", f.DGVsintomi.Rows(5).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

@@ -3,15 +3,11 @@ Public Class VesselTests
 
     <Fact>
     Sub TheMainMenuOpensVesselWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("6. "))
-                Dialog(Of Vessel)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("B. An acute ischaemic stroke", f.DGVsintomi.Rows(8).Cells(0).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(6).Cells(0).Style.ForeColor)
-                    End Sub)
-            End Sub)
+        Run(Sub() FromMenu(Of Vessel)("6. ",
+                Sub(f)
+                    Assert.StartsWith("B. An acute ischaemic stroke", f.DGVsintomi.Rows(8).Cells(0).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(6).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>

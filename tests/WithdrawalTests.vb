@@ -3,16 +3,12 @@ Public Class WithdrawalTests
 
     <Fact>
     Sub TheMainMenuOpensWithdrawalWithItsCriteria()
-        Run(Sub()
-                Dim menu = Open(Of Indice)()
-                Dim entry = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith("8. "))
-                Dialog(Of Withdrawal)(Sub() ClickControl(entry),
-                    Sub(f)
-                        Assert.StartsWith("B. A nitric oxide (NO) donor", f.DGVsintomi.Rows(8).Cells(0).Value)
-                        Assert.Equal("101", f.DGVsintomi.Rows(257).Cells(2).Value)
-                        Assert.Equal(Color.Red, f.DGVsintomi.Rows(6).Cells(0).Style.ForeColor)
-                    End Sub)
-            End Sub)
+        Run(Sub() FromMenu(Of Withdrawal)("8. ",
+                Sub(f)
+                    Assert.StartsWith("B. A nitric oxide (NO) donor", f.DGVsintomi.Rows(8).Cells(0).Value)
+                    Assert.Equal("101", f.DGVsintomi.Rows(257).Cells(2).Value)
+                    Assert.Equal(Color.Red, f.DGVsintomi.Rows(6).Cells(0).Style.ForeColor)
+                End Sub))
     End Sub
 
     <Fact>
