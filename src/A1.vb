@@ -71,9 +71,6 @@ Public Class A1
         LblSelect.Text = App.DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = LblSfondo.Top + 4
-        ' Runs only when a code string is pending. It ticks the matching rows and consumes the
-        ' string.
-        If App.DiagnosticState.PendingMessage <> Nothing Then SelezionaSintomiElaborati()
 
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
@@ -83,6 +80,9 @@ Public Class A1
         ' AA1.txt red. Because AA1.txt is read last, red overrides grey when a row appears in both
         ' files.
         SequenzializzaTesti()
+        ' Runs only when a code string is pending. It ticks the matching rows and consumes the
+        ' string.
+        If App.DiagnosticState.PendingMessage <> Nothing Then SelezionaSintomiElaborati()
 
         'azzera il colore attribuito alla prima cella, ripristinando nero
         DGVsintomi.Rows(0).Cells(0).Selected = False

@@ -77,12 +77,6 @@ Public Class A5
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = LblSfondo.Top + 4
 
-        ' A String compared with Nothing is also equal to "", so an empty message skips the
-        ' restore.
-        If DiagnosticState.PendingMessage <> Nothing Then
-            SelezionaDaWorkingGroup()
-        End If
-
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
 
@@ -90,9 +84,14 @@ Public Class A5
         ' the new width.
         ResizeControls()
         ' Repaints every row black on Gainsboro, then marks rows listed in ZA5.txt grey and those
-        ' in AA5.txt red. Any text colour set before this call is replaced; the QAY5.txt ticks
-        ' below come after it.
+        ' in AA5.txt red. Any text colour set before this call is replaced; the restored and
+        ' QAY5.txt ticks below come after it.
         ColoraGruppo()
+        ' A String compared with Nothing is also equal to "", so an empty message skips the
+        ' restore.
+        If DiagnosticState.PendingMessage <> Nothing Then
+            SelezionaDaWorkingGroup()
+        End If
         DGVsintomi.Rows(0).Cells(0).Selected = False
 
         ' Restores ticks from QAY5.txt, one row index per line.
@@ -420,11 +419,11 @@ Public Class A5
 
         Dim rtb As ZLibro
 
-        ' Saves the ticked codes, e.g. rows 7 and 13 give "0713", for SelezionaDaWorkingGroup on a
-        ' later load of this form.
+        ' Saves the ticked rows as three digits each, as rows 100 and up need: rows 7 and 13 give
+        ' "007013", for SelezionaDaWorkingGroup on a later load of this form.
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + Format(i, "000")
             End If
         Next
 
@@ -437,20 +436,20 @@ Public Class A5
     End Sub
 
     ''' <summary>
-    ''' PendingMessage holds ticked codes concatenated in row order, as Button3, Button4 and Button5
-    ''' build it. Rows are walked in the same order and j advances two characters only on a match,
-    ''' so codes out of row order are skipped. The message is emptied afterwards so it is applied
-    ''' once.
+    ''' PendingMessage holds ticked rows, three digits each, concatenated in row order, as Button3,
+    ''' Button4 and Button5 build it. Rows are walked in the same order and j advances three
+    ''' characters only on a match, so codes out of row order are skipped. The message is emptied
+    ''' afterwards so it is applied once.
     ''' </summary>
     Private Sub SelezionaDaWorkingGroup()
         Dim j As Integer = 1
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, j, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
+            If Mid(DiagnosticState.PendingMessage, j, 3) = Format(i, "000") Then
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Value = Chr(252)
-                j = j + 2
+                j = j + 3
             End If
         Next
 
@@ -463,7 +462,7 @@ Public Class A5
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + Format(i, "000")
             End If
         Next
 
@@ -540,7 +539,7 @@ Public Class A5
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + Format(i, "000")
             End If
         Next
 

@@ -49,11 +49,11 @@ Public Class AppendixA10Form
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = LblSfondo.Top + 4
-        If DiagnosticState.PendingMessage <> Nothing Then CODIGOS()
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         OrganizzaTabella()
         VisualizzaVoci()
+        If DiagnosticState.PendingMessage <> Nothing Then CODIGOS()
         DGVsintomi.Rows(0).Cells(0).Selected = False
         If DiagnosticState.ResetPending = True Then
             FileOpen(2, "QAY10.txt", OpenMode.Input)
@@ -266,7 +266,8 @@ Public Class AppendixA10Form
     Private Sub CODIGOS()
         Dim K As Integer = 1
         For I = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, K, 2) = DGVsintomi.Rows(I).Cells(2).Value Then
+            ' Rows past the end of the file have no code, which the used-up string would match.
+            If Mid(DiagnosticState.PendingMessage, K, 2) = DGVsintomi.Rows(I).Cells(2).Value And DGVsintomi.Rows(I).Cells(2).Value <> Nothing Then
                 DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(I).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(I).Cells(1).Value = Chr(252)

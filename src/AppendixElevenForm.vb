@@ -49,11 +49,11 @@ Public Class AppendixElevenForm
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = LblSfondo.Top + 4
-        If DiagnosticState.PendingMessage <> Nothing Then CODIGOS()
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         OrganizzaTabella()
         VisualizzaVoci()
+        If DiagnosticState.PendingMessage <> Nothing Then CODIGOS()
         DGVsintomi.Rows(0).Cells(0).Selected = False
         If DiagnosticState.ResetPending = True Then
             FileOpen(2, "QAY11.txt", OpenMode.Input)

@@ -80,17 +80,16 @@ Public Class AppendixTwelveForm
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = LblSfondo.Top + 4
 
-        ' Restores the ticks saved by Apri_Indice or Apri_Gruppi as concatenated row codes.
-        If DiagnosticState.PendingMessage <> Nothing Then
-            CriteriaDA12()
-        End If
-
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
 
         DimensionControl()
         ' Repaints every row from the files, overwriting any colour set earlier in this handler.
         CalcolaColoreRiga()
+        ' Restores the ticks saved by Apri_Indice or Apri_Gruppi as concatenated row codes.
+        If DiagnosticState.PendingMessage <> Nothing Then
+            CriteriaDA12()
+        End If
 
         DGVsintomi.Rows(0).Cells(0).Selected = False
 

@@ -104,15 +104,14 @@ Public Class Classificazione
         LblSelect.Top = DGVsintomi.Top - LblSelect.Height
 
 
-        ' Load passes a non-empty PendingMessage, as saved by the buttons that leave this form, to
-        ' SelezioneAutomatica, which clears it.
-        If App.DiagnosticState.PendingMessage <> Nothing Then SelezioneAutomatica()
-
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         ' LeggiZ resets every text cell to Black and then colours the rows listed in Z1.txt and
         ' A1.txt. The colour tests below see that result.
         LeggiZ()
+        ' Load passes a non-empty PendingMessage, as saved by the buttons that leave this form, to
+        ' SelezioneAutomatica, which clears it.
+        If App.DiagnosticState.PendingMessage <> Nothing Then SelezioneAutomatica()
 
 
         If App.DiagnosticState.ResetPending = True Then
@@ -398,12 +397,12 @@ Public Class Classificazione
             P1_2 = True
             FTA1_2_1_1 = True
             Aggiungi_diagnosi("1.1 Migraine without aura")
-            If NumeroC = 0 And NumeroA = 2 And NumeroB >= 2 Then
-                FT1_1 = True
-            End If
         End If
 
         ' One group short of 1.1 sets FT1_1, the input to the probable-without-aura checks.
+        If NumeroC = 0 And NumeroA = 2 And NumeroB >= 2 Then
+            FT1_1 = True
+        End If
         If NumeroB = 1 And NumeroC >= 1 And NumeroA = 2 Then
             FT1_1 = True
         End If
@@ -935,6 +934,7 @@ Public Class Classificazione
             Me.Visible = True
 
         Catch
+            Me.Visible = True
         End Try
 
     End Sub

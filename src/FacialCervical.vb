@@ -75,15 +75,14 @@ Public Class FacialCervical
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = LblSfondo.Top + 4
 
-        ' This must run before VerificaSelezione, because that routine resets the text colours
-        ' this step sets.
-        If DiagnosticState.PendingMessage <> Nothing Then ImpostaIndicatorePersonali()
-
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
 
         ImpostaCoordinate()
         VerificaSelezione()
+        ' This must run after VerificaSelezione, because that routine resets the text colours
+        ' this step sets.
+        If DiagnosticState.PendingMessage <> Nothing Then ImpostaIndicatorePersonali()
         ' Clears the grid's default selection of the first cell.
         DGVsintomi.Rows(0).Cells(0).Selected = False
 
@@ -334,7 +333,8 @@ Public Class FacialCervical
         Dim Inizio As Integer = 1
         Dim N As Integer
         For N = 0 To (DGVsintomi.Rows.Count - 1)
-            If Mid(DiagnosticState.PendingMessage, Inizio, 2) = DGVsintomi.Rows(N).Cells(2).Value Then
+            ' Rows past the end of the file have no code, which the used-up string would match.
+            If Mid(DiagnosticState.PendingMessage, Inizio, 2) = DGVsintomi.Rows(N).Cells(2).Value And DGVsintomi.Rows(N).Cells(2).Value <> Nothing Then
                 DGVsintomi.Rows(N).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(N).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(N).Cells(1).Value = Chr(252)

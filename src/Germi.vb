@@ -85,13 +85,13 @@ Public Class Germi
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = LblSfondo.Top
-        If Not DiagnosticState.PendingMessage = Nothing Then
-            Evid1()
-        End If
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         DesignAndPositions_ButDescrizioni()
         DGVDesign()
+        If Not DiagnosticState.PendingMessage = Nothing Then
+            Evid1()
+        End If
 
         ' QA9.txt lists row indices to show as ticked, one per line. The scroll position comes
         ' from ActiveIndex, which must be a valid row.

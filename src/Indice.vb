@@ -24,8 +24,12 @@ Public Class Indice
         "Appendix - A10. Headache attributed to disorder of homoeostasis",
         "Appendix - A11. Headache or facial pain attributed to disorder of the cranium, neck, eyes, ears, nose, sinuses, teeth, mouth or other facial or cervical structure",
         "Appendix - A12. Headache attributed to psychiatric disorder"}
+    ' The form that opened this menu. The ticks that its Main menu button saved in PendingMessage
+    ' are codes of its own rows, so only a form of its kind gets them back.
+    Dim Chiamante As Form
 
     Private Sub Indice_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Chiamante = Application.OpenForms.Cast(Of Form).TakeWhile(Function(f) f IsNot Me).LastOrDefault()
         Label2.Left = (Me.Width - Label2.Width) \ 2
         LblMigraine.Left = (Me.Width - LblMigraine.Width) \ 2
         LblMigraine.Top = Label2.Top + Label2.Height
@@ -69,6 +73,7 @@ Public Class Indice
         End Select
         ' True would make the form tick the rows of the last search and scroll to its result.
         DiagnosticState.ResetPending = False
+        If Chiamante Is Nothing OrElse Chiamante.GetType() IsNot nuovo.GetType() Then DiagnosticState.PendingMessage = Nothing
         Me.Visible = False
         nuovo.ShowDialog()
         Me.Visible = True

@@ -93,12 +93,6 @@ Public Class Nervi
         ' Places the hint 4 pixels into the 27-pixel band above the grid.
         LblSelect.Top = LblSfondo.Top + 4
 
-        ' Comparing a String with Nothing treats Nothing as empty, so an empty PendingMessage also
-        ' skips the restore.
-        If DiagnosticState.PendingMessage <> Nothing Then
-            Call TogliLeSelezioni()
-        End If
-
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
 
@@ -106,8 +100,13 @@ Public Class Nervi
         ' has to use the new width.
         Call PosizionaBottoniTirtom()
         ' This first repaints every row Black, so a state colour set earlier in Load is replaced;
-        ' only the ResetPending branch below reapplies green.
+        ' the restore and the ResetPending branch below reapply green.
         Call AssegnaCodiceAdUnaStringaVariabile()
+        ' Comparing a String with Nothing treats Nothing as empty, so an empty PendingMessage also
+        ' skips the restore.
+        If DiagnosticState.PendingMessage <> Nothing Then
+            Call TogliLeSelezioni()
+        End If
 
         ' The grid selects its first cell by default; clearing it keeps row 0 from showing
         ' highlighted.
@@ -148,11 +147,11 @@ Public Class Nervi
     Private Sub TogliLeSelezioni()
         Dim X As Integer = 1
         For l = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, X, 2) = DGVsintomi.Rows(l).Cells(2).Value Then
+            If Mid(DiagnosticState.PendingMessage, X, 3) = DGVsintomi.Rows(l).Cells(2).Value Then
                 DGVsintomi.Rows(l).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(l).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(l).Cells(1).Value = Chr(252)
-                X = X + 2
+                X = X + 3
             End If
         Next
         DiagnosticState.PendingMessage = Nothing

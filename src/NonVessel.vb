@@ -113,11 +113,6 @@ Public Class NonVessel
         '***************************************************************
         'Se è stata selezionato almeno un  diagnostic criteria tornando 
         ' ad una pagina precedente,ricarica la situzione precedente della diagnosi
-        '***************************************************************
-        'CARICAMENTO CODICI 
-        '***************************************************************
-
-        If DiagnosticState.PendingMessage <> Nothing Then MemCod1()
 
         '--------------------------------
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
@@ -132,6 +127,11 @@ Public Class NonVessel
         '*************************************************************
 
         ColoraCefalee()
+        '***************************************************************
+        'CARICAMENTO CODICI 
+        '***************************************************************
+
+        If DiagnosticState.PendingMessage <> Nothing Then MemCod1()
 
         '*************************************************************
 
@@ -186,13 +186,13 @@ Public Class NonVessel
         Dim IX As Integer
         IX = 1
         For K = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, IX, 2) = DGVsintomi.Rows(K).Cells(2).Value Then
+            If Mid(DiagnosticState.PendingMessage, IX, 3) = DGVsintomi.Rows(K).Cells(2).Value Then
 
 
                 DGVsintomi.Rows(K).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(K).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(K).Cells(1).Value = Chr(252)
-                IX = IX + 2
+                IX = IX + 3
 
             End If
         Next

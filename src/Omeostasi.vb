@@ -105,11 +105,6 @@ Public Class Omeostasi
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = LblSfondo.Top
 
-        'Elenco Linee MA preselezionate
-        If DiagnosticState.PendingMessage <> Nothing Then
-            sub_GestLblpreselection()
-        End If
-
 
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
 
@@ -121,6 +116,10 @@ Public Class Omeostasi
 
         'luce su datagrid
         Sub_Gestlucedatagrid()
+        'Elenco Linee MA preselezionate
+        If DiagnosticState.PendingMessage <> Nothing Then
+            sub_GestLblpreselection()
+        End If
 
         If DiagnosticState.ResetPending = True Then
 
@@ -484,7 +483,8 @@ Public Class Omeostasi
         ' below build the string in that same row order. A code out of order would stop all later
         ' matches.
         For n As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, c, 2) = DGVsintomi.Rows(n).Cells(2).Value Then
+            ' Rows past the end of the file have no code, which the used-up string would match.
+            If Mid(DiagnosticState.PendingMessage, c, 2) = DGVsintomi.Rows(n).Cells(2).Value And DGVsintomi.Rows(n).Cells(2).Value <> Nothing Then
                 DGVsintomi.Rows(n).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(n).Cells(1).Style.ForeColor = Color.ForestGreen
 

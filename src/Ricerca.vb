@@ -341,9 +341,9 @@ Public Class Ricerca
                 DGVSelezionati.Rows(I).Cells(0).Value = DGVSelezionati.Rows(I + 1).Cells(0).Value
                 DGVSelezionati.Rows(I).Cells(1).Value = DGVSelezionati.Rows(I + 1).Cells(1).Value
             Next
-            ' A click on column 1 of an empty row also reaches here. The floor keeps the count
-            ' from going below zero.
-            NSelezionati -= 1
+            ' A click on column 1 of an empty row also reaches here; it removes nothing, so the
+            ' count stays. The floor keeps the count from going below zero.
+            If T <> Nothing Then NSelezionati -= 1
             If NSelezionati < 0 Then NSelezionati = 0
             DGVSelezionati.Columns(0).HeaderText = "Selected diagnostic criterium[a] [Max: 20] [" + (20 - NSelezionati).ToString + "]"
         End If
@@ -931,6 +931,9 @@ Public Class Ricerca
             Next I
             ' ActiveIndex is set before any chapter form is shown.
             App.DiagnosticState.ActiveIndex = Me.DGVCefalee.Rows(e.RowIndex).Cells(3).Value
+            ' The result's form shows only the rows that the search matched, not the ticks that a form
+            ' left before the search saved in PendingMessage.
+            App.DiagnosticState.PendingMessage = Nothing
             Select Case T1
                 Case "1"
                     Visible = False

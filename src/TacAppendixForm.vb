@@ -98,11 +98,6 @@ Public Class TacAppendixForm
 
         LblSelect.Top = LblSfondo.Top + 4
 
-        If DiagnosticState.PendingMessage <> Nothing Then
-
-            Call CriteriSelezionatiVisible()
-        End If
-
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = Windows.Forms.DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         Call ScrollBar()
@@ -110,6 +105,10 @@ Public Class TacAppendixForm
         ' Every row is reset to black first. Then rows listed in ZA3.txt turn dim grey (they
         ' cannot be ticked) and rows listed in AA3.txt turn red (clicking them opens a text).
         Call AggiornaCriteri()
+        If DiagnosticState.PendingMessage <> Nothing Then
+
+            Call CriteriSelezionatiVisible()
+        End If
 
 
         DGVsintomi.Rows(0).Cells(0).Selected = False
@@ -476,7 +475,8 @@ Public Class TacAppendixForm
             ' PendingMessage holds codes in ascending row order, as built by the navigation
             ' handlers. The pointer advances only on a match, so codes out of row order would be
             ' skipped.
-            If Mid(DiagnosticState.PendingMessage, cont, 2) = DGVsintomi.Rows(i1).Cells(2).Value Then
+            ' Rows past the end of the file have no code, which the used-up string would match.
+            If Mid(DiagnosticState.PendingMessage, cont, 2) = DGVsintomi.Rows(i1).Cells(2).Value And DGVsintomi.Rows(i1).Cells(2).Value <> Nothing Then
                 DGVsintomi.Rows(i1).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i1).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i1).Cells(1).Value = Chr(252)

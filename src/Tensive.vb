@@ -80,12 +80,12 @@ Public Class Tensive
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = DGVsintomi.Top - LblSelect.Height
         ' ----------------------------------------------------------IMPOSTO LO SPAZIO DI TESTO DEI RECORD DEL DGVsintomi
-        If DiagnosticState.PendingMessage <> Nothing Then Ripristina_Selezione()
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         Call Button_Setting()
         ' -------------------------------------------------------------------------------------
         Call Check_SelectedItem()
+        If DiagnosticState.PendingMessage <> Nothing Then Ripristina_Selezione()
         ' MOSTRA I SINTOMI GIA SELEZIONATI, RICAVANDOLI DAL FILE QA2.TXT
         If DiagnosticState.ResetPending Then
             ' QA2.txt lists one row index per line, and each listed row is shown ticked.

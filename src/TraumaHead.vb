@@ -105,16 +105,15 @@ Public Class TraumaHead
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = DGVsintomi.Top - LblSelect.Height
 
-        ' PendingMessage holds the codes of rows ticked before this form was left, for example
-        ' "040A" for rows 4 and 10.
-        If App.DiagnosticState.PendingMessage <> Nothing Then Code_of_selected_diagnostic_criterion()
-
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
 
         DGVLayout()
         ' Sets every row back to Black on Gainsboro, then applies the DimGray and Red lists.
         String_To_Array_Content()
+        ' PendingMessage holds the codes of rows ticked before this form was left, for example
+        ' "040A" for rows 4 and 10.
+        If App.DiagnosticState.PendingMessage <> Nothing Then Code_of_selected_diagnostic_criterion()
 
         'Riaggiustamento citazione
         If App.DiagnosticState.ResetPending = True Then

@@ -112,13 +112,13 @@ Public Class Trigemino
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = DGVsintomi.Top - LblSelect.Height
-        ' A non-empty PendingMessage holds the ids ticked before this form was last left.
-        If DiagnosticState.PendingMessage <> Nothing Then LeggiIndice()
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
 
-        ' Repaints the text colour of every row, including rows coloured green just above.
+        ' Repaints the text colour of every row, so the ticks restored below keep their green.
         TrattaOggettiRossi()
+        ' A non-empty PendingMessage holds the ids ticked before this form was last left.
+        If DiagnosticState.PendingMessage <> Nothing Then LeggiIndice()
 
 
         If DiagnosticState.ResetPending = True Then

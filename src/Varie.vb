@@ -107,12 +107,6 @@ Public Class Varie
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = DGVsintomi.Top - LblSelect.Height
 
-        ' When a String is compared with Nothing, VB treats an empty string as Nothing too, so an
-        ' empty PendingMessage also skips the restore.
-        If DiagnosticState.PendingMessage <> Nothing Then
-            Call CodeSelect()
-        End If
-
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
 
         ' Rows then size to their wrapped text, which replaces the fixed 25 px height set when
@@ -122,6 +116,11 @@ Public Class Varie
         ' The layout is done again after the grid's row sizing has changed.
         Call Correggi_Dimensioni()
         Call CodeVerify()
+        ' When a String is compared with Nothing, VB treats an empty string as Nothing too, so an
+        ' empty PendingMessage also skips the restore.
+        If DiagnosticState.PendingMessage <> Nothing Then
+            Call CodeSelect()
+        End If
 
         ' When ResetPending is set, the ticks are rebuilt from QA4.txt, which holds row indices,
         ' and the grid scrolls to ActiveIndex. Otherwise any tick on a Black row is removed.
@@ -905,7 +904,7 @@ Public Class Varie
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub Button4_MouseMove(sender As Object, e As MouseEventArgs) Handles Button4.MouseMove
+    Private Sub Button4_MouseLeave(sender As Object, e As EventArgs) Handles Button4.MouseLeave
         Button4.ForeColor = Color.Black
         Me.Cursor = Cursors.Default
 

@@ -63,11 +63,11 @@ Public Class Vessel
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = DGVsintomi.Top - LblSelect.Height
-        If DiagnosticState.PendingMessage <> Nothing Then Call Codice()
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         Call BDimRighe()
         Call ValoreGruppo()
+        If DiagnosticState.PendingMessage <> Nothing Then Call Codice()
         If DiagnosticState.ResetPending = True Then
             FileOpen(2, "QA6.txt", OpenMode.Input)
             Dim contatore2 As Integer = 0
@@ -93,11 +93,11 @@ Public Class Vessel
     Private Sub Codice()
         Dim intPos As Integer = 1
         For i = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, intPos, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
+            If Mid(DiagnosticState.PendingMessage, intPos, 3) = DGVsintomi.Rows(i).Cells(2).Value Then
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Value = Chr(252)
-                intPos = intPos + 2
+                intPos = intPos + 3
             End If
         Next
         DiagnosticState.PendingMessage = Nothing

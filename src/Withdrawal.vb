@@ -88,13 +88,12 @@ Public Class Withdrawal
         LblSelect.Left = DGVsintomi.Left
         LblSelect.Top = DGVsintomi.Top - LblSelect.Height
 
-        ' Restores the ticks carried over from another screen, using PendingMessage.
-        If DiagnosticState.PendingMessage <> Nothing Then SElezionaFromricerca()
-
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
 
         SElezionaFromfile()
+        ' Restores the ticks carried over from another screen, using PendingMessage.
+        If DiagnosticState.PendingMessage <> Nothing Then SElezionaFromricerca()
 
         ' Opened from a search result: QA8.txt lists the matched rows, one row index a line.
         If DiagnosticState.ResetPending Then
@@ -115,11 +114,11 @@ Public Class Withdrawal
         ' ii moves on only after a match, so codes in PendingMessage are used in row order. A code
         ' placed before a lower row's code stops the later ones from matching.
         For Cont = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, ii, 2) = DGVsintomi.Rows(Cont).Cells(2).Value Then
+            If Mid(DiagnosticState.PendingMessage, ii, 3) = DGVsintomi.Rows(Cont).Cells(2).Value Then
                 DGVsintomi.Rows(Cont).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(Cont).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(Cont).Cells(1).Value = Chr(252)
-                ii = ii + 2
+                ii = ii + 3
             End If
         Next
 
@@ -662,6 +661,7 @@ Public Class Withdrawal
             Libr.ShowDialog()
             Me.Visible = True
         Catch ex As Exception
+            Me.Visible = True
         End Try
     End Sub
 

@@ -15,8 +15,8 @@ Public Class Disclaimer
         Lbl1.Text = "Although every care and attention has been taken in the development of this software, the author cannot guarantee that it is completely free from errors, imperfections, or inaccuracies. Therefore, he cannot be held responsible for possible problems arising from its use and invites the user to refer to the original manual and any qualified sources of medical literature in addition to his own medical competence."
         Label2.ForeColor = Color.White
         Label3.ForeColor = Color.White
-        ' If the file is missing or unreadable, the exception is swallowed and the disclaimer
-        ' stays shown.
+        ' If the file is missing or unreadable, the exception is swallowed, the file is closed and
+        ' the disclaimer stays shown.
         Try
             FileOpen(7, "DS.txt", OpenMode.Input)
 
@@ -29,6 +29,7 @@ Public Class Disclaimer
                 FileClose(7)
             End If
         Catch
+            FileClose(7)
         End Try
     End Sub
 

@@ -7,6 +7,9 @@ Public Class A1Tests
                 Sub(f)
                     Assert.StartsWith("B. Recorded prospectively", f.DGVsintomi.Rows(6).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 5) : ClickCell(f.DGVsintomi, 6)
+                    ThroughMenu(Of A1)(f.Button5, "Appendix - A1. ", Sub(g) Assert.Equal("5,6", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

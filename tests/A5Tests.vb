@@ -7,6 +7,9 @@ Public Class A5Tests
                 Sub(f)
                     Assert.StartsWith("1. Loss of consciousness", f.DGVsintomi.Rows(7).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 7) : ClickCell(f.DGVsintomi, 104)
+                    ThroughMenu(Of A5)(f.Button5, "Appendix - A5. ", Sub(g) Assert.Equal("7,104", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

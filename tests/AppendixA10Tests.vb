@@ -7,6 +7,9 @@ Public Class AppendixA10Tests
                 Sub(f)
                     Assert.StartsWith("B. Orthostatic (postural) hypotension", f.DGVsintomi.Rows(4).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 4) : ClickCell(f.DGVsintomi, 6)
+                    ThroughMenu(Of AppendixA10Form)(f.Button5, "Appendix - A10.", Sub(g) Assert.Equal("4,6", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

@@ -7,6 +7,9 @@ Public Class AppendixElevenTests
                 Sub(f)
                     Assert.StartsWith("B. Clinical or imaging signs", f.DGVsintomi.Rows(5).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 24) : ClickCell(f.DGVsintomi, 26)
+                    ThroughMenu(Of AppendixElevenForm)(f.Button5, "Appendix - A11.", Sub(g) Assert.Equal("24,26", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

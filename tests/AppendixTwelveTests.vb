@@ -7,6 +7,9 @@ Public Class AppendixTwelveTests
                 Sub(f)
                     Assert.StartsWith("C. The headache comes only during depressive episodes", f.DGVsintomi.Rows(5).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 4) : ClickCell(f.DGVsintomi, 5)
+                    ThroughMenu(Of AppendixTwelveForm)(f.Button5, "Appendix - A12. ", Sub(g) Assert.Equal("4,5", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

@@ -91,6 +91,32 @@ Module Driver
         Assert.True(menu.Visible)
     End Sub
 
+    ''' <summary>
+    ''' Leaves a form through its main-menu button and picks an entry (found by the start of its
+    ''' text) in the menu that opens, handing the form that this opens to inside.
+    ''' </summary>
+    Sub ThroughMenu(Of T As Form)(mainMenu As Button, entry As String, inside As Action(Of T))
+        Dialog(Of Indice)(Sub() mainMenu.PerformClick(),
+                          Sub(menu) Dialog(Of T)(Sub() ClickControl(menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith(entry))), inside))
+    End Sub
+
+    ''' <summary>The rows that are ticked or green; "!" marks a row that is one and not the other.</summary>
+    Function Ticked(grid As DataGridView) As String
+        Return String.Join(",", From r In grid.Rows.Cast(Of DataGridViewRow)
+                                Let tick = r.Cells(1).Value = Chr(252), green = r.Cells(0).Style.ForeColor = Color.ForestGreen
+                                Where tick Or green Select r.Index & If(tick And green, "", "!"))
+    End Function
+
+    ''' <summary>Runs body while a shipped data file is missing, then puts the file back.</summary>
+    Sub WithoutFile(name As String, body As Action)
+        IO.File.Move(name, name & ".missing")
+        Try
+            body()
+        Finally
+            IO.File.Move(name & ".missing", name)
+        End Try
+    End Sub
+
     ''' <summary>Clicks a cell through the grid's own CellMouseClick.</summary>
     Sub ClickCell(grid As DataGridView, row As Integer, Optional column As Integer = 0)
         Dim args As New DataGridViewCellMouseEventArgs(column, row, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))

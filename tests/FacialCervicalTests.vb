@@ -7,6 +7,9 @@ Public Class FacialCervicalTests
                 Sub(f)
                     Assert.StartsWith("B. Clinical, laboratory and/or imaging signs of a disorder or lesion of a bone", f.DGVsintomi.Rows(4).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 4) : ClickCell(f.DGVsintomi, 8)
+                    ThroughMenu(Of FacialCervical)(f.Button5, "11. ", Sub(g) Assert.Equal("4,8", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

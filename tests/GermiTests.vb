@@ -7,6 +7,9 @@ Public Class GermiTests
                 Sub(f)
                     Assert.StartsWith("B. A bacterial meningitis", f.DGVsintomi.Rows(6).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 6) : ClickCell(f.DGVsintomi, 9)
+                    ThroughMenu(Of Germi)(f.Button5, "9. ", Sub(g) Assert.Equal("6,9", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

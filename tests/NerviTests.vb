@@ -7,6 +7,9 @@ Public Class NerviTests
                 Sub(f)
                     Assert.StartsWith("A. Recurrent bouts of one-sided facial pain", f.DGVsintomi.Rows(5).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 5) : ClickCell(f.DGVsintomi, 14)
+                    ThroughMenu(Of Nervi)(f.Button5, "13. ", Sub(g) Assert.Equal("5,14", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

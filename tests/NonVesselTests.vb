@@ -8,6 +8,9 @@ Public Class NonVesselTests
                     Assert.StartsWith("B. CSF pressure is raised", f.DGVsintomi.Rows(5).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
                     Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(3).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 4) : ClickCell(f.DGVsintomi, 9)
+                    ThroughMenu(Of NonVessel)(f.Button5, "7. ", Sub(g) Assert.Equal("4,9", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

@@ -7,6 +7,9 @@ Public Class OmeostasiTests
                 Sub(f)
                     Assert.StartsWith("B. The patient has been exposed", f.DGVsintomi.Rows(4).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 4) : ClickCell(f.DGVsintomi, 22)
+                    ThroughMenu(Of Omeostasi)(f.Button5, "10. ", Sub(g) Assert.Equal("4,22", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

@@ -34,6 +34,11 @@ Public Class RicercaTests
     <Fact>
     Sub TwoPicksListEntriesOfSeveralChaptersAndAResultOpensItsFormWithTheMatchedRowsTicked()
         Run(Sub()
+                ' Ticks that a chapter form saved before the search are none of a result's.
+                Dim t = Open(Of Tensive)()
+                ClickCell(t.DGVsintomi, 3)
+                ClickCell(t.DGVsintomi, 11)
+                Dialog(Of ZLibro)(Sub() t.Button3.PerformClick(), Sub(z) z.Hide())
                 Dim r = Open(Of Ricerca)()
                 Pick(r, r.BS, "Same side")
                 Pick(r, r.BC, "Caffeine")
@@ -46,10 +51,12 @@ Public Class RicercaTests
                         Assert.Equal(Chr(252), f.DGVsintomi.Rows(9).Cells(1).Value)
                         Assert.Equal(Color.ForestGreen, f.DGVsintomi.Rows(9).Cells(0).Style.ForeColor)
                         Assert.Null(f.DGVsintomi.Rows(5).Cells(1).Value)
+                        Assert.Equal("9,39", Ticked(f.DGVsintomi))
                     End Sub)
                 Dialog(Of Withdrawal)(Sub() ClickCell(r.DGVCefalee, Result(r, "8.3.1").Index, 2),
                     Sub(f)
                         Assert.Equal({227, 229, 231, 232}, f.DGVsintomi.Rows.Cast(Of DataGridViewRow).Where(Function(x) x.Cells(1).Value = Chr(252)).Select(Function(x) x.Index))
+                        Assert.Equal("227,229,231,232", Ticked(f.DGVsintomi))
                         Assert.Equal(225, f.DGVsintomi.FirstDisplayedScrollingRowIndex)
                     End Sub)
             End Sub)
@@ -64,6 +71,22 @@ Public Class RicercaTests
                 Dim text As String = Nothing
                 Dialog(Of DiagnosiT)(Sub() r.Button1.PerformClick(), Sub(d) text = d.LblDiagnosi.Text)
                 Assert.Equal("You have not entered any diagnostic criteria.", text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub RemovingAPickPacksTheRestAndAClickOnAnEmptyRowRemovesNothing()
+        Run(Sub()
+                Dim r = Open(Of Ricerca)()
+                r.BS.PerformClick()
+                For row = 0 To 2
+                    ClickCell(r.DGVLista, row, 1)
+                Next
+                ClickCell(r.DGVSelezionati, 0, 1)
+                ClickCell(r.DGVSelezionati, 5, 1)
+                ClickCell(r.DGVLista, 3, 1)
+                Assert.Equal({1, 2, 3}.Select(Function(i) r.DGVLista.Rows(i).Cells(0).Value),
+                             {0, 1, 2}.Select(Function(i) r.DGVSelezionati.Rows(i).Cells(0).Value))
             End Sub)
     End Sub
 

@@ -7,6 +7,9 @@ Public Class TacAppendixTests
                 Sub(f)
                     Assert.StartsWith("D. Attacks come from one every other day", f.DGVsintomi.Rows(15).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 3) : ClickCell(f.DGVsintomi, 15)
+                    ThroughMenu(Of TacAppendixForm)(f.Button5, "Appendix - A3. ", Sub(g) Assert.Equal("3,15", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

@@ -8,6 +8,9 @@ Public Class TensiveTests
                     Assert.StartsWith("A. Ten or more episodes", f.DGVsintomi.Rows(3).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
                     Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 3) : ClickCell(f.DGVsintomi, 11)
+                    ThroughMenu(Of Tensive)(f.Button5, "2. Tension", Sub(g) Assert.Equal("3,11", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

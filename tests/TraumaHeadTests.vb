@@ -7,6 +7,9 @@ Public Class TraumaHeadTests
                 Sub(f)
                     Assert.StartsWith("B. A traumatic injury to the head", f.DGVsintomi.Rows(4).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 4) : ClickCell(f.DGVsintomi, 10)
+                    ThroughMenu(Of TraumaHead)(f.Button5, "5. ", Sub(g) Assert.Equal("4,10", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

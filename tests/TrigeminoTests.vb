@@ -7,6 +7,9 @@ Public Class TrigeminoTests
                 Sub(f)
                     Assert.StartsWith("A. Five or more attacks", f.DGVsintomi.Rows(3).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(1).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 3) : ClickCell(f.DGVsintomi, 13)
+                    ThroughMenu(Of Trigemino)(f.Button5, "3. ", Sub(g) Assert.Equal("3,13", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

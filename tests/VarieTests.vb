@@ -7,6 +7,9 @@ Public Class VarieTests
                 Sub(f)
                     Assert.StartsWith("C. Sudden onset", f.DGVsintomi.Rows(5).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(2).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 3) : ClickCell(f.DGVsintomi, 6)
+                    ThroughMenu(Of Varie)(f.Button5, "4. ", Sub(g) Assert.Equal("3,6", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

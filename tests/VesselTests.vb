@@ -7,6 +7,9 @@ Public Class VesselTests
                 Sub(f)
                     Assert.StartsWith("B. An acute ischaemic stroke", f.DGVsintomi.Rows(8).Cells(0).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(6).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 8) : ClickCell(f.DGVsintomi, 13)
+                    ThroughMenu(Of Vessel)(f.Button5, "6. ", Sub(g) Assert.Equal("8,13", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 

@@ -8,6 +8,9 @@ Public Class WithdrawalTests
                     Assert.StartsWith("B. A nitric oxide (NO) donor", f.DGVsintomi.Rows(8).Cells(0).Value)
                     Assert.Equal("101", f.DGVsintomi.Rows(257).Cells(2).Value)
                     Assert.Equal(Color.Red, f.DGVsintomi.Rows(6).Cells(0).Style.ForeColor)
+                    ' Ticks made before leaving through the main menu are back when the menu opens the form again.
+                    ClickCell(f.DGVsintomi, 8) : ClickCell(f.DGVsintomi, 13)
+                    ThroughMenu(Of Withdrawal)(f.Button5, "8. ", Sub(g) Assert.Equal("8,13", Ticked(g.DGVsintomi)))
                 End Sub))
     End Sub
 
@@ -38,6 +41,16 @@ Public Class WithdrawalTests
                 Assert.Equal(Color.DimGray, f.DGVsintomi.Rows(7).Cells(0).Style.ForeColor)
                 Assert.Equal("The diagnostic criteria entered do not satisfy any diagnosis.", Diagnose(f.DGVsintomi, f.Button1, 8, 10, 11))
                 Assert.Contains("carbon monoxide", ReadBook(Sub() ClickCell(f.DGVsintomi, 40)))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub TheHelpButtonOpensTheChapterTextAndTheFormComesBackEvenWithoutIt()
+        Run(Sub()
+                Dim f = Open(Of Withdrawal)()
+                Assert.Contains("substance", ReadBook(Sub() f.BHelp0.PerformClick()))
+                WithoutFile("8..rtf", Sub() f.BHelp0.PerformClick())
+                Assert.True(f.Visible)
             End Sub)
     End Sub
 
