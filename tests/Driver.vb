@@ -82,8 +82,7 @@ Module Driver
     Sub FromMenu(Of T As Form)(entry As String, inside As Action(Of T))
         Dim menu = Open(Of Indice)()
         App.DiagnosticState.ResetPending = True
-        Dim label = menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith(entry))
-        Dialog(Of T)(Sub() ClickControl(label),
+        Dialog(Of T)(Sub() ClickControl(MenuEntry(menu, entry)),
                      Sub(f)
                          Assert.False(App.DiagnosticState.ResetPending)
                          inside(f)
@@ -97,8 +96,13 @@ Module Driver
     ''' </summary>
     Sub ThroughMenu(Of T As Form)(mainMenu As Button, entry As String, inside As Action(Of T))
         Dialog(Of Indice)(Sub() mainMenu.PerformClick(),
-                          Sub(menu) Dialog(Of T)(Sub() ClickControl(menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith(entry))), inside))
+                          Sub(menu) Dialog(Of T)(Sub() ClickControl(MenuEntry(menu, entry)), inside))
     End Sub
+
+    ''' <summary>The main-menu entry whose text starts with entry.</summary>
+    Function MenuEntry(menu As Indice, entry As String) As Label
+        Return menu.Controls.OfType(Of Label).First(Function(l) l.Text.StartsWith(entry))
+    End Function
 
     ''' <summary>The rows that are ticked or green; "!" marks a row that is one and not the other.</summary>
     Function Ticked(grid As DataGridView) As String
