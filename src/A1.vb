@@ -59,7 +59,7 @@ Public Class A1
             DGVsintomi.Rows(posizione).Cells(0).Value = reader.ReadLine()
             ' The row index becomes an uppercase two-character hex code. For example, row 10 gives
             ' "A", padded to "0A", and row 31 gives "1F". The code strings in Sintomiatore and
-            ' PendingMessage must use this form.
+            ' TickedCodes must use this form.
             buffer = Hex(posizione)
             If buffer.Length = 1 Then buffer = "0" & buffer
             DGVsintomi.Rows(posizione).Cells(2).Value = buffer
@@ -82,13 +82,13 @@ Public Class A1
         SequenzializzaTesti()
         ' Runs only when a code string is pending. It ticks the matching rows and consumes the
         ' string.
-        If App.DiagnosticState.PendingMessage <> Nothing Then SelezionaSintomiElaborati()
+        If App.DiagnosticState.TickedCodes <> Nothing Then SelezionaSintomiElaborati()
 
         'azzera il colore attribuito alla prima cella, ripristinando nero
         DGVsintomi.Rows(0).Cells(0).Selected = False
 
         'se diagnosi parziale
-        If App.DiagnosticState.ResetPending Then
+        If App.DiagnosticState.FromSearch Then
             'legge quali sono i check e i sintomi già inizializzati nel modulo Start
             FileOpen(2, "QAY1.txt", OpenMode.Input)
             Dim posizione2 As Integer = 0
@@ -111,9 +111,9 @@ Public Class A1
             Next
         End If
 
-        If App.DiagnosticState.ResetPending Then
-            ' ActiveIndex must be a valid row index, or setting the scroll position throws.
-            DGVsintomi.FirstDisplayedScrollingRowIndex = App.DiagnosticState.ActiveIndex
+        If App.DiagnosticState.FromSearch Then
+            ' ResultRow must be a valid row index, or setting the scroll position throws.
+            DGVsintomi.FirstDisplayedScrollingRowIndex = App.DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
 
@@ -295,8 +295,8 @@ Public Class A1
     Private Sub CaricaIndietro(diagnosi As String)
         ' The result is stored at the current count and the count is then raised, so results keep
         ' the order in which the tests ran. CaricaTestiElaborati clears slots 0 to 200.
-        App.DiagnosticState.SelectedCriteria(App.DiagnosticState.CriteriaCount) = diagnosi
-        App.DiagnosticState.CriteriaCount += 1
+        App.DiagnosticState.Diagnoses(App.DiagnosticState.DiagnosisCount) = diagnosi
+        App.DiagnosticState.DiagnosisCount += 1
     End Sub
 #End Region
 
@@ -348,12 +348,12 @@ Public Class A1
 
 #Region "Working Groups"
     Private Sub BWorkingGrp_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
                 ' Appends each ticked row's two-character hex code in row order.
                 ' SelezionaSintomiElaborati depends on this order when the string is read back.
-                App.DiagnosticState.PendingMessage += DGVsintomi.Rows(i).Cells(2).Value 'contiene la serie dei numeri in esadecimale dei sintomi
+                App.DiagnosticState.TickedCodes += DGVsintomi.Rows(i).Cells(2).Value 'contiene la serie dei numeri in esadecimale dei sintomi
             End If
         Next
         Me.Visible = False
@@ -372,7 +372,7 @@ Public Class A1
             ' One cursor walks the pending string two characters at a time while rows are scanned
             ' in order, so codes must appear in ascending row order. For example, "0509" ticks
             ' rows 5 and 9, but "0905" ticks only row 9.
-            If Mid(App.DiagnosticState.PendingMessage, posizione, 2) = DGVsintomi.Rows(I).Cells(2).Value Then
+            If Mid(App.DiagnosticState.TickedCodes, posizione, 2) = DGVsintomi.Rows(I).Cells(2).Value Then
                 DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(I).Cells(1).Style.ForeColor = Color.ForestGreen
 
@@ -381,17 +381,17 @@ Public Class A1
             End If
         Next
         ' Clears the string so that the same selection is not applied twice.
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
     End Sub
 
     Private Sub Part_Click(sender As Object, e As EventArgs) Handles Button4.Click
         'memorizza i codici dei sintomi selezionati
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
                 ' Saves the ticked codes before the page opens, in the same form used by the
                 ' Working Groups and Main menu buttons.
-                App.DiagnosticState.PendingMessage += DGVsintomi.Rows(i).Cells(2).Value
+                App.DiagnosticState.TickedCodes += DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -405,10 +405,10 @@ Public Class A1
     Private Sub CaricaTestiElaborati()
         ' Must run before each batch of tests, so that the results and the alternative flag do not
         ' carry over from an earlier click.
-        App.DiagnosticState.CriteriaCount = 0
+        App.DiagnosticState.DiagnosisCount = 0
         IdoneoAlternativo = False
         For I As Integer = 0 To 200
-            App.DiagnosticState.SelectedCriteria(I) = Nothing
+            App.DiagnosticState.Diagnoses(I) = Nothing
         Next
     End Sub
 
@@ -463,10 +463,10 @@ Public Class A1
 
 #Region "Menu principale"
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                App.DiagnosticState.PendingMessage += DGVsintomi.Rows(i).Cells(2).Value
+                App.DiagnosticState.TickedCodes += DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Dim formIndice As New Indice
@@ -644,7 +644,7 @@ Public Class A1
 
         ' With no matches, the dialog shows one of two messages, depending on whether any row is
         ' ticked.
-        If App.DiagnosticState.CriteriaCount = 0 Then
+        If App.DiagnosticState.DiagnosisCount = 0 Then
             Dim diagnosi As New DiagnosiT
             diagnosi.LblDiagnosi.Text = TestoApparso()
             diagnosi.ShowDialog()
@@ -780,8 +780,8 @@ Public Class A1
 #Region "Bottone Guarda la diagnosi compilata"
     Private Sub LookButton_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
-        ' When ResetPending is set, the search form is skipped and this form simply closes.
-        If Not App.DiagnosticState.ResetPending Then
+        ' When FromSearch is set, the search form is skipped and this form simply closes.
+        If Not App.DiagnosticState.FromSearch Then
             Dim formRicerca As New Ricerca
             formRicerca.ShowDialog()
         End If

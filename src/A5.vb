@@ -89,13 +89,13 @@ Public Class A5
         ColoraGruppo()
         ' A String compared with Nothing is also equal to "", so an empty message skips the
         ' restore.
-        If DiagnosticState.PendingMessage <> Nothing Then
+        If DiagnosticState.TickedCodes <> Nothing Then
             SelezionaDaWorkingGroup()
         End If
         DGVsintomi.Rows(0).Cells(0).Selected = False
 
         ' Restores ticks from QAY5.txt, one row index per line.
-        If DiagnosticState.ResetPending = True Then
+        If DiagnosticState.FromSearch = True Then
 
             FileOpen(2, "QAY5.txt", OpenMode.Input)
 
@@ -121,9 +121,9 @@ Public Class A5
 
         End If
 
-        If DiagnosticState.ResetPending = True Then
-            ' ActiveIndex must be a valid row index or this assignment throws.
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch = True Then
+            ' ResultRow must be a valid row index or this assignment throws.
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -342,12 +342,12 @@ Public Class A5
     End Sub
 
     ''' <summary>
-    ''' Appends a matched diagnosis. CriteriaCount is the next free slot.
+    ''' Appends a matched diagnosis. DiagnosisCount is the next free slot.
     ''' </summary>
     Private Sub Selezione(ByVal a As String)
 
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = a
-        DiagnosticState.CriteriaCount += 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = a
+        DiagnosticState.DiagnosisCount += 1
 
     End Sub
 
@@ -415,7 +415,7 @@ Public Class A5
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         Dim rtb As ZLibro
 
@@ -423,7 +423,7 @@ Public Class A5
         ' "007013", for SelezionaDaWorkingGroup on a later load of this form.
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + Format(i, "000")
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + Format(i, "000")
             End If
         Next
 
@@ -436,7 +436,7 @@ Public Class A5
     End Sub
 
     ''' <summary>
-    ''' PendingMessage holds ticked rows, three digits each, concatenated in row order, as Button3,
+    ''' TickedCodes holds ticked rows, three digits each, concatenated in row order, as Button3,
     ''' Button4 and Button5 build it. Rows are walked in the same order and j advances three
     ''' characters only on a match, so codes out of row order are skipped. The message is emptied
     ''' afterwards so it is applied once.
@@ -445,7 +445,7 @@ Public Class A5
         Dim j As Integer = 1
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, j, 3) = Format(i, "000") Then
+            If Mid(DiagnosticState.TickedCodes, j, 3) = Format(i, "000") Then
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Value = Chr(252)
@@ -453,16 +453,16 @@ Public Class A5
             End If
         Next
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + Format(i, "000")
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + Format(i, "000")
             End If
         Next
 
@@ -476,11 +476,11 @@ Public Class A5
 
     Private Sub AggiornamentoIgnora()
 
-        ' Clears slots 0 to 200, so SelectedCriteria must have at least 201 slots.
-        DiagnosticState.CriteriaCount = 0
+        ' Clears slots 0 to 200, so Diagnoses must have at least 201 slots.
+        DiagnosticState.DiagnosisCount = 0
 
         For z As Integer = 0 To 200
-            DiagnosticState.SelectedCriteria(z) = Nothing
+            DiagnosticState.Diagnoses(z) = Nothing
         Next
     End Sub
 
@@ -535,11 +535,11 @@ Public Class A5
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim riferimenti As Indice
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + Format(i, "000")
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + Format(i, "000")
             End If
         Next
 
@@ -708,8 +708,8 @@ Public Class A5
         CriterioA59()
 
         ' With no match, the dialog gets a message that depends on whether anything is ticked.
-        ' Otherwise the matches are left in DiagnosticState.SelectedCriteria and CriteriaCount.
-        If DiagnosticState.CriteriaCount = 0 Then
+        ' Otherwise the matches are left in DiagnosticState.Diagnoses and DiagnosisCount.
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim diagnosiT1 As New DiagnosiT
             diagnosiT1.LblDiagnosi.Text = Diagnosi()
             diagnosiT1.ShowDialog()
@@ -809,8 +809,8 @@ Public Class A5
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
 
-        ' When ResetPending is set the search form is skipped. The form closes either way.
-        If Not DiagnosticState.ResetPending Then
+        ' When FromSearch is set the search form is skipped. The form closes either way.
+        If Not DiagnosticState.FromSearch Then
             Dim ricercaForm As New Ricerca
             ricercaForm.ShowDialog()
         End If

@@ -53,9 +53,9 @@ Public Class AppendixA10Form
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         OrganizzaTabella()
         VisualizzaVoci()
-        If DiagnosticState.PendingMessage <> Nothing Then CODIGOS()
+        If DiagnosticState.TickedCodes <> Nothing Then CODIGOS()
         DGVsintomi.Rows(0).Cells(0).Selected = False
-        If DiagnosticState.ResetPending = True Then
+        If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QAY10.txt", OpenMode.Input)
             Dim W As Integer = 0
             Do While Not EOF(2)
@@ -69,7 +69,7 @@ Public Class AppendixA10Form
                 If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.Black Then DGVsintomi.Rows(I).Cells(1).Value = Nothing
             Next I
         End If
-        If DiagnosticState.ResetPending = True Then DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex Else DGVsintomi.FirstDisplayedScrollingRowIndex = 0
+        If DiagnosticState.FromSearch = True Then DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow Else DGVsintomi.FirstDisplayedScrollingRowIndex = 0
     End Sub
 
     Private Sub DGVsintomi_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
@@ -211,8 +211,8 @@ Public Class AppendixA10Form
     End Sub
 
     Private Sub AZZERA(ByVal aVoce As String)
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = aVoce
-        DiagnosticState.CriteriaCount += 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = aVoce
+        DiagnosticState.DiagnosisCount += 1
     End Sub
 
     Private Sub VettoreA(ByVal BABBB As String)
@@ -250,10 +250,10 @@ Public Class AppendixA10Form
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For I = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage += DGVsintomi.Rows(I).Cells(2).Value
+                DiagnosticState.TickedCodes += DGVsintomi.Rows(I).Cells(2).Value
             End If
         Next I
         Me.Visible = False
@@ -267,14 +267,14 @@ Public Class AppendixA10Form
         Dim K As Integer = 1
         For I = 0 To DGVsintomi.Rows.Count - 1
             ' Rows past the end of the file have no code, which the used-up string would match.
-            If Mid(DiagnosticState.PendingMessage, K, 2) = DGVsintomi.Rows(I).Cells(2).Value And DGVsintomi.Rows(I).Cells(2).Value <> Nothing Then
+            If Mid(DiagnosticState.TickedCodes, K, 2) = DGVsintomi.Rows(I).Cells(2).Value And DGVsintomi.Rows(I).Cells(2).Value <> Nothing Then
                 DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(I).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(I).Cells(1).Value = Chr(252)
                 K += 2
             End If
         Next I
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
 
     Private Sub BDeseleziona_MouseHover(sender As Object, e As EventArgs) Handles BDeseleziona.MouseHover
@@ -375,10 +375,10 @@ Public Class AppendixA10Form
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For I = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage += DGVsintomi.Rows(I).Cells(2).Value
+                DiagnosticState.TickedCodes += DGVsintomi.Rows(I).Cells(2).Value
             End If
         Next I
         Me.Visible = False
@@ -390,7 +390,7 @@ Public Class AppendixA10Form
 
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
-        If Not DiagnosticState.ResetPending Then
+        If Not DiagnosticState.FromSearch Then
             Dim nuovo As New Ricerca
             nuovo.ShowDialog()
         End If
@@ -398,9 +398,9 @@ Public Class AppendixA10Form
     End Sub
 
     Private Sub AZZERAVECCHIO()
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
         For I = 0 To 200
-            DiagnosticState.SelectedCriteria(I) = Nothing
+            DiagnosticState.Diagnoses(I) = Nothing
         Next I
     End Sub
 
@@ -409,7 +409,7 @@ Public Class AppendixA10Form
         VerificaA10_7()
         VerificaA10_8_1()
         VerificaA10_9()
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim nuovoA As New DiagnosiT
             nuovoA.LblDiagnosi.Text = DCODE()
             nuovoA.ShowDialog()
@@ -476,10 +476,10 @@ Public Class AppendixA10Form
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For I = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage += DGVsintomi.Rows(I).Cells(2).Value
+                DiagnosticState.TickedCodes += DGVsintomi.Rows(I).Cells(2).Value
             End If
         Next I
         Dim nuovo As New Indice

@@ -23,8 +23,8 @@ Public Class AppendixTwelveForm
 
         If RigheAggiunte = False Then
             Dim i As Integer
-            ' Rows 0 to 42. Every later lookup by row number (the files, the PendingMessage codes,
-            ' ActiveIndex) must stay in this range.
+            ' Rows 0 to 42. Every later lookup by row number (the files, TickedCodes,
+            ' ResultRow) must stay in this range.
             For i = 0 To 42
                 DGVsintomi.Rows.Add()
             Next
@@ -65,7 +65,7 @@ Public Class AppendixTwelveForm
         Do While ReadFile.EndOfStream = False
             DGVsintomi.Rows(t).Cells(0).Value = ReadFile.ReadLine()
             ' Cells(2) gets the row index padded to two digits, e.g. row 4 gives "04". Rule
-            ' strings and PendingMessage are built from these codes, so they rely on every code
+            ' strings and TickedCodes are built from these codes, so they rely on every code
             ' being two characters.
             Codice = t.ToString
             If Codice.Length = 1 Then
@@ -87,7 +87,7 @@ Public Class AppendixTwelveForm
         ' Repaints every row from the files, overwriting any colour set earlier in this handler.
         CalcolaColoreRiga()
         ' Restores the ticks saved by Apri_Indice or Apri_Gruppi as concatenated row codes.
-        If DiagnosticState.PendingMessage <> Nothing Then
+        If DiagnosticState.TickedCodes <> Nothing Then
             CriteriaDA12()
         End If
 
@@ -95,7 +95,7 @@ Public Class AppendixTwelveForm
 
         ' QAY12.txt lists one row number per line to show as ticked. A line that is not a number
         ' throws.
-        If DiagnosticState.ResetPending Then
+        If DiagnosticState.FromSearch Then
             FileOpen(2, "QAY12.txt", OpenMode.Input)
             Dim h As Integer = 0
             Do Until EOF(2)
@@ -114,8 +114,8 @@ Public Class AppendixTwelveForm
             Next
         End If
 
-        If DiagnosticState.ResetPending Then
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch Then
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -291,9 +291,9 @@ Public Class AppendixTwelveForm
     End Sub
 
     Private Sub AggiungiNumber(ByVal a As String)
-        ' Appends at CriteriaCount, so AzzeraIndice must run first for entries to start at slot 0.
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = a
-        DiagnosticState.CriteriaCount += 1
+        ' Appends at DiagnosisCount, so AzzeraIndice must run first for entries to start at slot 0.
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = a
+        DiagnosticState.DiagnosisCount += 1
 
     End Sub
 
@@ -419,10 +419,10 @@ Public Class AppendixTwelveForm
 
         ' Saves the ticked rows as concatenated row codes in row order, e.g. rows 4 and 5 give
         ' "0405". CriteriaDA12 reads them back.
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For y = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(y).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(y).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(y).Cells(2).Value
             End If
         Next
         Dim i As New Indice
@@ -432,10 +432,10 @@ Public Class AppendixTwelveForm
     End Sub
 
     Private Sub Apri_Gruppi(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For y = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(y).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(y).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(y).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -446,28 +446,28 @@ Public Class AppendixTwelveForm
     End Sub
 
     ''' <summary>
-    ''' Walks the rows once with a single cursor into PendingMessage, so the codes must be in
+    ''' Walks the rows once with a single cursor into TickedCodes, so the codes must be in
     ''' ascending row order. A code out of order is skipped along with all later ones. The message
     ''' is cleared afterwards so it is restored only once.
     ''' </summary>
     Private Sub CriteriaDA12()
         Dim s As Integer = 1
         For i = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, s, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, s, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Value = Chr(252)
                 s += 2
             End If
         Next
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
 
     Private Sub AzzeraIndice()
-        DiagnosticState.CriteriaCount = 0
-        ' Clears slots 0 to 200, so SelectedCriteria needs at least 201 entries.
+        DiagnosticState.DiagnosisCount = 0
+        ' Clears slots 0 to 200, so Diagnoses needs at least 201 entries.
         For i = 0 To 200
-            DiagnosticState.SelectedCriteria(i) = Nothing
+            DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
 
@@ -585,7 +585,7 @@ Public Class AppendixTwelveForm
         CriteriaDE()
         CriteriaDEA()
         ' With no match the dialog gets the message. Otherwise its label is left as it is.
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim D As New DiagnosiT
             D.LblDiagnosi.Text = SveleDiagnosi()
             D.ShowDialog()
@@ -659,8 +659,8 @@ Public Class AppendixTwelveForm
 
     Private Sub Apri_Ricerca(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Look.Click
         Me.Visible = False
-        ' The search dialog is skipped when ResetPending is set. This form closes either way.
-        If DiagnosticState.ResetPending = False Then
+        ' The search dialog is skipped when FromSearch is set. This form closes either way.
+        If DiagnosticState.FromSearch = False Then
             Dim R As New Ricerca
             R.ShowDialog()
         End If

@@ -58,7 +58,7 @@ Public Class Classificazione
 
             Do
                 ' 208 rows give the codes 00 to CF, so every code fits in two chars, as the
-                ' pairing in Numeri and PendingMessage requires. 1.txt must not have more lines
+                ' pairing in Numeri and TickedCodes requires. 1.txt must not have more lines
                 ' than there are rows.
                 DGVsintomi.Rows.Add()
                 r = r + 1
@@ -90,7 +90,7 @@ Public Class Classificazione
 
             DGVsintomi.Rows(i).Cells(0).Value = Ts.ReadLine
             ' The row code is the row index in upper-case hex, padded to two chars, so row 11
-            ' gives "0B". Diagnosis checks and PendingMessage refer to rows only through this
+            ' gives "0B". Diagnosis checks and TickedCodes refer to rows only through this
             ' code.
             Num = Hex(i)
             If Num.Length = 1 Then Num = "0" & Num
@@ -109,12 +109,12 @@ Public Class Classificazione
         ' LeggiZ resets every text cell to Black and then colours the rows listed in Z1.txt and
         ' A1.txt. The colour tests below see that result.
         LeggiZ()
-        ' Load passes a non-empty PendingMessage, as saved by the buttons that leave this form, to
+        ' Load passes a non-empty TickedCodes, as saved by the buttons that leave this form, to
         ' SelezioneAutomatica, which clears it.
-        If App.DiagnosticState.PendingMessage <> Nothing Then SelezioneAutomatica()
+        If App.DiagnosticState.TickedCodes <> Nothing Then SelezioneAutomatica()
 
 
-        If App.DiagnosticState.ResetPending = True Then
+        If App.DiagnosticState.FromSearch = True Then
             Dim i2 As Integer
             ' QA1.txt holds one zero-based row index per line, and each listed row is shown
             ' ticked. File number 2 must be free; LeggiZ uses 1 and 7.
@@ -142,9 +142,9 @@ Public Class Classificazione
 
         End If
 
-        If App.DiagnosticState.ResetPending = True Then
-            ' ActiveIndex must be a valid row index.
-            DGVsintomi.FirstDisplayedScrollingRowIndex = App.DiagnosticState.ActiveIndex
+        If App.DiagnosticState.FromSearch = True Then
+            ' ResultRow must be a valid row index.
+            DGVsintomi.FirstDisplayedScrollingRowIndex = App.DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -350,13 +350,13 @@ Public Class Classificazione
         Classificazione_diagnosi54()
         Classificazione_diagnosi55()
         ' The probable checks come last because they read FT1_1, Bem1_2 and the flags set by every
-        ' definite diagnosis above, and they test CriteriaCount = 0.
+        ' definite diagnosis above, and they test DiagnosisCount = 0.
         Classificazione_diagnosi1205()
         Classificazione_diagnosi1101()
         Classificazione_diagnosi41()
 
         ' An empty list shows a message that separates nothing ticked from ticked with no match.
-        If App.DiagnosticState.CriteriaCount = 0 Then
+        If App.DiagnosticState.DiagnosisCount = 0 Then
             Dim D As New DiagnosiT
             D.LblDiagnosi.Text = ControlloDiagnosi()
             D.ShowDialog()
@@ -467,10 +467,10 @@ Public Class Classificazione
 
     Private Sub Aggiungi_diagnosi(ByVal Add As String)
 
-        ' Writes at CriteriaCount and then increments, so CriteriaCount always equals the number
+        ' Writes at DiagnosisCount and then increments, so DiagnosisCount always equals the number
         ' of entries. One run adds at most 27.
-        App.DiagnosticState.SelectedCriteria(App.DiagnosticState.CriteriaCount) = Add
-        App.DiagnosticState.CriteriaCount += 1
+        App.DiagnosticState.Diagnoses(App.DiagnosticState.DiagnosisCount) = Add
+        App.DiagnosticState.DiagnosisCount += 1
 
     End Sub
     '____________________________________________________________________________________________________________________________
@@ -823,9 +823,9 @@ Public Class Classificazione
         Numeri("8B")
 
         ' And binds tighter than Or, so a ticked 0x8B row adds 1.5 even when other diagnoses were
-        ' added. CriteriaCount = 0 gates only the flag branch. Because that branch needs an empty
+        ' added. DiagnosisCount = 0 gates only the flag branch. Because that branch needs an empty
         ' list, it can add 1.5 only when nothing else was added, 1.5.1 and 1.5.2 included.
-        If NumeroA = 1 Or ((FT1_1 And Not FTA1_2_1_1) Or (Bem1_2 And Not FigliAuraSn)) And App.DiagnosticState.CriteriaCount = 0 Then
+        If NumeroA = 1 Or ((FT1_1 And Not FTA1_2_1_1) Or (Bem1_2 And Not FigliAuraSn)) And App.DiagnosticState.DiagnosisCount = 0 Then
             Aggiungi_diagnosi("1.5 Probable migraine")
         End If
 
@@ -838,7 +838,7 @@ Public Class Classificazione
         ' And binds tighter than Or, so a ticked 0x95 row adds this entry on its own, and only the
         ' Bem1_2 branch needs an empty list. Setting FigliAuraSn here blocks the Bem1_2 branch of
         ' 1.5 in Classificazione_diagnosi41.
-        If NumeroA = 1 Or (Bem1_2 And Not FigliAuraSn) And App.DiagnosticState.CriteriaCount = 0 Then
+        If NumeroA = 1 Or (Bem1_2 And Not FigliAuraSn) And App.DiagnosticState.DiagnosisCount = 0 Then
             Aggiungi_diagnosi("1.5.2 Probable migraine with aura")
             FigliAuraSn = True
         End If
@@ -851,7 +851,7 @@ Public Class Classificazione
         ' Same precedence: a ticked 0x90 row adds this entry regardless, and the FT1_1 branch
         ' needs an empty list. Setting FTA1_2_1_1 blocks the FT1_1 branch of 1.5, which runs
         ' later.
-        If NumeroA = 1 Or (FT1_1 And Not FTA1_2_1_1) And App.DiagnosticState.CriteriaCount = 0 Then
+        If NumeroA = 1 Or (FT1_1 And Not FTA1_2_1_1) And App.DiagnosticState.DiagnosisCount = 0 Then
             Aggiungi_diagnosi("1.5.1 Probable migraine without aura")
             FTA1_2_1_1 = True
         End If
@@ -953,13 +953,13 @@ Public Class Classificazione
 
         Dim i As Integer
         ' Cleared first, because the loop below appends.
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
         Dim F As ZLibro
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
                 ' Appends ticked codes in row order, so rows 3, 6 and 11 give "03060B".
                 ' SelezioneAutomatica depends on this ascending order.
-                App.DiagnosticState.PendingMessage = App.DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+                App.DiagnosticState.TickedCodes = App.DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
 
@@ -982,7 +982,7 @@ Public Class Classificazione
             ' This is a single forward pass. h moves to the next two-char code only on a match, so
             ' the codes must be in ascending row order. A code that matches no row stops every
             ' later code from matching.
-            If Mid(App.DiagnosticState.PendingMessage, h, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
+            If Mid(App.DiagnosticState.TickedCodes, h, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
 
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
@@ -994,7 +994,7 @@ Public Class Classificazione
         Next
 
         ' Cleared so the saved selection is applied only once.
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
 
     End Sub
     '_________________________________________________________________________________________________________________________________
@@ -1002,11 +1002,11 @@ Public Class Classificazione
     Private Sub Bibliografia(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
         Dim i As Integer
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
         Dim F As ZLibro
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                App.DiagnosticState.PendingMessage = App.DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+                App.DiagnosticState.TickedCodes = App.DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
 
@@ -1025,15 +1025,15 @@ Public Class Classificazione
         FTA1_2_1 = False
         FTA1_2_1_1 = False
         FigliAuraSn = False
-        App.DiagnosticState.CriteriaCount = 0
+        App.DiagnosticState.DiagnosisCount = 0
         P1_2 = False
         FigliAuraRt = False
         FigliAuraTp = False
         Figlio = False
 
-        ' Clears slots 0 to 200, so SelectedCriteria needs at least 201 entries.
+        ' Clears slots 0 to 200, so Diagnoses needs at least 201 entries.
         For i As Integer = 0 To 200
-            App.DiagnosticState.SelectedCriteria(i) = Nothing
+            App.DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
     '_________________________________________________________________________________________________________________________________
@@ -1192,8 +1192,8 @@ Public Class Classificazione
 
     Private Sub SalvaButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Look.Click
         Me.Visible = False
-        ' The search form is skipped while ResetPending is set. This form closes either way.
-        If Not App.DiagnosticState.ResetPending Then
+        ' The search form is skipped while FromSearch is set. This form closes either way.
+        If Not App.DiagnosticState.FromSearch Then
             Dim F As New Ricerca
             F.ShowDialog()
         End If
@@ -1251,12 +1251,12 @@ Public Class Classificazione
     End Sub
 
     Private Sub MenuPrincipale(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
         Dim ind As Indice
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                App.DiagnosticState.PendingMessage = App.DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+                App.DiagnosticState.TickedCodes = App.DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
 
             End If
         Next

@@ -9,20 +9,20 @@ Public Class DiagnosiT
         ' A default, empty rectangle sits at the origin, so this picks the screen containing that
         ' point.
         Dim workingRectangle As Rectangle = System.Windows.Forms.Screen.GetBounds(screenRectangle)
-        If App.DiagnosticState.CriteriaCount > 0 Then
-            LBlSize.Text = App.DiagnosticState.SelectedCriteria(0)
-            LblDiagnosi.Text = App.DiagnosticState.SelectedCriteria(0) & vbCrLf
+        If App.DiagnosticState.DiagnosisCount > 0 Then
+            LBlSize.Text = App.DiagnosticState.Diagnoses(0)
+            LblDiagnosi.Text = App.DiagnosticState.Diagnoses(0) & vbCrLf
             ' LBlSize autosizes, so setting its text and reading Width measures each criterion;
             ' the widest sets LblDiagnosi.Width, plus 4.
             Dim MaxS As Integer = LBlSize.Width
             Dim N As Integer
-            For N = 1 To App.DiagnosticState.CriteriaCount - 1
-                LblDiagnosi.Text &= App.DiagnosticState.SelectedCriteria(N) & vbCrLf
-                LBlSize.Text = App.DiagnosticState.SelectedCriteria(N)
+            For N = 1 To App.DiagnosticState.DiagnosisCount - 1
+                LblDiagnosi.Text &= App.DiagnosticState.Diagnoses(N) & vbCrLf
+                LBlSize.Text = App.DiagnosticState.Diagnoses(N)
                 If LBlSize.Width > MaxS Then MaxS = LBlSize.Width
             Next N
-            LblDiagnosi.Text &= App.DiagnosticState.SelectedCriteria(App.DiagnosticState.CriteriaCount)
-            LBlSize.Text = App.DiagnosticState.SelectedCriteria(App.DiagnosticState.CriteriaCount)
+            LblDiagnosi.Text &= App.DiagnosticState.Diagnoses(App.DiagnosticState.DiagnosisCount)
+            LBlSize.Text = App.DiagnosticState.Diagnoses(App.DiagnosticState.DiagnosisCount)
             If LBlSize.Width > MaxS Then MaxS = LBlSize.Width
             LblDiagnosi.Width = MaxS + 4
         End If
@@ -30,8 +30,8 @@ Public Class DiagnosiT
         ' Reused as the heading; its Height now serves as one line's height, e.g. 3 criteria × 24
         ' = 72.
         LBlSize.Text = "Diagnosis"
-        If App.DiagnosticState.CriteriaCount > 0 Then
-            LblDiagnosi.Height = LBlSize.Height * App.DiagnosticState.CriteriaCount
+        If App.DiagnosticState.DiagnosisCount > 0 Then
+            LblDiagnosi.Height = LBlSize.Height * App.DiagnosticState.DiagnosisCount
         Else
             LblDiagnosi.AutoSize = True
         End If

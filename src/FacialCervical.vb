@@ -61,7 +61,7 @@ Public Class FacialCervical
         Do While Not MyString.EndOfStream
             DGVsintomi.Rows(Indice).Cells(0).Value = MyString.ReadLine()
             ' Column 2 holds the row index as two uppercase hex digits. These are the codes that
-            ' CarB, PendingMessage and the Desele routines compare against. For example, row 10
+            ' CarB, TickedCodes and the Desele routines compare against. For example, row 10
             ' gives "A", which is padded to "0A", and row 171 gives "AB".
             Records = Hex(Indice)
             If Records.Length = 1 Then Records = "0" + Records
@@ -82,12 +82,12 @@ Public Class FacialCervical
         VerificaSelezione()
         ' This must run after VerificaSelezione, because that routine resets the text colours
         ' this step sets.
-        If DiagnosticState.PendingMessage <> Nothing Then ImpostaIndicatorePersonali()
+        If DiagnosticState.TickedCodes <> Nothing Then ImpostaIndicatorePersonali()
         ' Clears the grid's default selection of the first cell.
         DGVsintomi.Rows(0).Cells(0).Selected = False
 
         ' QA11.txt holds one decimal row index per line. Each index must be below the row count.
-        If DiagnosticState.ResetPending = True Then
+        If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA11.txt", OpenMode.Input)
             Indice = 0
             Do Until EOF(2)
@@ -104,9 +104,9 @@ Public Class FacialCervical
             Next
         End If
 
-        ' On a pending reset, the grid scrolls back to the row stored in ActiveIndex.
-        If DiagnosticState.ResetPending = True Then
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        ' On a search result, the grid scrolls back to the row stored in ResultRow.
+        If DiagnosticState.FromSearch = True Then
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -325,7 +325,7 @@ Public Class FacialCervical
     End Sub
 
     ''' <summary>
-    ''' PendingMessage is a run of two-character codes. The read position moves on only after a
+    ''' TickedCodes is a run of two-character codes. The read position moves on only after a
     ''' match, so the codes must be in ascending row order, as the Button3, Button4 and Button5
     ''' handlers write them. For example, "0A1C" ticks rows 10 and 28.
     ''' </summary>
@@ -334,31 +334,31 @@ Public Class FacialCervical
         Dim N As Integer
         For N = 0 To (DGVsintomi.Rows.Count - 1)
             ' Rows past the end of the file have no code, which the used-up string would match.
-            If Mid(DiagnosticState.PendingMessage, Inizio, 2) = DGVsintomi.Rows(N).Cells(2).Value And DGVsintomi.Rows(N).Cells(2).Value <> Nothing Then
+            If Mid(DiagnosticState.TickedCodes, Inizio, 2) = DGVsintomi.Rows(N).Cells(2).Value And DGVsintomi.Rows(N).Cells(2).Value <> Nothing Then
                 DGVsintomi.Rows(N).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(N).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(N).Cells(1).Value = Chr(252)
                 Inizio = Inizio + 2
             End If
         Next N
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
 
     ''' <summary>
-    ''' SelectedCriteria must have at least 201 slots. AggiungiSelezione has no bound check of its
+    ''' Diagnoses must have at least 201 slots. AggiungiSelezione has no bound check of its
     ''' own, and the rules below can add at most 15 entries.
     ''' </summary>
     Private Sub AzzeraSelezione()
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
         Dim Indice As Integer
         For Indice = 0 To 200
-            DiagnosticState.SelectedCriteria(Indice) = Nothing
+            DiagnosticState.Diagnoses(Indice) = Nothing
         Next
     End Sub
 
     Private Sub AggiungiSelezione(ByVal Testo As String)
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = Testo
-        DiagnosticState.CriteriaCount = DiagnosticState.CriteriaCount + 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = Testo
+        DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
     End Sub
 
     ''' <summary>
@@ -428,10 +428,10 @@ Public Class FacialCervical
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim i As Integer
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For i = 0 To (DGVsintomi.Rows.Count - 1)
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage += DGVsintomi.Rows(i).Cells(2).Value
+                DiagnosticState.TickedCodes += DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Dim IndiceLibri As New Indice
@@ -441,10 +441,10 @@ Public Class FacialCervical
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim i As Integer
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For i = 0 To (DGVsintomi.Rows.Count - 1)
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage += DGVsintomi.Rows(i).Cells(2).Value
+                DiagnosticState.TickedCodes += DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -644,11 +644,11 @@ Public Class FacialCervical
 
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim i As Integer
         For i = 0 To (DGVsintomi.Rows.Count - 1)
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage += DGVsintomi.Rows(i).Cells(2).Value
+                DiagnosticState.TickedCodes += DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -682,7 +682,7 @@ Public Class FacialCervical
         CarA11_9()
         ' With no match, the message tells apart nothing ticked from criteria ticked that fit no
         ' diagnosis.
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim DiagnosiT As New DiagnosiT
             DiagnosiT.LblDiagnosi.Text = Diagnosi()
             DiagnosiT.ShowDialog()
@@ -840,7 +840,7 @@ Public Class FacialCervical
     ''' </summary>
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
-        If DiagnosticState.ResetPending = False Then
+        If DiagnosticState.FromSearch = False Then
             Dim Search As New Ricerca
             Search.ShowDialog()
         End If

@@ -89,13 +89,13 @@ Public Class Germi
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         DesignAndPositions_ButDescrizioni()
         DGVDesign()
-        If Not DiagnosticState.PendingMessage = Nothing Then
+        If Not DiagnosticState.TickedCodes = Nothing Then
             Evid1()
         End If
 
         ' QA9.txt lists row indices to show as ticked, one per line. The scroll position comes
-        ' from ActiveIndex, which must be a valid row.
-        If DiagnosticState.ResetPending = True Then
+        ' from ResultRow, which must be a valid row.
+        If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA9.txt", OpenMode.Input)
             Dim YX As Integer = Nothing
             Do While Not EOF(2)
@@ -116,8 +116,8 @@ Public Class Germi
                 End If
             Next
         End If
-        If DiagnosticState.ResetPending = True Then
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch = True Then
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -382,7 +382,7 @@ Public Class Germi
         Diagnosi9232()
         ' A zero count means no rule matched. TestoDD then tells apart "nothing ticked" and
         ' "ticked but no match". Otherwise DiagnosiT shows the stored criteria.
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim x As New DiagnosiT
             x.LblDiagnosi.Text = TestoDD()
             x.ShowDialog()
@@ -413,14 +413,14 @@ Public Class Germi
 #End Region
 
     Private Sub Elenco_Siefrna(ByVal XD As Object, ByVal YO As EventArgs) Handles Button4.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim bibliog As ZLibro
         Dim i As Integer = Nothing
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
                 ' Saves the ticked rows as concatenated hex ids before this form is hidden. Evid1
                 ' can then restore them, for example "0608" for rows 6 and 8.
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -430,7 +430,7 @@ Public Class Germi
         Me.Visible = True
     End Sub
     ''' <summary>
-    ''' PendingMessage is a run of two-character row ids in ascending row order, as built by the
+    ''' TickedCodes is a run of two-character row ids in ascending row order, as built by the
     ''' button handlers. The pointer k moves on only after a match, so ids out of row order are
     ''' skipped. For example, "0608" ticks rows 6 and 8.
     ''' </summary>
@@ -438,7 +438,7 @@ Public Class Germi
         Dim i As Integer = 0
         Dim k As Integer = 1
         For i = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, k, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, k, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Value = Chr(252)
@@ -446,7 +446,7 @@ Public Class Germi
             End If
         Next
         ' Cleared so the same selection is not applied again on the next load.
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
     End Sub
     Private Sub Contatto_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button2.Click
@@ -460,7 +460,7 @@ Public Class Germi
     ''' D_9_2_6B is not cleared here. It only decides whether Load adds the 160 rows.
     ''' </summary>
     Private Sub CancElenco()
-        DiagnosticState.CriteriaCount = Nothing
+        DiagnosticState.DiagnosisCount = Nothing
         D_9_1_2B = False
         D_9_1_2Bi = False
         D_9_1_4B = False
@@ -469,16 +469,16 @@ Public Class Germi
         D_9_1_3B = False
         Dim i As Integer = Nothing
         For i = 0 To 200
-            DiagnosticState.SelectedCriteria(i) = Nothing
+            DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
     Private Sub BIB_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim bibliog As ZLibro
         Dim i As Integer = Nothing
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -489,10 +489,10 @@ Public Class Germi
     End Sub
 
     Private Sub Memorize(ByVal testo1 As String)
-        ' CriteriaCount is the next free slot. CancElenco clears slots 0 to 200, so
-        ' SelectedCriteria needs at least 201 entries.
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = testo1
-        DiagnosticState.CriteriaCount = DiagnosticState.CriteriaCount + 1
+        ' DiagnosisCount is the next free slot. CancElenco clears slots 0 to 200, so
+        ' Diagnoses needs at least 201 entries.
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = testo1
+        DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
     End Sub
 
     Private Sub DesignAndPositions_ButDescrizioni()
@@ -555,10 +555,10 @@ Public Class Germi
     ''' </summary>
     Private Sub Indice_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button5.Click
         Dim i As Integer = Nothing
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Dim queloolà As Indice
@@ -908,11 +908,11 @@ Public Class Germi
 
 #Region "Button-Function"
     ''' <summary>
-    ''' The form closes after the search, or at once when a reset is pending.
+    ''' The form closes after the search, or at once when it shows a search result.
     ''' </summary>
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
-        If DiagnosticState.ResetPending = False Then
+        If DiagnosticState.FromSearch = False Then
             Dim x As New Ricerca
             x.ShowDialog()
         End If

@@ -8,7 +8,7 @@ Public Class Hide
         Dim workArea As Rectangle = Nothing
         Dim scrn As Rectangle
 
-        If Not Global.App.DiagnosticState.SelectionLocked Then
+        If Not Global.App.DiagnosticState.HiddenFromSearch Then
             LblVisible.Text = "Back to classification"
         Else
             LblVisible.Text = "Back to look for diagnosis"
@@ -26,8 +26,8 @@ Public Class Hide
         Me.Left = scrn.Width - Me.Width
         Me.Visible = True
         ' Cleared only after the text is chosen, so the next load shows the classification text
-        ' unless the lock is set again.
-        Global.App.DiagnosticState.SelectionLocked = False
+        ' unless the search sets it again.
+        Global.App.DiagnosticState.HiddenFromSearch = False
     End Sub
 
     Private Sub LblVisible_Click(sender As Object, e As EventArgs) Handles LblVisible.Click

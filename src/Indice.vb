@@ -24,7 +24,7 @@ Public Class Indice
         "Appendix - A10. Headache attributed to disorder of homoeostasis",
         "Appendix - A11. Headache or facial pain attributed to disorder of the cranium, neck, eyes, ears, nose, sinuses, teeth, mouth or other facial or cervical structure",
         "Appendix - A12. Headache attributed to psychiatric disorder"}
-    ' The form that opened this menu. The ticks that its Main menu button saved in PendingMessage
+    ' The form that opened this menu. The ticks that its Main menu button saved in TickedCodes
     ' are codes of its own rows, so only a form of its kind gets them back.
     Dim Chiamante As Form
 
@@ -72,8 +72,8 @@ Public Class Indice
             Case 17 : nuovo = New AppendixTwelveForm
         End Select
         ' True would make the form tick the rows of the last search and scroll to its result.
-        DiagnosticState.ResetPending = False
-        If Chiamante Is Nothing OrElse Chiamante.GetType() IsNot nuovo.GetType() Then DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.FromSearch = False
+        If Chiamante Is Nothing OrElse Chiamante.GetType() IsNot nuovo.GetType() Then DiagnosticState.TickedCodes = Nothing
         Me.Visible = False
         nuovo.ShowDialog()
         Me.Visible = True

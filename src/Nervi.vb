@@ -100,11 +100,11 @@ Public Class Nervi
         ' has to use the new width.
         Call PosizionaBottoniTirtom()
         ' This first repaints every row Black, so a state colour set earlier in Load is replaced;
-        ' the restore and the ResetPending branch below reapply green.
+        ' the restore and the FromSearch branch below reapply green.
         Call AssegnaCodiceAdUnaStringaVariabile()
-        ' Comparing a String with Nothing treats Nothing as empty, so an empty PendingMessage also
+        ' Comparing a String with Nothing treats Nothing as empty, so an empty TickedCodes also
         ' skips the restore.
-        If DiagnosticState.PendingMessage <> Nothing Then
+        If DiagnosticState.TickedCodes <> Nothing Then
             Call TogliLeSelezioni()
         End If
 
@@ -113,10 +113,10 @@ Public Class Nervi
         DGVsintomi.Rows(0).Cells(0).Selected = False
 
 
-        ' With ResetPending, rows listed in QA13.txt are shown ticked and the grid scrolls to
-        ' ActiveIndex; otherwise ticks left on Black rows are cleared and the grid starts at the
+        ' With FromSearch, rows listed in QA13.txt are shown ticked and the grid scrolls to
+        ' ResultRow; otherwise ticks left on Black rows are cleared and the grid starts at the
         ' top.
-        If DiagnosticState.ResetPending = True Then
+        If DiagnosticState.FromSearch = True Then
             Dim S As Integer = 0
             FileOpen(2, "QA13.txt", OpenMode.Input)
             Do While Not EOF(2)
@@ -132,8 +132,8 @@ Public Class Nervi
                 End If
             Next
         End If
-        If DiagnosticState.ResetPending = True Then
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch = True Then
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -147,14 +147,14 @@ Public Class Nervi
     Private Sub TogliLeSelezioni()
         Dim X As Integer = 1
         For l = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, X, 3) = DGVsintomi.Rows(l).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, X, 3) = DGVsintomi.Rows(l).Cells(2).Value Then
                 DGVsintomi.Rows(l).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(l).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(l).Cells(1).Value = Chr(252)
                 X = X + 3
             End If
         Next
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
 
     ''' <summary>
@@ -299,11 +299,11 @@ Public Class Nervi
     End Sub
 
     ''' <summary>
-    ''' CriteriaCount is both the number of matches so far and the next free slot.
+    ''' DiagnosisCount is both the number of matches so far and the next free slot.
     ''' </summary>
     Private Sub TrasformaInStringaPerRicerca(ByVal stringa As String)
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = stringa
-        DiagnosticState.CriteriaCount += 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = stringa
+        DiagnosticState.DiagnosisCount += 1
     End Sub
 
     Private Sub DGVsintomi_CellMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
@@ -366,15 +366,15 @@ Public Class Nervi
     End Sub
 
     ''' <summary>
-    ''' Saves the codes of green rows into PendingMessage in row order before leaving, so the next
+    ''' Saves the codes of green rows into TickedCodes in row order before leaving, so the next
     ''' Load can restore them through TogliLeSelezioni.
     ''' </summary>
     Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For j As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(j).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage += DGVsintomi.Rows(j).Cells(2).Value
+                DiagnosticState.TickedCodes += DGVsintomi.Rows(j).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -386,11 +386,11 @@ Public Class Nervi
     End Sub
 
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         For j As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(j).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage += DGVsintomi.Rows(j).Cells(2).Value
+                DiagnosticState.TickedCodes += DGVsintomi.Rows(j).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -442,10 +442,10 @@ Public Class Nervi
 
 
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For j As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(j).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage += DGVsintomi.Rows(j).Cells(2).Value
+                DiagnosticState.TickedCodes += DGVsintomi.Rows(j).Cells(2).Value
             End If
         Next
         ' No Visible = True after the dialog, so this form stays hidden once Indice closes.
@@ -717,7 +717,7 @@ Public Class Nervi
         Call Codice_1A_B_10()
 
         ' Only when no rule matched does the dialog get a message, chosen by ControllaDiag.
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim fi As New DiagnosiT
             fi.LblDiagnosi.Text = ControllaDiag()
             fi.ShowDialog()
@@ -730,18 +730,18 @@ Public Class Nervi
     End Sub
 
     ''' <summary>
-    ''' Clears slots 0 to 200, so SelectedCriteria must hold at least 201 entries; the loop body
+    ''' Clears slots 0 to 200, so Diagnoses must hold at least 201 entries; the loop body
     ''' runs at least once.
     ''' </summary>
     Private Sub Azzera()
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
         ' Assigning 0 to these Boolean fields sets them False.
         DiagN13_1_1 = 0
         DiagN13_2_1 = 0
         DiagN13_3_1 = 0
         Dim progr As Integer = 0
         Do
-            DiagnosticState.SelectedCriteria(progr) = Nothing
+            DiagnosticState.Diagnoses(progr) = Nothing
             progr += 1
         Loop Until progr > 200
     End Sub
@@ -1087,11 +1087,11 @@ Public Class Nervi
     End Sub
 
     ''' <summary>
-    ''' Ricerca opens only when ResetPending is False; this form closes in either case.
+    ''' Ricerca opens only when FromSearch is False; this form closes in either case.
     ''' </summary>
     Private Sub Look_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Look.Click
         Me.Visible = False
-        If DiagnosticState.ResetPending = False Then
+        If DiagnosticState.FromSearch = False Then
             Dim Ricer As New Ricerca
             Ricer.ShowDialog()
         End If

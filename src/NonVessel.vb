@@ -131,12 +131,12 @@ Public Class NonVessel
         'CARICAMENTO CODICI 
         '***************************************************************
 
-        If DiagnosticState.PendingMessage <> Nothing Then MemCod1()
+        If DiagnosticState.TickedCodes <> Nothing Then MemCod1()
 
         '*************************************************************
 
 
-        If DiagnosticState.ResetPending = True Then
+        If DiagnosticState.FromSearch = True Then
             ' Each line must be a row index from 0 to 260. Its row is marked ticked and green. A
             ' non-numeric line fails the string-to-integer conversion.
             FileOpen(2, "QA7.txt", OpenMode.Input)
@@ -164,9 +164,9 @@ Public Class NonVessel
         '*************************************************************
         'POSIZIONE  se viene selezionato qualcosa
         '*************************************************************
-        If DiagnosticState.ResetPending = True Then
-            ' ActiveIndex must name an existing row, or setting the scroll position throws.
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch = True Then
+            ' ResultRow must name an existing row, or setting the scroll position throws.
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -186,7 +186,7 @@ Public Class NonVessel
         Dim IX As Integer
         IX = 1
         For K = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, IX, 3) = DGVsintomi.Rows(K).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, IX, 3) = DGVsintomi.Rows(K).Cells(2).Value Then
 
 
                 DGVsintomi.Rows(K).Cells(0).Style.ForeColor = Color.ForestGreen
@@ -197,7 +197,7 @@ Public Class NonVessel
             End If
         Next
         ' Clearing this stops the same selection from being restored again on the next load.
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         '********************************************************'
     End Sub
 
@@ -379,24 +379,24 @@ Public Class NonVessel
     ''' </summary>
     Sub Memorizza1(ByVal risultato1 As String)
 
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = risultato1
-        DiagnosticState.CriteriaCount = DiagnosticState.CriteriaCount + 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = risultato1
+        DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
 
 
     End Sub
 
     ''' <summary>
-    ''' SelectedCriteria must hold at least 201 entries, because this loop clears indexes 0 to 200.
+    ''' Diagnoses must hold at least 201 entries, because this loop clears indexes 0 to 200.
     ''' </summary>
     Private Sub CeleButton()
 
 
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
         Rett0 = False
         Rett1 = False
 
         For i = 0 To 200
-            DiagnosticState.SelectedCriteria(i) = Nothing
+            DiagnosticState.Diagnoses(i) = Nothing
         Next
 
     End Sub
@@ -500,12 +500,12 @@ Public Class NonVessel
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim I As Integer
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         For I = 0 To DGVsintomi.Rows.Count - 1
             ' Saves the codes of the ticked rows in row order, so MemCod1 can restore them when
             ' this screen loads again.
-            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(I).Cells(2).Value
+            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(I).Cells(2).Value
         Next
         Me.Visible = 0
         Dim FormLibro1 As New ZLibro()
@@ -521,10 +521,10 @@ Public Class NonVessel
 
         Dim I As Integer
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         For I = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(I).Cells(2).Value
+            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(I).Cells(2).Value
         Next
         Me.Visible = 0
         Dim FormLibro1 As New ZLibro()
@@ -599,10 +599,10 @@ Public Class NonVessel
         Dim I As Integer
 
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         For I = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(I).Cells(2).Value
+            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(I).Cells(2).Value
         Next
         Dim FormIndice1 As New Indice
         Me.Visible = 0
@@ -690,7 +690,7 @@ Public Class NonVessel
 
         ' With no matches, the dialog gets its text from TestoDiagnosi. Otherwise no text is set
         ' on it here.
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
 
             Dim FormDiagnosis As New DiagnosiT
             FormDiagnosis.LblDiagnosi.Text = TestoDiagnosi()
@@ -1451,13 +1451,13 @@ Public Class NonVessel
     End Sub
 
     ''' <summary>
-    ''' The search screen opens only when no reset is pending. In either case this form then closes.
+    ''' The search screen opens only when this form shows no search result. In either case this form then closes.
     ''' </summary>
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
 
         Me.Visible = 0
 
-        If DiagnosticState.ResetPending = False Then
+        If DiagnosticState.FromSearch = False Then
 
             Dim Form7 As New Ricerca
 

@@ -117,11 +117,11 @@ Public Class Omeostasi
         'luce su datagrid
         Sub_Gestlucedatagrid()
         'Elenco Linee MA preselezionate
-        If DiagnosticState.PendingMessage <> Nothing Then
+        If DiagnosticState.TickedCodes <> Nothing Then
             sub_GestLblpreselection()
         End If
 
-        If DiagnosticState.ResetPending = True Then
+        If DiagnosticState.FromSearch = True Then
 
             ' Restores the ticks saved for this screen. These lines are applied after the colour
             ' reset, so their green survives it.
@@ -135,7 +135,7 @@ Public Class Omeostasi
             Loop
             FileClose(2)
         Else
-            ' Without a pending restore, any tick mark left on a row that is now Black is removed,
+            ' Outside a search result, any tick mark left on a row that is now Black is removed,
             ' so the mark and the colour stay consistent.
             For c = 0 To DGVsintomi.Rows.Count - 1
                 If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.Black Then
@@ -145,9 +145,9 @@ Public Class Omeostasi
         End If
 
         'Ripristino della posizione della barra di scorrimento
-        If DiagnosticState.ResetPending = True Then
-            ' ActiveIndex must be a valid row index, or setting the scroll position throws.
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch = True Then
+            ' ResultRow must be a valid row index, or setting the scroll position throws.
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -397,19 +397,19 @@ Public Class Omeostasi
     End Sub
     ''' <summary>
     ''' Writes at the current count, then advances it. Sub_VectorVA clears slots 0 to 200 of
-    ''' SelectedCriteria.
+    ''' Diagnoses.
     ''' </summary>
     Private Sub Sub_AggVX(ByVal Ricerca_Vx As String)
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = Ricerca_Vx
-        DiagnosticState.CriteriaCount = DiagnosticState.CriteriaCount + 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = Ricerca_Vx
+        DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
     End Sub
 
     'Gestione Vettore
     Private Sub Sub_VectorVA()
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
         Dim X As Integer = 0
         Do
-            DiagnosticState.SelectedCriteria(X) = Nothing
+            DiagnosticState.Diagnoses(X) = Nothing
             X = X + 1
         Loop While X < 201
 
@@ -478,13 +478,13 @@ Public Class Omeostasi
     Private Sub sub_GestLblpreselection()
         Dim c As Integer = 1
 
-        ' PendingMessage is a run of two-character codes. The read position only moves forward on
+        ' TickedCodes is a run of two-character codes. The read position only moves forward on
         ' a match, and rows are scanned once in ascending order. This works because the buttons
         ' below build the string in that same row order. A code out of order would stop all later
         ' matches.
         For n As Integer = 0 To DGVsintomi.Rows.Count - 1
             ' Rows past the end of the file have no code, which the used-up string would match.
-            If Mid(DiagnosticState.PendingMessage, c, 2) = DGVsintomi.Rows(n).Cells(2).Value And DGVsintomi.Rows(n).Cells(2).Value <> Nothing Then
+            If Mid(DiagnosticState.TickedCodes, c, 2) = DGVsintomi.Rows(n).Cells(2).Value And DGVsintomi.Rows(n).Cells(2).Value <> Nothing Then
                 DGVsintomi.Rows(n).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(n).Cells(1).Style.ForeColor = Color.ForestGreen
 
@@ -493,13 +493,13 @@ Public Class Omeostasi
             End If
         Next
         ' Consumed here so that reopening the form does not re-tick the same rows.
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
 
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Visible = False
-        ' When a restore is pending, the search dialog is skipped and the form simply closes.
-        If DiagnosticState.ResetPending = False Then
+        ' On a search result, the search dialog is skipped and the form simply closes.
+        If DiagnosticState.FromSearch = False Then
             Dim myricerca As New Ricerca
             myricerca.ShowDialog()
         End If
@@ -556,13 +556,13 @@ Public Class Omeostasi
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         'selezione linee preselezionate
         For c = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then
                 ' Saves the ticked codes in ascending row order, as sub_GestLblpreselection
                 ' expects, so the ticks can be restored when this screen is opened again.
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(c).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(c).Cells(2).Value
             End If
         Next
 
@@ -577,10 +577,10 @@ Public Class Omeostasi
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For c = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(c).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(c).Cells(2).Value
             End If
         Next
 
@@ -601,10 +601,10 @@ Public Class Omeostasi
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For c = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(c).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(c).Cells(2).Value
             End If
         Next
 
@@ -640,7 +640,7 @@ Public Class Omeostasi
 
         ' With no match, the dialog gets a message: one when nothing is ticked, another when ticks
         ' exist but fit no code.
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim myRisultatoDiagnosi As New DiagnosiT
             myRisultatoDiagnosi.LblDiagnosi.Text = VerificaDG()
             myRisultatoDiagnosi.ShowDialog()

@@ -378,7 +378,7 @@ Public Class Ricerca
             DGVCefalee.Rows(I).Cells(2).Value = Nothing
         Next
         NSelezionati = 0
-        App.DiagnosticState.ResetPending = False
+        App.DiagnosticState.FromSearch = False
         DGVSelezionati.Columns(0).HeaderText = "Selected diagnostic criterium[a] [Max: 20] [" + (20 - NSelezionati).ToString + "]"
     End Sub
 
@@ -765,12 +765,12 @@ Public Class Ricerca
 
             App.DiagnosticState.InitializeTexts()
             ' DiagnosiT lists the criteria of a chapter's last diagnosis while any are counted.
-            App.DiagnosticState.CriteriaCount = 0
+            App.DiagnosticState.DiagnosisCount = 0
             FDiag.LblDiagnosi.Text = App.DiagnosticState.NoCriteriaMessage
             FDiag.ShowDialog()
             Exit Sub
         End If
-        App.DiagnosticState.ResetPending = True
+        App.DiagnosticState.FromSearch = True
         For I As Integer = 0 To DGVCefalee.Rows.Count - 1
             DGVCefalee.Rows(I).Cells(0).Value = Nothing
             DGVCefalee.Rows(I).Cells(1).Value = Nothing
@@ -854,7 +854,7 @@ Public Class Ricerca
                     DGVCefalee.Rows(ANumero).Cells(1).Value = (Math.Round((NVe * 100) / Buffer_max, 0)).ToString + "%"
                     DGVCefalee.Rows(ANumero).Cells(2).Value = Chr(240)
                     ' The 0-based start line goes in the hidden fourth column. DGVCefaleeClick
-                    ' copies it to ActiveIndex.
+                    ' copies it to ResultRow.
                     DGVCefalee.Rows(ANumero).Cells(3).Value = Buffer1.ToString
                     ANumero = ANumero + 1
                 End If
@@ -902,7 +902,7 @@ Public Class Ricerca
     ''' This form stays hidden while the Hide dialog is open and is shown again when it closes.
     ''' </summary>
     Private Sub BHideMouseClick(sender As Object, e As EventArgs) Handles BHide.Click
-        App.DiagnosticState.SelectionLocked = True
+        App.DiagnosticState.HiddenFromSearch = True
         Me.Visible = False
         Dim F As New Hide
         F.ShowDialog()
@@ -929,117 +929,117 @@ Public Class Ricerca
                     Exit For
                 End If
             Next I
-            ' ActiveIndex is set before any chapter form is shown.
-            App.DiagnosticState.ActiveIndex = Me.DGVCefalee.Rows(e.RowIndex).Cells(3).Value
+            ' ResultRow is set before any chapter form is shown.
+            App.DiagnosticState.ResultRow = Me.DGVCefalee.Rows(e.RowIndex).Cells(3).Value
             ' The result's form shows only the rows that the search matched, not the ticks that a form
-            ' left before the search saved in PendingMessage.
-            App.DiagnosticState.PendingMessage = Nothing
+            ' left before the search saved in TickedCodes.
+            App.DiagnosticState.TickedCodes = Nothing
             Select Case T1
                 Case "1"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New Classificazione
                     K.ShowDialog()
                     Visible = True
                 Case "2"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New Tensive
                     K.ShowDialog()
                     Visible = True
                 Case "3"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New Trigemino
                     K.ShowDialog()
                     Visible = True
                 Case "4"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New Varie
                     K.ShowDialog()
                     Visible = True
                 Case "5"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New TraumaHead
                     K.ShowDialog()
                     Visible = True
                 Case "6"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New Vessel
                     K.ShowDialog()
                     Visible = True
                 Case "7"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New NonVessel
                     K.ShowDialog()
                     Visible = True
                 Case "8"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New Withdrawal
                     K.ShowDialog()
                     Visible = True
                 Case "9"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New Germi
                     K.ShowDialog()
                     Visible = True
                 Case "10"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New Omeostasi
                     K.ShowDialog()
                     Visible = True
                 Case "11"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New FacialCervical
                     K.ShowDialog()
                     Visible = True
                 Case "13"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New Nervi
                     K.ShowDialog()
                     Visible = True
                 Case "A1"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New A1
                     K.ShowDialog()
                     Visible = True
                 Case "A3"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New TacAppendixForm
                     K.ShowDialog()
                     Visible = True
                 Case "A5"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New A5
                     K.ShowDialog()
                     Visible = True
                 Case "A10"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New AppendixA10Form
                     K.ShowDialog()
                     Visible = True
                 Case "A11"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New AppendixElevenForm
                     K.ShowDialog()
                     Visible = True
                 Case "A12"
                     Visible = False
-                    App.DiagnosticState.ResetPending = True
+                    App.DiagnosticState.FromSearch = True
                     Dim K As New AppendixTwelveForm
                     K.ShowDialog()
                     Visible = True

@@ -78,7 +78,7 @@ Public Class TacAppendixForm
             DGVsintomi.Rows(j).Cells(0).Value = readFile1.ReadLine()
 
             ' The code is the row index padded to two digits, for example 7 -> "07" and 42 ->
-            ' "42". Filters and PendingMessage are built from these fixed-width codes, and only 66
+            ' "42". Filters and TickedCodes are built from these fixed-width codes, and only 66
             ' rows exist, so it never reaches three digits.
             rigacitata = j.ToString
             If rigacitata.Length = 1 Then
@@ -105,14 +105,14 @@ Public Class TacAppendixForm
         ' Every row is reset to black first. Then rows listed in ZA3.txt turn dim grey (they
         ' cannot be ticked) and rows listed in AA3.txt turn red (clicking them opens a text).
         Call AggiornaCriteri()
-        If DiagnosticState.PendingMessage <> Nothing Then
+        If DiagnosticState.TickedCodes <> Nothing Then
 
             Call CriteriSelezionatiVisible()
         End If
 
 
         DGVsintomi.Rows(0).Cells(0).Selected = False
-        If DiagnosticState.ResetPending Then
+        If DiagnosticState.FromSearch Then
 
             ' Each line is a row index. CInt throws on a non-numeric line, and an index past the
             ' last row throws too.
@@ -140,9 +140,9 @@ Public Class TacAppendixForm
         End If
 
 
-        If DiagnosticState.ResetPending Then
+        If DiagnosticState.FromSearch Then
             ' Scrolls back to the row that was active when the state was saved.
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
 
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
@@ -385,9 +385,9 @@ Public Class TacAppendixForm
     End Sub
 
     Private Sub InserisciCriterio(ByVal cr As String)
-        ' Appends at CriteriaCount and then advances it. Entries stay in the order the rules ran.
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = cr
-        DiagnosticState.CriteriaCount = DiagnosticState.CriteriaCount + 1
+        ' Appends at DiagnosisCount and then advances it. Entries stay in the order the rules ran.
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = cr
+        DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
     End Sub
 
 
@@ -447,7 +447,7 @@ Public Class TacAppendixForm
     End Sub
     Private Sub WorkingGroups_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         For i1 = 0 To DGVsintomi.Rows.Count - 1
 
@@ -455,7 +455,7 @@ Public Class TacAppendixForm
 
                 ' The ticked rows are saved as concatenated codes, for example rows 3 and 12 ->
                 ' "0312", so the selection can be restored when this form loads again.
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i1).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i1).Cells(2).Value
             End If
 
         Next
@@ -472,11 +472,11 @@ Public Class TacAppendixForm
 
 
         For i1 = 0 To DGVsintomi.Rows.Count - 1
-            ' PendingMessage holds codes in ascending row order, as built by the navigation
+            ' TickedCodes holds codes in ascending row order, as built by the navigation
             ' handlers. The pointer advances only on a match, so codes out of row order would be
             ' skipped.
             ' Rows past the end of the file have no code, which the used-up string would match.
-            If Mid(DiagnosticState.PendingMessage, cont, 2) = DGVsintomi.Rows(i1).Cells(2).Value And DGVsintomi.Rows(i1).Cells(2).Value <> Nothing Then
+            If Mid(DiagnosticState.TickedCodes, cont, 2) = DGVsintomi.Rows(i1).Cells(2).Value And DGVsintomi.Rows(i1).Cells(2).Value <> Nothing Then
                 DGVsintomi.Rows(i1).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i1).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i1).Cells(1).Value = Chr(252)
@@ -486,19 +486,19 @@ Public Class TacAppendixForm
             End If
 
         Next
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
     End Sub
 
     Private Sub BibliografiaA3_Click(sender As Object, e As EventArgs) Handles Button4.Click
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         For i1 = 0 To DGVsintomi.Rows.Count - 1
 
             If DGVsintomi.Rows(i1).Cells(0).Style.ForeColor = Color.ForestGreen Then
 
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i1).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i1).Cells(2).Value
             End If
 
         Next
@@ -514,11 +514,11 @@ Public Class TacAppendixForm
     End Sub
 
     Private Sub AzzeraArray()
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
 
-        ' Clears slots 0 to 200, so SelectedCriteria must have at least 201 entries.
+        ' Clears slots 0 to 200, so Diagnoses must have at least 201 entries.
         For i1 = 0 To 200
-            DiagnosticState.SelectedCriteria(i1) = Nothing
+            DiagnosticState.Diagnoses(i1) = Nothing
         Next
 
     End Sub
@@ -575,13 +575,13 @@ Public Class TacAppendixForm
 
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
         For i1 = 0 To DGVsintomi.Rows.Count - 1
 
             If DGVsintomi.Rows(i1).Cells(0).Style.ForeColor = Color.ForestGreen Then
 
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i1).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i1).Cells(2).Value
             End If
 
         Next
@@ -749,7 +749,7 @@ Public Class TacAppendixForm
 
     Private Sub Diagnosis_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
-        ' SelectedCriteria is cleared first, because each matching rule appends to it through
+        ' Diagnoses is cleared first, because each matching rule appends to it through
         ' InserisciCriterio.
         Call AzzeraArray()
 
@@ -761,7 +761,7 @@ Public Class TacAppendixForm
 
         ' No rule matched. The text says whether nothing was ticked or the ticks fit no
         ' alternative criteria.
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
 
             Dim f As New DiagnosiT
             f.LblDiagnosi.Text = GetDiagnosis()
@@ -830,8 +830,8 @@ Public Class TacAppendixForm
     End Sub
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
-        ' The search dialog is skipped while ResetPending is set. The form closes in both cases.
-        If Not DiagnosticState.ResetPending Then
+        ' The search dialog is skipped while FromSearch is set. The form closes in both cases.
+        If Not DiagnosticState.FromSearch Then
             Dim f As New Ricerca
             f.ShowDialog()
         End If

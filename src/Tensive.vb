@@ -25,7 +25,7 @@ Public Class Tensive
         Call DiagnosticState.InitializeTexts()
         If Not GrigliaCaricata Then
             ' These 81 rows (0 to 80) are the fixed capacity. The lines of 2.txt, the indexes in
-            ' QA2.txt, Z2.txt and A2.txt, and ActiveIndex must all fall within it, or indexing the
+            ' QA2.txt, Z2.txt and A2.txt, and ResultRow must all fall within it, or indexing the
             ' row throws.
             For R As Integer = 0 To 80
                 DGVsintomi.Rows.Add()
@@ -85,9 +85,9 @@ Public Class Tensive
         Call Button_Setting()
         ' -------------------------------------------------------------------------------------
         Call Check_SelectedItem()
-        If DiagnosticState.PendingMessage <> Nothing Then Ripristina_Selezione()
+        If DiagnosticState.TickedCodes <> Nothing Then Ripristina_Selezione()
         ' MOSTRA I SINTOMI GIA SELEZIONATI, RICAVANDOLI DAL FILE QA2.TXT
-        If DiagnosticState.ResetPending Then
+        If DiagnosticState.FromSearch Then
             ' QA2.txt lists one row index per line, and each listed row is shown ticked.
             FileOpen(2, "QA2.txt", OpenMode.Input)
             Dim ReadValue As Integer = 0
@@ -98,7 +98,7 @@ Public Class Tensive
             Loop
             FileClose(2)
         Else
-            ' When no reset is pending, marks left on Black rows are cleared so that a mark only
+            ' Outside a search result, marks left on Black rows are cleared so that a mark only
             ' stays on a coloured row.
             For I = 0 To DGVsintomi.Rows.Count - 1
                 If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.Black Then
@@ -107,9 +107,9 @@ Public Class Tensive
             Next
         End If
         ' ----------------------------------------------------------------------------------------------
-        If DiagnosticState.ResetPending Then
-            ' ActiveIndex must be a valid row index here, or the assignment throws.
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch Then
+            ' ResultRow must be a valid row index here, or the assignment throws.
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -308,12 +308,12 @@ Public Class Tensive
     ' ------------------------------------------------------------------------------------------------------------------------------------
     ' --------------------------VOCE "Working Groups"---------------------------------------------------------------------------------
     Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For I = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then
                 ' Codes are joined in row order, which Ripristina_Selezione relies on when the
                 ' form loads again.
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(I).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(I).Cells(2).Value
             End If
         Next
         Visible = False
@@ -325,17 +325,17 @@ Public Class Tensive
     Private Sub Ripristina_Selezione()
         Dim Posizione As Integer = 1
         For I = 0 To DGVsintomi.Rows.Count - 1
-            ' PendingMessage holds the ticked rows' codes joined in row order, so rows 3 and 11
+            ' TickedCodes holds the ticked rows' codes joined in row order, so rows 3 and 11
             ' give "030B". One pass over the rows, moving on two characters at each match,
             ' restores them. A code out of row order stops all later matches.
-            If Mid(DiagnosticState.PendingMessage, Posizione, 2) = DGVsintomi.Rows(I).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, Posizione, 2) = DGVsintomi.Rows(I).Cells(2).Value Then
                 DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(I).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(I).Cells(1).Value = Chr(252)
                 Posizione = Posizione + 2
             End If
         Next
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
     ' --------------------------------------------------------------------------------------------------------------------
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -346,7 +346,7 @@ Public Class Tensive
         Visible = True
     End Sub
     Private Sub Void_Diag_To()
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
         PericranialTenderness = False
         ProbabileInfreq = False
         FrequentEnis = False
@@ -354,15 +354,15 @@ Public Class Tensive
         ChronicTension = False
         ProbabileChro = False
         For I = 0 To 200
-            DiagnosticState.SelectedCriteria(I) = Nothing
+            DiagnosticState.Diagnoses(I) = Nothing
         Next
     End Sub
     ' ---------------------------------------------------------------------------------------VOCE "Bibliography"
     Private Sub BibliografiaSintomi(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        DiagnosticState.PendingMessage = Nothing ' inizializzo la variabile
+        DiagnosticState.TickedCodes = Nothing ' inizializzo la variabile
         For I = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(I).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(I).Cells(2).Value
             End If
         Next
         Visible = False
@@ -393,7 +393,7 @@ Public Class Tensive
         Diag_2_4_3_Prob_Chro_TenTY()
         ' A count of zero means nothing was appended. The dialog then gets one of two texts from
         ' NessunaDiagnosi, depending on whether any row was ticked.
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim FinestraDiagnosi As New DiagnosiT
             FinestraDiagnosi.LblDiagnosi.Text = NessunaDiagnosi() ' funzione nella QUALE viene detto scritto che non é stata fatta NESSUNA Dx 
             FinestraDiagnosi.ShowDialog()
@@ -403,10 +403,10 @@ Public Class Tensive
         End If
     End Sub
     Private Sub TS_PASTE(ByVal ValoreCifraDiagnosi As String)
-        ' Results are appended at CriteriaCount, so CriteriaCount is both the number of results
+        ' Results are appended at DiagnosisCount, so DiagnosisCount is both the number of results
         ' and the next free slot.
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = ValoreCifraDiagnosi
-        DiagnosticState.CriteriaCount = DiagnosticState.CriteriaCount + 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = ValoreCifraDiagnosi
+        DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
     End Sub
     '-----------------------------------------------------------------------------------------------------------------------
     '-----------------------------------------------------------------------------------------------------------------------
@@ -631,10 +631,10 @@ Public Class Tensive
     ' --------------------------------------------------MAIN MENU
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim FinestraIndice As Indice
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For I = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(I).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(I).Cells(2).Value
             End If
         Next
         ' This form is hidden and not shown again here, because the main menu takes over.
@@ -752,9 +752,9 @@ Public Class Tensive
 
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Visible = False
-        ' When a reset is pending the search window is skipped, and either way this form then
-        ' closes.
-        If Not DiagnosticState.ResetPending Then
+        ' Opened from a search result, the search window is skipped, and either way this form
+        ' then closes.
+        If Not DiagnosticState.FromSearch Then
             Dim go_look As New Ricerca
             go_look.ShowDialog()
         End If

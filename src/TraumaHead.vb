@@ -111,12 +111,12 @@ Public Class TraumaHead
         DGVLayout()
         ' Sets every row back to Black on Gainsboro, then applies the DimGray and Red lists.
         String_To_Array_Content()
-        ' PendingMessage holds the codes of rows ticked before this form was left, for example
+        ' TickedCodes holds the codes of rows ticked before this form was left, for example
         ' "040A" for rows 4 and 10.
-        If App.DiagnosticState.PendingMessage <> Nothing Then Code_of_selected_diagnostic_criterion()
+        If App.DiagnosticState.TickedCodes <> Nothing Then Code_of_selected_diagnostic_criterion()
 
         'Riaggiustamento citazione
-        If App.DiagnosticState.ResetPending = True Then
+        If App.DiagnosticState.FromSearch = True Then
 
             ' QA5.txt lists decimal row indices, one per line, that are shown as ticked again.
             FileOpen(2, "QA5.txt", OpenMode.Input)
@@ -138,8 +138,8 @@ Public Class TraumaHead
             Next
         End If
 
-        If App.DiagnosticState.ResetPending = True Then
-            DGVsintomi.FirstDisplayedScrollingRowIndex = App.DiagnosticState.ActiveIndex
+        If App.DiagnosticState.FromSearch = True Then
+            DGVsintomi.FirstDisplayedScrollingRowIndex = App.DiagnosticState.ResultRow
         Else
             ' Nothing converts to 0 here, which scrolls to the first row.
             DGVsintomi.FirstDisplayedScrollingRowIndex = Nothing
@@ -155,7 +155,7 @@ Public Class TraumaHead
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             ' When Cnt passes the end of the string, Mid returns "", so no later row matches.
-            If Mid(App.DiagnosticState.PendingMessage, Cnt, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
+            If Mid(App.DiagnosticState.TickedCodes, Cnt, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Value = Chr(252)
@@ -163,7 +163,7 @@ Public Class TraumaHead
             End If
         Next
 
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
     End Sub
 
     '-----------------------> 42  5 . 1 
@@ -384,22 +384,22 @@ Public Class TraumaHead
     End Sub
 
     ''' <summary>
-    ''' Appends a diagnosis at the next free slot and advances CriteriaCount.
+    ''' Appends a diagnosis at the next free slot and advances DiagnosisCount.
     ''' </summary>
     Private Sub DiagnosiCriterio(ByVal S As String)
-        App.DiagnosticState.SelectedCriteria(App.DiagnosticState.CriteriaCount) = S
-        App.DiagnosticState.CriteriaCount = App.DiagnosticState.CriteriaCount + 1
+        App.DiagnosticState.Diagnoses(App.DiagnosticState.DiagnosisCount) = S
+        App.DiagnosticState.DiagnosisCount = App.DiagnosticState.DiagnosisCount + 1
     End Sub
 
     Private Sub AzzeraVariabiliGlobali()
-        App.DiagnosticState.CriteriaCount = 0
+        App.DiagnosticState.DiagnosisCount = 0
         TraumaticInjuryT = False
         WhiplashT = False
         CraniotomyT = False
 
         ' Clears slots 0 to 200.
         For i As Integer = 0 To 200
-            App.DiagnosticState.SelectedCriteria(i) = Nothing
+            App.DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
 
@@ -421,12 +421,12 @@ Public Class TraumaHead
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click 'Working Groups
         Dim Libro As ZLibro
 
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
 
         ' Saves the ticked rows' codes in row order so that Code_of_selected_diagnostic_criterion
         ' can restore them.
         For j As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(j).Cells(0).Style.ForeColor = Color.ForestGreen Then App.DiagnosticState.PendingMessage = App.DiagnosticState.PendingMessage + DGVsintomi.Rows(j).Cells(2).Value
+            If DGVsintomi.Rows(j).Cells(0).Style.ForeColor = Color.ForestGreen Then App.DiagnosticState.TickedCodes = App.DiagnosticState.TickedCodes + DGVsintomi.Rows(j).Cells(2).Value
         Next
 
         Me.Visible = False
@@ -452,10 +452,10 @@ Public Class TraumaHead
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click 'Bibliography
         Dim Libro As ZLibro
 
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
 
         For j As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(j).Cells(0).Style.ForeColor = Color.ForestGreen Then App.DiagnosticState.PendingMessage = App.DiagnosticState.PendingMessage + DGVsintomi.Rows(j).Cells(2).Value
+            If DGVsintomi.Rows(j).Cells(0).Style.ForeColor = Color.ForestGreen Then App.DiagnosticState.TickedCodes = App.DiagnosticState.TickedCodes + DGVsintomi.Rows(j).Cells(2).Value
         Next
 
         Me.Visible = False
@@ -504,7 +504,7 @@ Public Class TraumaHead
         CriterioCv3()
 
         ' When no rule matched, the dialog shows the reason from CodeDiagnError instead of a list.
-        If App.DiagnosticState.CriteriaCount = 0 Then
+        If App.DiagnosticState.DiagnosisCount = 0 Then
             Dim Diagnosi As New DiagnosiT
             Diagnosi.LblDiagnosi.Text = CodeDiagnError()
             Diagnosi.ShowDialog()
@@ -656,11 +656,11 @@ Public Class TraumaHead
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim Index As Indice
 
-        App.DiagnosticState.PendingMessage = Nothing
+        App.DiagnosticState.TickedCodes = Nothing
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             ' Saves the ticked codes so that this form can restore them when it is loaded again.
-            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then App.DiagnosticState.PendingMessage = App.DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then App.DiagnosticState.TickedCodes = App.DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
         Next
 
         Index = New Indice
@@ -862,8 +862,8 @@ Public Class TraumaHead
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
 
-        ' Ricerca opens only when ResetPending is False. This form closes in either case.
-        If App.DiagnosticState.ResetPending = False Then
+        ' Ricerca opens only when FromSearch is False. This form closes in either case.
+        If App.DiagnosticState.FromSearch = False Then
             Dim Cerca As New Ricerca
             Cerca.ShowDialog()
         End If

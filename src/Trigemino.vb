@@ -117,11 +117,11 @@ Public Class Trigemino
 
         ' Repaints the text colour of every row, so the ticks restored below keep their green.
         TrattaOggettiRossi()
-        ' A non-empty PendingMessage holds the ids ticked before this form was last left.
-        If DiagnosticState.PendingMessage <> Nothing Then LeggiIndice()
+        ' A non-empty TickedCodes holds the ids ticked before this form was last left.
+        If DiagnosticState.TickedCodes <> Nothing Then LeggiIndice()
 
 
-        If DiagnosticState.ResetPending = True Then
+        If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA3.txt", OpenMode.Input)
             ' This local a1 hides the field a1 used by the diagnosis counts.
             Dim a1 As Integer = 0
@@ -141,9 +141,9 @@ Public Class Trigemino
                 End If
             Next i
         End If
-        If DiagnosticState.ResetPending = True Then
-            ' ActiveIndex must be a valid row index.
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch = True Then
+            ' ResultRow must be a valid row index.
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -335,9 +335,9 @@ Public Class Trigemino
         Call Chiusura14() 'B e chiusura (HemicraniaRemitting)
         Call Chiusura15() 'B e chiusura (HemicraniaUnremitting)
         Call Chiusura16() 'A senza B e C
-        ' CriteriaCount is 0 when no closure called Ricerca2. The label then tells apart "nothing
+        ' DiagnosisCount is 0 when no closure called Ricerca2. The label then tells apart "nothing
         ' ticked" from "ticked but nothing met".
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim mygosd As New DiagnosiT
             mygosd.LblDiagnosi.Text = DiagnosiTrovata()
             mygosd.ShowDialog()
@@ -412,15 +412,15 @@ Public Class Trigemino
     ''' in call order, one slot each.
     ''' </summary>
     Private Sub Ricerca2(ByVal B As String)
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = B
-        DiagnosticState.CriteriaCount = DiagnosticState.CriteriaCount + 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = B
+        DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
     End Sub
 
     Private Sub ApriIndice_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim Indice1 As Indice
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
         Next i
         Indice1 = New Indice
         Me.Visible = False
@@ -439,11 +439,11 @@ Public Class Trigemino
         Bsuncta = False
         BTPOA = False
         '*****************
-        DiagnosticState.CriteriaCount = 0
-        ' Clears slots 0 to 200, so SelectedCriteria must have at least 201 entries. Resetting
-        ' CriteriaCount makes each Diagnosis click rebuild the list from zero.
+        DiagnosticState.DiagnosisCount = 0
+        ' Clears slots 0 to 200, so Diagnoses must have at least 201 entries. Resetting
+        ' DiagnosisCount makes each Diagnosis click rebuild the list from zero.
         For i As Integer = 0 To 200
-            DiagnosticState.SelectedCriteria(i) = Nothing
+            DiagnosticState.Diagnoses(i) = Nothing
         Next i
 
     End Sub
@@ -607,7 +607,7 @@ Public Class Trigemino
         Caratteristicadiagnosi1("A")
         IdCaratteristicadiagnosi1("6E")
         ' Fires only when no earlier closure recorded a diagnosis.
-        If (Sintomo1 = 1 Or BBis = True Or B = True Or Bsuncta = True Or PROBABILE = True) And DiagnosticState.CriteriaCount = 0 Then Ricerca2("3.5 Probable trigeminal autonomic cephalalgia")
+        If (Sintomo1 = 1 Or BBis = True Or B = True Or Bsuncta = True Or PROBABILE = True) And DiagnosticState.DiagnosisCount = 0 Then Ricerca2("3.5 Probable trigeminal autonomic cephalalgia")
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -619,12 +619,12 @@ Public Class Trigemino
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim ZLibro1 As ZLibro
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             ' Concatenates the ids of the ticked rows top-down. Example: rows 3 and 12 give
             ' "030C".
-            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
         Next i
         Me.Visible = False
         ZLibro1 = New ZLibro
@@ -634,10 +634,10 @@ Public Class Trigemino
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim ZLibro1 As ZLibro
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
         Next i
         Me.Visible = False
         ZLibro1 = New ZLibro
@@ -692,10 +692,10 @@ Public Class Trigemino
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim Indice1 As Indice
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value
+            If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
         Next i
         Indice1 = New Indice
         Me.Visible = False
@@ -850,14 +850,14 @@ Public Class Trigemino
         Dim posizione As Integer = 1
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, posizione, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, posizione, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Value = Chr(252)
                 posizione = posizione + 2
             End If
         Next
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
 
     Private Function DiagnosiTrovata() As String
@@ -890,11 +890,11 @@ Public Class Trigemino
 
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
-        If DiagnosticState.ResetPending = False Then
+        If DiagnosticState.FromSearch = False Then
             Dim R As New Ricerca
             R.ShowDialog()
         End If
-        ' Closes this form either way. The search dialog opens only when ResetPending is False.
+        ' Closes this form either way. The search dialog opens only when FromSearch is False.
         Me.Close()
     End Sub
 End Class

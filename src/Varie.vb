@@ -117,14 +117,14 @@ Public Class Varie
         Call Correggi_Dimensioni()
         Call CodeVerify()
         ' When a String is compared with Nothing, VB treats an empty string as Nothing too, so an
-        ' empty PendingMessage also skips the restore.
-        If DiagnosticState.PendingMessage <> Nothing Then
+        ' empty TickedCodes also skips the restore.
+        If DiagnosticState.TickedCodes <> Nothing Then
             Call CodeSelect()
         End If
 
-        ' When ResetPending is set, the ticks are rebuilt from QA4.txt, which holds row indices,
-        ' and the grid scrolls to ActiveIndex. Otherwise any tick on a Black row is removed.
-        If DiagnosticState.ResetPending = True Then
+        ' When FromSearch is set, the ticks are rebuilt from QA4.txt, which holds row indices,
+        ' and the grid scrolls to ResultRow. Otherwise any tick on a Black row is removed.
+        If DiagnosticState.FromSearch = True Then
 
 
             FileOpen(2, "QA4.txt", OpenMode.Input)
@@ -149,8 +149,8 @@ Public Class Varie
 
         End If
 
-        If DiagnosticState.ResetPending = True Then
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch = True Then
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
 
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
@@ -160,7 +160,7 @@ Public Class Varie
     End Sub
 
     ''' <summary>
-    ''' Ticks the rows whose codes appear in PendingMessage. K moves forward only on a match, so the
+    ''' Ticks the rows whose codes appear in TickedCodes. K moves forward only on a match, so the
     ''' codes must be in ascending row order, as the Button3, Button4 and Button5 handlers write
     ''' them. For example, "0304" ticks rows 3 and 4.
     ''' </summary>
@@ -172,7 +172,7 @@ Public Class Varie
         For IND = 0 To DGVsintomi.Rows.Count - 1
 
 
-            If (Mid(DiagnosticState.PendingMessage, K, 2) = DGVsintomi.Rows(IND).Cells(2).Value) Then
+            If (Mid(DiagnosticState.TickedCodes, K, 2) = DGVsintomi.Rows(IND).Cells(2).Value) Then
 
                 DGVsintomi.Rows(IND).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(IND).Cells(1).Style.ForeColor = Color.ForestGreen
@@ -184,7 +184,7 @@ Public Class Varie
 
         Next IND
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
 
     End Sub
 
@@ -401,20 +401,20 @@ Public Class Varie
 
     End Sub
     ''' <summary>
-    ''' Appends at CriteriaCount. AzzeraDatabase clears slots 0 to 200, which is well above the 21
+    ''' Appends at DiagnosisCount. AzzeraDatabase clears slots 0 to 200, which is well above the 21
     ''' paths that can add a result.
     ''' </summary>
     Private Sub MostraPercorso_Cefalea(ByVal RESULT As String)
 
 
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = RESULT
-        DiagnosticState.CriteriaCount = DiagnosticState.CriteriaCount + 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = RESULT
+        DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
 
     End Sub
     Private Sub AzzeraDatabase()
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
         For IND = 0 To 200
-            DiagnosticState.SelectedCriteria(IND) = Nothing
+            DiagnosticState.Diagnoses(IND) = Nothing
         Next
     End Sub
     ''' <summary>
@@ -466,7 +466,7 @@ Public Class Varie
         ' When no path matched, Diagnosi decides between "nothing ticked" and "ticked but no
         ' match". When at least one path matched, the dialog is shown without any text being set
         ' here.
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
 
             Dim V As New DiagnosiT
             V.LblDiagnosi.Text = Diagnosi()
@@ -531,12 +531,12 @@ Public Class Varie
     ''' </summary>
     Private Sub LblIndice_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim K As Integer
 
         For K = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(K).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(K).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(K).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -559,12 +559,12 @@ Public Class Varie
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim K As Integer
 
         For K = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(K).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(K).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(K).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -807,12 +807,12 @@ Public Class Varie
     ''' The ticked codes are saved for Indice. This form is hidden and is not shown again here.
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim K As Integer
 
         For K = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(K).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(K).Cells(2).Value
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(K).Cells(2).Value
             End If
         Next
 
@@ -1021,12 +1021,12 @@ Public Class Varie
     End Sub
 
     ''' <summary>
-    ''' The search dialog opens only when no reset is pending. In both cases this form closes
+    ''' The search dialog opens only when this form shows no search result. In both cases this form closes
     ''' afterwards.
     ''' </summary>
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
-        If DiagnosticState.ResetPending = False Then
+        If DiagnosticState.FromSearch = False Then
             Dim RCR As New Ricerca
             RCR.ShowDialog()
         End If

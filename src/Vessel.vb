@@ -67,8 +67,8 @@ Public Class Vessel
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         Call BDimRighe()
         Call ValoreGruppo()
-        If DiagnosticState.PendingMessage <> Nothing Then Call Codice()
-        If DiagnosticState.ResetPending = True Then
+        If DiagnosticState.TickedCodes <> Nothing Then Call Codice()
+        If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA6.txt", OpenMode.Input)
             Dim contatore2 As Integer = 0
             Do Until EOF(2)
@@ -84,8 +84,8 @@ Public Class Vessel
                 End If
             Next
         End If
-        If DiagnosticState.ResetPending = True Then
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+        If DiagnosticState.FromSearch = True Then
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         Else
             DGVsintomi.FirstDisplayedScrollingRowIndex = 0
         End If
@@ -93,14 +93,14 @@ Public Class Vessel
     Private Sub Codice()
         Dim intPos As Integer = 1
         For i = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, intPos, 3) = DGVsintomi.Rows(i).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, intPos, 3) = DGVsintomi.Rows(i).Cells(2).Value Then
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Value = Chr(252)
                 intPos = intPos + 3
             End If
         Next
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
     Private Sub ContoA()
         iA = 0
@@ -211,11 +211,11 @@ Public Class Vessel
         ContoF()
     End Sub
     Private Sub AggiungiElenco(Diagnosi As String)
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = Diagnosi
-        DiagnosticState.CriteriaCount = DiagnosticState.CriteriaCount + 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = Diagnosi
+        DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
     End Sub
     Private Sub AzzeraValori()
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
         bolF722 = False
         bolF89 = False
         bolF801 = False
@@ -223,7 +223,7 @@ Public Class Vessel
         bolF83 = False
         bolF95 = False
         For i = 0 To 200
-            DiagnosticState.SelectedCriteria(i) = Nothing
+            DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
     Private Sub DGVsintomi_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
@@ -275,11 +275,11 @@ Public Class Vessel
         End If
     End Sub
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim frmLibro As ZLibro
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = CStr(DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value)
+                DiagnosticState.TickedCodes = CStr(DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value)
             End If
         Next
         Me.Visible = False
@@ -289,11 +289,11 @@ Public Class Vessel
         Me.Visible = True
     End Sub
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim frmLibro As ZLibro
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = CStr(DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value)
+                DiagnosticState.TickedCodes = CStr(DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value)
             End If
         Next
         Me.Visible = False
@@ -373,7 +373,7 @@ Public Class Vessel
         Call Z179()
         Call Z183()
         Call Z189()
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim myDiagnosiT As New DiagnosiT
             myDiagnosiT.LblDiagnosi.Text = DIAGNOSI()
             myDiagnosiT.ShowDialog()
@@ -383,11 +383,11 @@ Public Class Vessel
         End If
     End Sub
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         Dim myIndice As Indice
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.PendingMessage = CStr(DiagnosticState.PendingMessage + DGVsintomi.Rows(i).Cells(2).Value)
+                DiagnosticState.TickedCodes = CStr(DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value)
             End If
         Next
         myIndice = New Indice
@@ -1071,7 +1071,7 @@ Public Class Vessel
     End Sub
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
-        If DiagnosticState.ResetPending = False Then
+        If DiagnosticState.FromSearch = False Then
             Dim myRicerca As New Ricerca
             myRicerca.ShowDialog()
         End If

@@ -92,11 +92,11 @@ Public Class Withdrawal
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
 
         SElezionaFromfile()
-        ' Restores the ticks carried over from another screen, using PendingMessage.
-        If DiagnosticState.PendingMessage <> Nothing Then SElezionaFromricerca()
+        ' Restores the ticks carried over from another screen, using TickedCodes.
+        If DiagnosticState.TickedCodes <> Nothing Then SElezionaFromricerca()
 
         ' Opened from a search result: QA8.txt lists the matched rows, one row index a line.
-        If DiagnosticState.ResetPending Then
+        If DiagnosticState.FromSearch Then
             FileOpen(2, "QA8.txt", OpenMode.Input)
             Do Until EOF(2)
                 C = LineInput(2)
@@ -104,17 +104,17 @@ Public Class Withdrawal
                 DGVsintomi.Rows(C).Cells(1).Value = Chr(252)
             Loop
             FileClose(2)
-            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ActiveIndex
+            DGVsintomi.FirstDisplayedScrollingRowIndex = DiagnosticState.ResultRow
         End If
 
     End Sub
 
     Private Sub SElezionaFromricerca()
         Dim ii As Integer = 1
-        ' ii moves on only after a match, so codes in PendingMessage are used in row order. A code
+        ' ii moves on only after a match, so codes in TickedCodes are used in row order. A code
         ' placed before a lower row's code stops the later ones from matching.
         For Cont = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.PendingMessage, ii, 3) = DGVsintomi.Rows(Cont).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, ii, 3) = DGVsintomi.Rows(Cont).Cells(2).Value Then
                 DGVsintomi.Rows(Cont).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(Cont).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(Cont).Cells(1).Value = Chr(252)
@@ -123,7 +123,7 @@ Public Class Withdrawal
         Next
 
         ' Cleared so the restored selection is applied only once.
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
     End Sub
 
     ''' <summary>
@@ -328,12 +328,12 @@ Public Class Withdrawal
     End Sub
 
     ''' <summary>
-    ''' Appends one diagnosis line. A CriteriaCount of 0 afterwards is what makes the Diagnosis
+    ''' Appends one diagnosis line. A DiagnosisCount of 0 afterwards is what makes the Diagnosis
     ''' click show the no-diagnosis text.
     ''' </summary>
     Private Sub Scrivi(AAA As String)
-        DiagnosticState.SelectedCriteria(DiagnosticState.CriteriaCount) = AAA
-        DiagnosticState.CriteriaCount += 1
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = AAA
+        DiagnosticState.DiagnosisCount += 1
     End Sub
 
     ''' <summary>
@@ -341,10 +341,10 @@ Public Class Withdrawal
     ''' carries over. Slots 0 to 200 are cleared.
     ''' </summary>
     Private Sub Resett()
-        DiagnosticState.CriteriaCount = 0
+        DiagnosticState.DiagnosisCount = 0
         CriteriA = False
         For c1 = 0 To 200
-            DiagnosticState.SelectedCriteria(c1) = Nothing
+            DiagnosticState.Diagnoses(c1) = Nothing
         Next
     End Sub
 
@@ -353,12 +353,12 @@ Public Class Withdrawal
     ''' closes.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        DiagnosticState.PendingMessage = Nothing
-        ' Before leaving, the codes of all ticked rows are joined into PendingMessage in row order
+        DiagnosticState.TickedCodes = Nothing
+        ' Before leaving, the codes of all ticked rows are joined into TickedCodes in row order
         ' so the next screen can restore the selection. The same step appears before each
         ' navigation below.
         For c = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(c).Cells(2).Value
+            If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(c).Cells(2).Value
         Next
         Dim Indice As New Indice
         Me.Visible = False
@@ -367,9 +367,9 @@ Public Class Withdrawal
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For c = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(c).Cells(2).Value
+            If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(c).Cells(2).Value
         Next
 
         Try
@@ -384,9 +384,9 @@ Public Class Withdrawal
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        DiagnosticState.PendingMessage = Nothing
+        DiagnosticState.TickedCodes = Nothing
         For c = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.PendingMessage = DiagnosticState.PendingMessage + DGVsintomi.Rows(c).Cells(2).Value
+            If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(c).Cells(2).Value
         Next
 
         Me.Visible = False
@@ -530,7 +530,7 @@ Public Class Withdrawal
         Headache30()
         Headache31()
 
-        If DiagnosticState.CriteriaCount = 0 Then
+        If DiagnosticState.DiagnosisCount = 0 Then
             Dim Diagnosi As New DiagnosiT
             Diagnosi.LblDiagnosi.Text = NoDiagnosis()
             Diagnosi.ShowDialog()
@@ -1084,11 +1084,11 @@ Public Class Withdrawal
     End Sub
 
     ''' <summary>
-    ''' The search dialog is skipped while a reset is pending. This form closes either way.
+    ''' The search dialog is skipped when this form shows a search result. This form closes either way.
     ''' </summary>
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
-        If Not DiagnosticState.ResetPending Then
+        If Not DiagnosticState.FromSearch Then
             Dim OOO As New Ricerca
             OOO.ShowDialog()
         End If

@@ -17,8 +17,8 @@ Module Driver
                                     IO.Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
                                     ' Under Mono a timer started before its thread has a message queue never ticks.
                                     Application.DoEvents()
-                                    App.DiagnosticState.ResetPending = False
-                                    App.DiagnosticState.PendingMessage = Nothing
+                                    App.DiagnosticState.FromSearch = False
+                                    App.DiagnosticState.TickedCodes = Nothing
                                     body()
                                 Catch ex As Exception
                                     failure = ex
@@ -81,10 +81,10 @@ Module Driver
     ''' </summary>
     Sub FromMenu(Of T As Form)(entry As String, inside As Action(Of T))
         Dim menu = Open(Of Indice)()
-        App.DiagnosticState.ResetPending = True
+        App.DiagnosticState.FromSearch = True
         Dialog(Of T)(Sub() ClickControl(MenuEntry(menu, entry)),
                      Sub(f)
-                         Assert.False(App.DiagnosticState.ResetPending)
+                         Assert.False(App.DiagnosticState.FromSearch)
                          inside(f)
                      End Sub)
         Assert.True(menu.Visible)

@@ -106,7 +106,7 @@ Public Class RicercaTests
                 For Each grid In {r.DGVLista, r.DGVSelezionati, r.DGVCefalee}
                     Assert.All(grid.Rows.Cast(Of DataGridViewRow), Sub(x) Assert.Null(x.Cells(0).Value))
                 Next
-                Assert.False(App.DiagnosticState.ResetPending)
+                Assert.False(App.DiagnosticState.FromSearch)
             End Sub)
     End Sub
 

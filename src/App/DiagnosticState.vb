@@ -4,7 +4,7 @@ Friend Module DiagnosticState
     ''' <summary>
     ''' Holds 201 entries, indices 0 through 200.
     ''' </summary>
-    Public SelectedCriteria(200) As String
+    Public Diagnoses(200) As String
     Public SelectHint As String = Nothing
     Public NoDiagnosisMessage As String = Nothing
     Public NoCriteriaMessage As String = Nothing
@@ -18,11 +18,11 @@ Friend Module DiagnosticState
     Public ChairmanLabel As String = Nothing
     Public WorkingGroupsLabel As String = Nothing
     Public LookupLabel As String = Nothing
-    Public PendingMessage As String
-    Public CriteriaCount As Integer = 0
-    Public SelectionLocked As Boolean = False
-    Public ResetPending As Boolean = False
-    Public ActiveIndex As Integer = 0
+    Public TickedCodes As String
+    Public DiagnosisCount As Integer = 0
+    Public HiddenFromSearch As Boolean = False
+    Public FromSearch As Boolean = False
+    Public ResultRow As Integer = 0
     ''' <summary>
     ''' Windows Forms requires the single-threaded apartment. The program runs only while the modal
     ''' disclaimer is open.
@@ -36,7 +36,7 @@ Friend Module DiagnosticState
 
     ''' <summary>
     ''' Every text field stays Nothing until this runs, so call it before any form reads them.
-    ''' PendingMessage is not set here.
+    ''' TickedCodes is not set here.
     ''' </summary>
     Sub InitializeTexts()
 
