@@ -1,16 +1,16 @@
 Imports App
 
 Public Class AppendixElevenForm
-    Dim Y11(90) As String
-    Dim QY11(140) As String
-    Dim A0, B0 As Integer
-    Dim Bool As Boolean = False
+    Dim ListaLettere(90) As String
+    Dim ListaCodici(140) As String
+    Dim ContaA, ContaB As Integer
+    Dim GrigliaCaricata As Boolean = False
 
     Private Sub AppendixElevenForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim Temp As String = Nothing
+        Dim Codice As String = Nothing
         DiagnosticState.InitializeTexts()
         OrganizzaTabella()
-        If Bool = False Then
+        If GrigliaCaricata = False Then
             For I = 0 To 40
                 DGVsintomi.Rows.Add()
             Next I
@@ -40,9 +40,9 @@ Public Class AppendixElevenForm
         Dim I1 As Integer = 0
         Do While reader.EndOfStream = False
             DGVsintomi.Rows(I1).Cells(0).Value = reader.ReadLine
-            Temp = I1.ToString
-            If Temp.Length = 1 Then Temp = "0" & Temp
-            DGVsintomi.Rows(I1).Cells(2).Value = Temp
+            Codice = I1.ToString
+            If Codice.Length = 1 Then Codice = "0" & Codice
+            DGVsintomi.Rows(I1).Cells(2).Value = Codice
             I1 += 1
         Loop
         reader.Close()
@@ -53,15 +53,15 @@ Public Class AppendixElevenForm
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         OrganizzaTabella()
         VisualizzaVoci()
-        If DiagnosticState.TickedCodes <> Nothing Then CODIGOS()
+        If DiagnosticState.TickedCodes <> Nothing Then Ripristina_Selezione()
         DGVsintomi.Rows(0).Cells(0).Selected = False
         If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QAY11.txt", OpenMode.Input)
-            Dim W As Integer = 0
+            Dim Riga As Integer = 0
             Do While Not EOF(2)
-                W = LineInput(2)
-                DGVsintomi.Rows(W).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(W).Cells(1).Value = Chr(252)
+                Riga = LineInput(2)
+                DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(Riga).Cells(1).Value = Chr(252)
             Loop
             FileClose(2)
         Else
@@ -75,23 +75,23 @@ Public Class AppendixElevenForm
     Private Sub DGVsintomi_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
         If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor = Color.Red Then
             Try
-                Dim criterio As String = Nothing
-                Dim C00 As String = Nothing
+                Dim NomeLibro As String = Nothing
+                Dim Carattere As String = Nothing
                 For I = 2 To 20
-                    C00 = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, I, 1)
-                    Select Case C00
+                    Carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, I, 1)
+                    Select Case Carattere
                         Case "0" To "9"
-                            criterio += C00
+                            NomeLibro += Carattere
                         Case "."
-                            criterio += C00
+                            NomeLibro += Carattere
                         Case Else
                             Exit For
                     End Select
                 Next I
-                criterio = "A" & criterio
+                NomeLibro = "A" & NomeLibro
                 Me.Visible = False
                 Dim libro As New ZLibro
-                libro.RTBLibro.LoadFile(criterio & ".rtf")
+                libro.RTBLibro.LoadFile(NomeLibro & ".rtf")
                 libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
@@ -123,12 +123,12 @@ Public Class AppendixElevenForm
     End Sub
 
     Private Sub SelezionaA()
-        A0 = 0
+        ContaA = 0
         For I = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I).Cells(1).Value = Chr(252) Then
                 For J = 0 To 90
-                    If Y11(J) = "A" Then
-                        If QY11(J) = DGVsintomi.Rows(I).Cells(2).Value Then A0 += 1
+                    If ListaLettere(J) = "A" Then
+                        If ListaCodici(J) = DGVsintomi.Rows(I).Cells(2).Value Then ContaA += 1
                     End If
                 Next J
             End If
@@ -136,12 +136,12 @@ Public Class AppendixElevenForm
     End Sub
 
     Private Sub SelezionaB()
-        B0 = 0
+        ContaB = 0
         For I = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I).Cells(1).Value = Chr(252) Then
                 For J = 0 To 90
-                    If Y11(J) = "B" Then
-                        If QY11(J) = DGVsintomi.Rows(I).Cells(2).Value Then B0 += 1
+                    If ListaLettere(J) = "B" Then
+                        If ListaCodici(J) = DGVsintomi.Rows(I).Cells(2).Value Then ContaB += 1
                     End If
                 Next J
             End If
@@ -158,27 +158,27 @@ Public Class AppendixElevenForm
         LblHelp.Visible = False
     End Sub
 
-    Private Sub AZZERA(ByVal aVoce As String)
+    Private Sub AggiungiDiagnosi(ByVal aVoce As String)
         DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = aVoce
         DiagnosticState.DiagnosisCount += 1
     End Sub
 
-    Private Sub VettoreA(ByVal BABBB As String)
+    Private Sub VettoreLettere(ByVal Lettere As String)
         For I = 0 To 90
-            Y11(I) = Nothing
+            ListaLettere(I) = Nothing
         Next I
-        For I = 0 To BABBB.Length - 1
-            Y11(I) = Mid(BABBB, I + 1, 1)
+        For I = 0 To Lettere.Length - 1
+            ListaLettere(I) = Mid(Lettere, I + 1, 1)
         Next I
     End Sub
 
-    Private Sub VettoreQ(ByVal BABBB As String)
+    Private Sub VettoreCodici(ByVal Codici As String)
         Dim K As Integer = 1
         For I = 0 To 140
-            QY11(I) = Nothing
+            ListaCodici(I) = Nothing
         Next I
-        For I = 0 To BABBB.Length - 1
-            QY11(I) = Mid(BABBB, K, 2)
+        For I = 0 To Codici.Length - 1
+            ListaCodici(I) = Mid(Codici, K, 2)
             K += 2
         Next I
         SelezionaA()
@@ -207,7 +207,7 @@ Public Class AppendixElevenForm
         Me.Visible = True
     End Sub
 
-    Private Sub CODIGOS()
+    Private Sub Ripristina_Selezione()
         Dim K As Integer = 1
         For I = 0 To DGVsintomi.Rows.Count - 1
             If Mid(DiagnosticState.TickedCodes, K, 2) = DGVsintomi.Rows(I).Cells(2).Value Then
@@ -298,12 +298,12 @@ Public Class AppendixElevenForm
         LblHelp.Visible = False
     End Sub
 
-    Private Function DCODE() As String
-        Dim BABBB As Integer = 0
+    Private Function NessunaDiagnosi() As String
+        Dim Conta As Integer = 0
         For I = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then BABBB += 1
+            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then Conta += 1
         Next I
-        If BABBB = 0 Then
+        If Conta = 0 Then
             Return DiagnosticState.NoCriteriaMessage
         Else
             Return DiagnosticState.NoDiagnosisMessage
@@ -355,7 +355,7 @@ Public Class AppendixElevenForm
         VerificaA11_5_3()
         If DiagnosticState.DiagnosisCount = 0 Then
             Dim nuovoA As New DiagnosiT
-            nuovoA.LblDiagnosi.Text = DCODE()
+            nuovoA.LblDiagnosi.Text = NessunaDiagnosi()
             nuovoA.ShowDialog()
         Else
             Dim nuovoB As New DiagnosiT
@@ -364,27 +364,27 @@ Public Class AppendixElevenForm
     End Sub
 
     Private Sub VerificaA11_2_4()
-        VettoreA("ABBB")
-        VettoreQ("05070809")
-        If B0 >= 2 And A0 = 1 Then AZZERA("A11.2.4 Headache attributed to upper cervical radiculopathy")
+        VettoreLettere("ABBB")
+        VettoreCodici("05070809")
+        If ContaB >= 2 And ContaA = 1 Then AggiungiDiagnosi("A11.2.4 Headache attributed to upper cervical radiculopathy")
     End Sub
 
     Private Sub VerificaA11_2_5()
-        VettoreA("ABBB")
-        VettoreQ("14161718")
-        If B0 >= 2 And A0 = 1 Then AZZERA("A11.2.5 Headache attributed to cervical myofascial pain")
+        VettoreLettere("ABBB")
+        VettoreCodici("14161718")
+        If ContaB >= 2 And ContaA = 1 Then AggiungiDiagnosi("A11.2.5 Headache attributed to cervical myofascial pain")
     End Sub
 
     Private Sub VerificaA11_3_5()
-        VettoreA("ABBB")
-        VettoreQ("24262728")
-        If B0 >= 2 And A0 = 1 Then AZZERA("A11.3.5 Headache attributed to heterophoria or heterotropia")
+        VettoreLettere("ABBB")
+        VettoreCodici("24262728")
+        If ContaB >= 2 And ContaA = 1 Then AggiungiDiagnosi("A11.3.5 Headache attributed to heterophoria or heterotropia")
     End Sub
 
     Private Sub VerificaA11_5_3()
-        VettoreA("ABBBB")
-        VettoreQ("3436373839")
-        If B0 >= 2 And A0 = 1 Then AZZERA("A11.5.3 Headache attributed to disorder of the nasal mucosa, turbinates or septum")
+        VettoreLettere("ABBBB")
+        VettoreCodici("3436373839")
+        If ContaB >= 2 And ContaA = 1 Then AggiungiDiagnosi("A11.5.3 Headache attributed to disorder of the nasal mucosa, turbinates or septum")
     End Sub
 
     Private Sub DGVsintomi_CellMouseMove(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseMove
@@ -438,21 +438,21 @@ Public Class AppendixElevenForm
     End Sub
 
     Private Sub VisualizzaVoci()
-        Dim VC As Integer = 0
+        Dim Riga As Integer = 0
         For I = 0 To DGVsintomi.Rows.Count - 1
             DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.Black
             DGVsintomi.Rows(I).Cells(0).Style.BackColor = Color.Gainsboro
         Next I
         FileOpen(1, "ZA11.txt", OpenMode.Input)
         Do While Not EOF(1)
-            VC = Val(LineInput(1))
-            DGVsintomi.Rows(VC).Cells(0).Style.ForeColor = Color.DimGray
+            Riga = Val(LineInput(1))
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
         FileOpen(7, "AA11.txt", OpenMode.Input)
         Do While Not EOF(7)
-            VC = LineInput(7)
-            DGVsintomi.Rows(VC).Cells(0).Style.ForeColor = Color.Red
+            Riga = LineInput(7)
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
     End Sub
