@@ -1,10 +1,6 @@
 Public Class Hide
     ' Klasse -----------------------------------------------------------
     Private Sub hide_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim evtName As String = vbNullString, arguments As String = vbNullString
-        Dim handlingEvent As Boolean = False
-        Static handlingEnterKey As Integer = -1
-        Dim frm As String = Nothing
         Dim workArea As Rectangle = Nothing
         Dim scrn As Rectangle
 

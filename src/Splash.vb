@@ -22,8 +22,6 @@ Public Class Splash
 
     Private Function icontrolloSO() As Boolean
 
-        Dim iSHeight As Integer
-        Dim iSWidth As Integer
         Dim rec As Rectangle
 
         Dim sText As String = Nothing
@@ -37,8 +35,6 @@ Public Class Splash
 
         ' GetBounds gives the whole display, taskbar included.
         rec = System.Windows.Forms.Screen.GetBounds(rec)
-        iSHeight = rec.Height
-        iSWidth = rec.Width
 
         sText = "...because your screen working area is insufficient!"
         sText2 = "The current working area (in pixels) is: " + Chr(13) + Chr(10) + "Width: " + CStr(rec.Width) + "  -  Height: " + CStr(rec.Height)

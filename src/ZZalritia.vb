@@ -11,7 +11,7 @@ Public Class ZZalritia
 
     Private Sub Label1_Click(sender As Object, e As EventArgs) Handles Label1.Click
         Me.Visible = False
-        Dim ZalritiaUrl As New Process()
+        Dim ZalritiaUrl As Process
         ZalritiaUrl = Process.Start("https://www.author-site.example")
         ' Process.Start returns Nothing when no new process starts, such as when an already
         ' running browser takes the URL.
