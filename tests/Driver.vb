@@ -76,7 +76,7 @@ Module Driver
 
     ''' <summary>
     ''' Opens a form through its main-menu entry (found by the start of its text), as a user does, and
-    ''' hands it to inside while it is open. The menu clears a search's pending ticks first, and shows
+    ''' hands it to inside while it is open. The menu clears the search-result flag first, and shows
     ''' again when the form closes.
     ''' </summary>
     Sub FromMenu(Of T As Form)(entry As String, inside As Action(Of T))
