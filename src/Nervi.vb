@@ -353,9 +353,9 @@ Public Class Nervi
                 ' The form stays hidden while the modal viewer is open; the other viewer handlers
                 ' follow the same pattern.
                 Me.Visible = False
-                Dim ApriPdf As New ZLibro
-                ApriPdf.RTBLibro.LoadFile(StringaMostrabile & ".rtf")
-                ApriPdf.ShowDialog()
+                Dim Libro As New ZLibro
+                Libro.RTBLibro.LoadFile(StringaMostrabile & ".rtf")
+                Libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
             Catch
@@ -378,10 +378,10 @@ Public Class Nervi
             End If
         Next
         Me.Visible = False
-        Dim PDF As New ZLibro
+        Dim Libro As New ZLibro
 
-        PDF.RTBLibro.LoadFile("BN.rtf")
-        PDF.ShowDialog()
+        Libro.RTBLibro.LoadFile("BN.rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -394,10 +394,10 @@ Public Class Nervi
             End If
         Next
         Me.Visible = False
-        Dim PDF As New ZLibro
+        Dim Libro As New ZLibro
 
-        PDF.RTBLibro.LoadFile("Working Groups.rtf")
-        PDF.ShowDialog()
+        Libro.RTBLibro.LoadFile("Working Groups.rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -500,10 +500,10 @@ Public Class Nervi
 
     Private Sub BHelp0_Click(sender As Object, e As EventArgs) Handles BHelp0.Click
         Me.Visible = False
-        Dim PDF As New ZLibro
+        Dim Libro As New ZLibro
         ' The same name the Red-row link builds for a row whose text starts with "13.".
-        PDF.RTBLibro.LoadFile("13..rtf")
-        PDF.ShowDialog()
+        Libro.RTBLibro.LoadFile("13..rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -626,9 +626,9 @@ Public Class Nervi
 
     Private Sub LblMigraine_Click(sender As System.Object, e As System.EventArgs) Handles LblMigraine.Click
         Me.Visible = False
-        Dim PDF As New ZLibro
-        PDF.RTBLibro.LoadFile("13..rtf")
-        PDF.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("13..rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
