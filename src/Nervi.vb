@@ -32,7 +32,6 @@ Public Class Nervi
 
     Private Sub Nervi_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim RigaLett As String = Nothing
-        Dim quanti As Integer = 0
 
         Call DiagnosticState.InitializeTexts()
         Call PosizionaBottoniTirtom()
@@ -69,22 +68,22 @@ Public Class Nervi
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
 
-        Dim Compu As New Microsoft.VisualBasic.Devices.Computer
+        Dim MioComputer As New Microsoft.VisualBasic.Devices.Computer
         Dim fp As System.IO.StreamReader
         ' Relative path, resolved against the current directory; line i of the file becomes the
         ' text of row i.
-        fp = Compu.FileSystem.OpenTextFileReader("13.txt")
-        Dim i4 As Integer = 0
+        fp = MioComputer.FileSystem.OpenTextFileReader("13.txt")
+        Dim Riga As Integer = 0
         Do Until fp.EndOfStream
-            DGVsintomi.Rows(i4).Cells(0).Value = fp.ReadLine()
+            DGVsintomi.Rows(Riga).Cells(0).Value = fp.ReadLine()
             ' Row index as hex, left-padded to three characters: row 10 gets "00A", row 26 "01A",
             ' row 291 "123". Codes in the rule strings must use this form in upper case, since
             ' matching is plain string equality.
-            RigaLett = Hex(i4)
+            RigaLett = Hex(Riga)
             If RigaLett.Length = 1 Then RigaLett = "00" & RigaLett
             If RigaLett.Length = 2 Then RigaLett = "0" & RigaLett
-            DGVsintomi.Rows(i4).Cells(2).Value = RigaLett
-            i4 += 1
+            DGVsintomi.Rows(Riga).Cells(2).Value = RigaLett
+            Riga += 1
         Loop
         fp.Close()
 
@@ -278,7 +277,7 @@ Public Class Nervi
     ''' and ticks on 021 and 022 add to B1.
     ''' </summary>
     Private Sub CodiceEsadecDivisoInNumeri(ByVal StringaseglinInNumeri As String)
-        Dim StrProvvisorio As Integer = 1
+        Dim Posizione As Integer = 1
         Dim Lung As Integer
         For k = 0 To 140
             CodiNum(k) = Nothing
@@ -287,8 +286,8 @@ Public Class Nervi
         For i As Integer = 0 To Lung
             ' Each index takes the next three characters; indices past the last code get an empty
             ' string, which matches no row code.
-            CodiNum(i) = Mid(StringaseglinInNumeri, StrProvvisorio, 3)
-            StrProvvisorio += 3
+            CodiNum(i) = Mid(StringaseglinInNumeri, Posizione, 3)
+            Posizione += 3
         Next
         Call AzzeraContaROMANONumeri()
         Call AzzeraContaLATINONumeri()
@@ -613,13 +612,13 @@ Public Class Nervi
         Loop
         FileClose(1)
 
-        Dim Stringa As Integer = 0
+        Dim RigaRossa As Integer = 0
         FileOpen(7, "A13.txt", OpenMode.Input)       'Questo è il file con i codici della diagnosi FINALE.
         Do While Not EOF(7)
             ' The line is converted implicitly to Integer; a blank or non-numeric line throws
             ' here.
-            Stringa = LineInput(7)
-            DGVsintomi.Rows(Stringa).Cells(0).Style.ForeColor = Color.Red
+            RigaRossa = LineInput(7)
+            DGVsintomi.Rows(RigaRossa).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
     End Sub
