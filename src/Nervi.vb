@@ -34,7 +34,7 @@ Public Class Nervi
         Dim RigaLett As String = Nothing
 
         Call DiagnosticState.InitializeTexts()
-        Call PosizionaBottoniTirtom()
+        Call PosizionaBottoni()
 
         If Not RigheCaricate Then
             ' 292 rows, indices 0 to 291; 13.txt and the row numbers in Z13.txt, A13.txt and
@@ -97,10 +97,10 @@ Public Class Nervi
 
         ' Second layout pass: BHide is now AutoSize with its new text, so its right-aligned Left
         ' has to use the new width.
-        Call PosizionaBottoniTirtom()
+        Call PosizionaBottoni()
         ' This first repaints every row Black, so a state colour set earlier in Load is replaced;
         ' the restore and the FromSearch branch below reapply green.
-        Call AssegnaCodiceAdUnaStringaVariabile()
+        Call AssegnaColori()
         ' Comparing a String with Nothing treats Nothing as empty, so an empty TickedCodes also
         ' skips the restore.
         If DiagnosticState.TickedCodes <> Nothing Then
@@ -161,7 +161,7 @@ Public Class Nervi
     ''' twice in a group would count one tick twice. The five routines below do the same for groups
     ''' B to F.
     ''' </summary>
-    Private Sub AzzeraContaROMANONumeri()
+    Private Sub AzzeraContaA()
         A1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -177,7 +177,7 @@ Public Class Nervi
     End Sub
 
 
-    Private Sub AzzeraContaLATINONumeri()
+    Private Sub AzzeraContaB()
         B1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -192,7 +192,7 @@ Public Class Nervi
         Next
     End Sub
 
-    Private Sub AzzeraContaROMANOESADEC()
+    Private Sub AzzeraContaC()
         C1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -207,7 +207,7 @@ Public Class Nervi
         Next
     End Sub
 
-    Private Sub AzzeraContaROMAESADEC()
+    Private Sub AzzeraContaD()
         D1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -222,7 +222,7 @@ Public Class Nervi
         Next
     End Sub
 
-    Private Sub AzzeraContaESADECNumeri()
+    Private Sub AzzeraContaE()
         E1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -237,7 +237,7 @@ Public Class Nervi
         Next
     End Sub
 
-    Private Sub AzzeraContaAltroNumeri()
+    Private Sub AzzeraContaF()
         F1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -289,12 +289,12 @@ Public Class Nervi
             CodiNum(i) = Mid(StringaseglinInNumeri, Posizione, 3)
             Posizione += 3
         Next
-        Call AzzeraContaROMANONumeri()
-        Call AzzeraContaLATINONumeri()
-        Call AzzeraContaROMANOESADEC()
-        Call AzzeraContaROMAESADEC()
-        Call AzzeraContaESADECNumeri()
-        Call AzzeraContaAltroNumeri()
+        Call AzzeraContaA()
+        Call AzzeraContaB()
+        Call AzzeraContaC()
+        Call AzzeraContaD()
+        Call AzzeraContaE()
+        Call AzzeraContaF()
     End Sub
 
     ''' <summary>
@@ -458,7 +458,7 @@ Public Class Nervi
     ''' BDeseleziona starts at 155 and Button2 at 290. BHide sits 10 pixels from the right edge.
     ''' Me.Height is the outer height, caption and border included.
     ''' </summary>
-    Private Sub PosizionaBottoniTirtom()
+    Private Sub PosizionaBottoni()
         DGVsintomi.Left = 20
         DGVsintomi.Top = 132
 
@@ -594,7 +594,7 @@ Public Class Nervi
     ''' Sets base colours: all rows Black on Gainsboro, then rows listed in Z13.txt DimGray, then
     ''' rows in A13.txt Red. Red comes last, so a row listed in both files ends Red.
     ''' </summary>
-    Private Sub AssegnaCodiceAdUnaStringaVariabile()
+    Private Sub AssegnaColori()
         Dim B As Integer = 0
         For B = 0 To DGVsintomi.Rows.Count - 1
             DGVsintomi.Rows(B).Cells(0).Style.ForeColor = Color.Black
