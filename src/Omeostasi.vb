@@ -15,11 +15,11 @@ Public Class Omeostasi
     Dim Contatore_D As Integer = 0
     Dim Contatore_E As Integer = 0
     Dim Contatore_F As Integer = 0
-    Dim Choice As Boolean = False
+    Dim RigheCaricate As Boolean = False
 
     Private Sub Omeostasi_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim Interlinea As String = Nothing
+        Dim CodiceRiga As String = Nothing
         Dim Fila As Integer = 0
 
 
@@ -30,7 +30,7 @@ Public Class Omeostasi
 
 
         'caricamento delle righe
-        If Choice = False Then
+        If RigheCaricate = False Then
             ' 218 rows (0 to 217) are created before any text is loaded; later code indexes rows
             ' directly by number.
             For r As Integer = 0 To 217
@@ -75,9 +75,9 @@ Public Class Omeostasi
         LblSfondo.Left = DGVsintomi.Left - 7
 
         'Caricamento elenco
-        Dim Volume As New Computer
+        Dim MioComputer As New Computer
         Dim MioElenco As System.IO.StreamReader
-        MioElenco = Volume.FileSystem.OpenTextFileReader("10.txt")
+        MioElenco = MioComputer.FileSystem.OpenTextFileReader("10.txt")
         Dim c As Integer = 0
 
         ' Every line of 10.txt fills the next row, so the file must not have more lines than the
@@ -86,15 +86,15 @@ Public Class Omeostasi
             DGVsintomi.Rows(c).Cells(0).Value = MioElenco.ReadLine()
             ' Column 2 holds the row's code: its index in upper-case hex. Code strings in the
             ' vector methods must use the same upper-case form.
-            Interlinea = Hex(c)
+            CodiceRiga = Hex(c)
 
 
             ' Padding to two digits lets codes be cut from a string in fixed pairs. Row 10 gives
             ' Hex "A", stored as "0A". The last of 218 rows, row 217, gives "D9".
-            If Interlinea.Length = 1 Then
-                Interlinea = "0" & Interlinea
+            If CodiceRiga.Length = 1 Then
+                CodiceRiga = "0" & CodiceRiga
             End If
-            DGVsintomi.Rows(c).Cells(2).Value = Interlinea
+            DGVsintomi.Rows(c).Cells(2).Value = CodiceRiga
             c = c + 1
         Loop
 
@@ -185,7 +185,7 @@ Public Class Omeostasi
         Else
             'lancio ZLibro
             Try
-                Dim Sound As String = Nothing
+                Dim NomeFile As String = Nothing
                 Dim Indicapunto As String = Nothing
                 ' Takes the leading digits and dots of the row text, up to 20 characters, and
                 ' stops at the first other character. "10.1.1 High altitude headache" gives
@@ -194,9 +194,9 @@ Public Class Omeostasi
                     Indicapunto = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, c, 1)
                     Select Case Indicapunto
                         Case "0" To "9"
-                            Sound = Sound & Indicapunto
+                            NomeFile = NomeFile & Indicapunto
                         Case "."
-                            Sound = Sound & Indicapunto
+                            NomeFile = NomeFile & Indicapunto
                         Case Else
                             Exit For
                     End Select
@@ -205,7 +205,7 @@ Public Class Omeostasi
                 Visible = False
 
                 Dim myLibro As New ZLibro
-                myLibro.RTBLibro.LoadFile(Sound & ".rtf")
+                myLibro.RTBLibro.LoadFile(NomeFile & ".rtf")
                 myLibro.ShowDialog()
                 Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
@@ -645,8 +645,8 @@ Public Class Omeostasi
             myRisultatoDiagnosi.LblDiagnosi.Text = VerificaDG()
             myRisultatoDiagnosi.ShowDialog()
         Else
-            Dim myRisultatoDiagnosi2 As New DiagnosiT
-            myRisultatoDiagnosi2.ShowDialog()
+            Dim myRisultatoDiagnosi As New DiagnosiT
+            myRisultatoDiagnosi.ShowDialog()
         End If
 
     End Sub
@@ -770,9 +770,9 @@ Public Class Omeostasi
 
     Private Sub LblMigraine_Click(sender As Object, e As EventArgs) Handles LblMigraine.Click
         Visible = False
-        Dim MioLibro10 As New ZLibro
-        MioLibro10.RTBLibro.LoadFile("10..rtf")
-        MioLibro10.ShowDialog()
+        Dim myLibro As New ZLibro
+        myLibro.RTBLibro.LoadFile("10..rtf")
+        myLibro.ShowDialog()
         Visible = True
     End Sub
     Private Sub Sub_Vectorg1()
