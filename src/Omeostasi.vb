@@ -4,11 +4,11 @@ Imports Microsoft.VisualBasic.Devices
 Imports App
 Public Class Omeostasi
     ''' <summary>
-    ''' Ricerca_X has slots 0 to 90 and Ricerca_XX has slots 0 to 140. The counter and reset loops
+    ''' Lettere has slots 0 to 90 and Codici has slots 0 to 140. The counter and reset loops
     ''' are written against these bounds.
     ''' </summary>
-    Dim Ricerca_X() As String = New String(90) {}
-    Dim Ricerca_XX() As String = New String(140) {}
+    Dim Lettere() As String = New String(90) {}
+    Dim Codici() As String = New String(140) {}
     Dim Contatore_A As Integer = 0
     Dim Contatore_B As Integer = 0
     Dim Contatore_C As Integer = 0
@@ -225,7 +225,7 @@ Public Class Omeostasi
 
         ' Contatore_A is the number of ticked rows whose code sits in a slot tagged "A". With tags
         ' "ABCC" and codes "04060809", ticking the rows coded 08 and 09 gives Contatore_C = 2.
-        ' Only the first 91 slots are scanned, matching the size of Ricerca_X. Sub_ContB to
+        ' Only the first 91 slots are scanned, matching the size of Lettere. Sub_ContB to
         ' Sub_ContF repeat this for their letters.
         Contatore_A = 0
 
@@ -234,8 +234,8 @@ Public Class Omeostasi
             If DGVsintomi.Rows(c).Cells(1).Value = Chr(252) Then
                 Dim X As Integer = 0
                 Do
-                    If Ricerca_X(X) = "A" Then
-                        If Ricerca_XX(X) = DGVsintomi.Rows(c).Cells(2).Value Then
+                    If Lettere(X) = "A" Then
+                        If Codici(X) = DGVsintomi.Rows(c).Cells(2).Value Then
                             Contatore_A = Contatore_A + 1
                         End If
                     End If
@@ -253,8 +253,8 @@ Public Class Omeostasi
             If DGVsintomi.Rows(c).Cells(1).Value = Chr(252) Then
                 Dim X As Integer = 0
                 Do
-                    If Ricerca_X(X) = "B" Then
-                        If Ricerca_XX(X) = DGVsintomi.Rows(c).Cells(2).Value Then
+                    If Lettere(X) = "B" Then
+                        If Codici(X) = DGVsintomi.Rows(c).Cells(2).Value Then
                             Contatore_B = Contatore_B + 1
                         End If
                     End If
@@ -272,8 +272,8 @@ Public Class Omeostasi
             If DGVsintomi.Rows(c).Cells(1).Value = Chr(252) Then
                 Dim X As Integer = 0
                 Do
-                    If Ricerca_X(X) = "C" Then
-                        If Ricerca_XX(X) = DGVsintomi.Rows(c).Cells(2).Value Then
+                    If Lettere(X) = "C" Then
+                        If Codici(X) = DGVsintomi.Rows(c).Cells(2).Value Then
                             Contatore_C = Contatore_C + 1
                         End If
                     End If
@@ -291,8 +291,8 @@ Public Class Omeostasi
             If DGVsintomi.Rows(c).Cells(1).Value = Chr(252) Then
                 Dim X As Integer = 0
                 Do
-                    If Ricerca_X(X) = "D" Then
-                        If Ricerca_XX(X) = DGVsintomi.Rows(c).Cells(2).Value Then
+                    If Lettere(X) = "D" Then
+                        If Codici(X) = DGVsintomi.Rows(c).Cells(2).Value Then
                             Contatore_D = Contatore_D + 1
                         End If
                     End If
@@ -310,8 +310,8 @@ Public Class Omeostasi
             If DGVsintomi.Rows(c).Cells(1).Value = Chr(252) Then
                 Dim X As Integer = 0
                 Do
-                    If Ricerca_X(X) = "E" Then
-                        If Ricerca_XX(X) = DGVsintomi.Rows(c).Cells(2).Value Then
+                    If Lettere(X) = "E" Then
+                        If Codici(X) = DGVsintomi.Rows(c).Cells(2).Value Then
                             Contatore_E = Contatore_E + 1
                         End If
                     End If
@@ -329,8 +329,8 @@ Public Class Omeostasi
             If DGVsintomi.Rows(c).Cells(1).Value = Chr(252) Then
                 Dim X As Integer = 0
                 Do
-                    If Ricerca_X(X) = "F" Then
-                        If Ricerca_XX(X) = DGVsintomi.Rows(c).Cells(2).Value Then
+                    If Lettere(X) = "F" Then
+                        If Codici(X) = DGVsintomi.Rows(c).Cells(2).Value Then
                             Contatore_F = Contatore_F + 1
                         End If
                     End If
@@ -354,37 +354,37 @@ Public Class Omeostasi
 
 
     'Sequenza X
-    Private Sub Sub_XXXX(ByVal Ricerca_X1 As String)
+    Private Sub Sub_CaricaLettere(ByVal ElencoLettere As String)
         ' Letter tags for the next search. Letter i goes with the two-character row code at slot i
-        ' set by Sub_XXXXX, so both strings must list the same number of entries in the same
-        ' order. This must be called before Sub_XXXXX, because Sub_XXXXX recounts using whatever
-        ' tags are here. At most 91 letters fit.
+        ' set by Sub_CaricaCodici, so both strings must list the same number of entries in the same
+        ' order. This must be called before Sub_CaricaCodici, because Sub_CaricaCodici recounts
+        ' using whatever tags are here. At most 91 letters fit.
         Dim Num As Integer = 0
         Do
-            Ricerca_X(Num) = Nothing
+            Lettere(Num) = Nothing
             Num = Num + 1
         Loop While Num < 91
-        For Num2 As Integer = 0 To Ricerca_X1.Length - 1
-            Ricerca_X(Num2) = Mid(Ricerca_X1, Num2 + 1, 1)
+        For Num2 As Integer = 0 To ElencoLettere.Length - 1
+            Lettere(Num2) = Mid(ElencoLettere, Num2 + 1, 1)
         Next
     End Sub
     ''' <summary>
     ''' Splits the code string into two-character row codes, then recounts every letter group
     ''' against the current ticks. For example, "04060809" becomes "04", "06", "08", "09".
     ''' </summary>
-    Private Sub Sub_XXXXX(ByVal Ricerca_XX1 As String)
-        Dim N2 As Integer = 1
+    Private Sub Sub_CaricaCodici(ByVal ElencoCodici As String)
+        Dim Posizione As Integer = 1
         Dim Num As Integer = 0
         Do
-            Ricerca_XX(Num) = Nothing
+            Codici(Num) = Nothing
             Num = Num + 1
         Loop While Num < 141
         ' This runs once per character, not once per pair, so slots past the last pair are written
-        ' too. Their letter slots in Ricerca_X are cleared, so they never count. The code string
+        ' too. Their letter slots in Lettere are cleared, so they never count. The code string
         ' can be at most 141 characters before the index overflows.
-        For Num2 As Integer = 0 To Ricerca_XX1.Length - 1
-            Ricerca_XX(Num2) = Mid(Ricerca_XX1, N2, 2)
-            N2 = N2 + 2
+        For Num2 As Integer = 0 To ElencoCodici.Length - 1
+            Codici(Num2) = Mid(ElencoCodici, Posizione, 2)
+            Posizione = Posizione + 2
         Next
         ' All six counters are rebuilt on every call, so each vector method sees counts for its
         ' own letter/code table only.
@@ -776,8 +776,8 @@ Public Class Omeostasi
         Visible = True
     End Sub
     Private Sub Sub_Vectorg1()
-        Sub_XXXX("ABCC")
-        Sub_XXXXX("04060809")
+        Sub_CaricaLettere("ABCC")
+        Sub_CaricaCodici("04060809")
         ' The parentheses are needed because And binds tighter than Or. The rule is A together
         ' with B or at least one C.
         If Contatore_A = 1 And (Contatore_B = 1 Or Contatore_C >= 1) Then
@@ -787,8 +787,8 @@ Public Class Omeostasi
     End Sub
 
     Private Sub Sub_VectorVg2()
-        Sub_XXXX("ABCCDDD")
-        Sub_XXXXX("0E101213151617")
+        Sub_CaricaLettere("ABCCDDD")
+        Sub_CaricaCodici("0E101213151617")
 
         ' The rule is A plus any two of three groups: B, at least one C, or at least two of the
         ' three D codes.
@@ -802,8 +802,8 @@ Public Class Omeostasi
     End Sub
 
     Private Sub Vector_VGB()
-        Sub_XXXX("ABCCDDD")
-        Sub_XXXXX("1C1E2021232425")
+        Sub_CaricaLettere("ABCCDDD")
+        Sub_CaricaCodici("1C1E2021232425")
 
         If Contatore_A = 1 And Contatore_B = 1 And Contatore_C >= 1 Then
             Sub_AggVX("10.1.2 Headache attributed to aeroplane travel")
@@ -816,8 +816,8 @@ Public Class Omeostasi
 
     Private Sub Vector_VGR()
 
-        Sub_XXXX("AABCDDEEEEE")
-        Sub_XXXXX("2B2C2E3032333536373839")
+        Sub_CaricaLettere("AABCDDEEEEE")
+        Sub_CaricaCodici("2B2C2E3032333536373839")
 
         If Contatore_A = 2 Then
             ' Both A codes are required. Any one of B, C, D or an E code then qualifies, but
@@ -830,8 +830,8 @@ Public Class Omeostasi
     End Sub
 
     Private Sub Vector_gw2r()
-        Sub_XXXX("ABCCDEEEF")
-        Sub_XXXXX("3E404243454748494A")
+        Sub_CaricaLettere("ABCCDEEEF")
+        Sub_CaricaCodici("3E404243454748494A")
 
         ' The rule is A plus any two of five groups: B, at least one C, D, all three E codes, or
         ' F. The ten branches are every pair of the five.
@@ -871,8 +871,8 @@ Public Class Omeostasi
     End Sub
 
     Private Sub Vector_VGw2b()
-        Sub_XXXX("ABCCD")
-        Sub_XXXXX("4F51535455")
+        Sub_CaricaLettere("ABCCD")
+        Sub_CaricaCodici("4F51535455")
         If Contatore_A = 1 Then
             If Contatore_B = 1 And Contatore_C >= 1 Then
                 Sub_AggVX("10.2 Dialysis headache")
@@ -890,8 +890,8 @@ Public Class Omeostasi
         'ARTERIAIPERTENSIONE
 
 
-        Sub_XXXX("ABCC")
-        Sub_XXXXX("5A5C5E5F")
+        Sub_CaricaLettere("ABCC")
+        Sub_CaricaCodici("5A5C5E5F")
         ' The rule is A together with B or at least one C.
         If Contatore_A = 1 Then
             If Contatore_B = 1 Or Contatore_C >= 1 Then
@@ -905,8 +905,8 @@ Public Class Omeostasi
     'arterial hypertension
 
     Private Sub vector_vg4()
-        Sub_XXXX("ABCCDDDDE")
-        Sub_XXXXX("646668696B6C6D6E6F")
+        Sub_CaricaLettere("ABCCDDDDE")
+        Sub_CaricaCodici("646668696B6C6D6E6F")
         ' The rule is A plus any two of four groups: B, at least one C, at least one D, or E. The
         ' six branches cover every pair.
         If Contatore_A = 1 Then
@@ -938,8 +938,8 @@ Public Class Omeostasi
 
         Ricerca_VectAGG = "10.3.2 Headache attributed to hypertensive crisis without hypertensive encephalopathy"
 
-        Sub_XXXX("AABCCDDD")
-        Sub_XXXXX("7576787A7B7D7E7F")
+        Sub_CaricaLettere("AABCCDDD")
+        Sub_CaricaCodici("7576787A7B7D7E7F")
 
         ' Contatore_A = 2 means both A codes must be ticked.
         If Contatore_A = 2 Then
@@ -962,8 +962,8 @@ Public Class Omeostasi
 
         Ricerca_VectAGG = "10.3.3 Headache attributed to hypertensive encephalopathy"
 
-        Sub_XXXX("ABCCDDD")
-        Sub_XXXXX("848688898B8C8D")
+        Sub_CaricaLettere("ABCCDDD")
+        Sub_CaricaCodici("848688898B8C8D")
 
         If Contatore_A = 1 Then
             If Contatore_B = 1 And Contatore_C >= 1 Then
@@ -986,8 +986,8 @@ Public Class Omeostasi
 
         Ricerca_VectAGG = "10.3.4 Headache attributed to pre-eclampsia or eclampsia"
 
-        Sub_XXXX("AABCCDDD")
-        Sub_XXXXX("9192949697999A9B")
+        Sub_CaricaLettere("AABCCDDD")
+        Sub_CaricaCodici("9192949697999A9B")
 
         If Contatore_A = 2 Then
             If Contatore_B = 1 And Contatore_C >= 1 Then
@@ -1006,8 +1006,8 @@ Public Class Omeostasi
         Dim Ricerca_VectAGG As String = Nothing
 
         Ricerca_VectAGG = "10.3.5 Headache attributed to autonomic dysreflexia"
-        Sub_XXXX("ABCCDDDD")
-        Sub_XXXXX("A0A2A4A5A7A8A9AA")
+        Sub_CaricaLettere("ABCCDDDD")
+        Sub_CaricaCodici("A0A2A4A5A7A8A9AA")
 
         If Contatore_A = 1 Then
             If Contatore_B = 1 And Contatore_C >= 1 Then
@@ -1029,8 +1029,8 @@ Public Class Omeostasi
         Dim Ricerca_VectAGG As String = Nothing
 
         Ricerca_VectAGG = "10.4 Headache attributed to hypothyroidism"
-        Sub_XXXX("ABCCDD")
-        Sub_XXXXX("AFB1B3B4B6B7")
+        Sub_CaricaLettere("ABCCDD")
+        Sub_CaricaCodici("AFB1B3B4B6B7")
 
         If Contatore_A = 1 Then
             If Contatore_B = 1 And Contatore_C >= 1 Then
@@ -1050,8 +1050,8 @@ Public Class Omeostasi
     Private Sub vector_vg11()
         'jejunio
 
-        Sub_XXXX("AABB")
-        Sub_XXXXX("BBBCBEBF")
+        Sub_CaricaLettere("AABB")
+        Sub_CaricaCodici("BBBCBEBF")
         ' All four listed codes must be ticked.
         If Contatore_A = 2 And Contatore_B = 2 Then
             Sub_AggVX("10.5 Headache attributed to fasting")
@@ -1063,8 +1063,8 @@ Public Class Omeostasi
         Dim Ricerca_VectAGG As String = Nothing
 
         Ricerca_VectAGG = "10.6 Cardiac cephalalgia"
-        Sub_XXXX("ABCCDDDDE")
-        Sub_XXXXX("C4C6C8C9CBCCCDCECF")
+        Sub_CaricaLettere("ABCCDDDDE")
+        Sub_CaricaCodici("C4C6C8C9CBCCCDCECF")
 
         If Contatore_A = 1 Then
             If Contatore_B = 1 And Contatore_C >= 1 Then
@@ -1091,8 +1091,8 @@ Public Class Omeostasi
     Private Sub vector_vg13()
         'Diversaomeostasidisorder
 
-        Sub_XXXX("ABBB")
-        Sub_XXXXX("D4D6D7D8")
+        Sub_CaricaLettere("ABBB")
+        Sub_CaricaCodici("D4D6D7D8")
         ' The rule is A plus at least one of the three B codes.
         If Contatore_A = 1 And Contatore_B >= 1 Then
             Sub_AggVX("10.7 Headache attributed to other disorder of homeostasis")
