@@ -458,11 +458,11 @@ Public Class Omeostasi
         Next
 
 
-        ' Each line is a row index. Val followed by CInt tolerates trailing text, while A10.txt
+        ' Each line is a row index. Val tolerates trailing text, while A10.txt
         ' and QA10.txt rely on implicit conversion of the whole line. Any index above 217 throws.
         FileOpen(1, "Z10.txt", OpenMode.Input)
         Do Until EOF(1)
-            Fila = CInt(Val(LineInput(1)))
+            Fila = Val(LineInput(1))
             DGVsintomi.Rows(Fila).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
@@ -629,8 +629,8 @@ Public Class Omeostasi
         vector_vg3()
         vector_vg4()
         vector_VG5()
-        Vector_VG7()
-        vector_VG8()
+        VECTOR_vg7()
+        Vector_VG8()
         Vector_VG9()
         vector_vg10()
         vector_vg11()
