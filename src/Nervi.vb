@@ -32,10 +32,9 @@ Public Class Nervi
 
     Private Sub Nervi_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim RigaLett As String = Nothing
-        Dim quanti As Integer = 0
 
         Call DiagnosticState.InitializeTexts()
-        Call PosizionaBottoniTirtom()
+        Call PosizionaBottoni()
 
         If Not RigheCaricate Then
             ' 292 rows, indices 0 to 291; 13.txt and the row numbers in Z13.txt, A13.txt and
@@ -69,22 +68,22 @@ Public Class Nervi
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
 
-        Dim Compu As New Microsoft.VisualBasic.Devices.Computer
+        Dim MioComputer As New Microsoft.VisualBasic.Devices.Computer
         Dim fp As System.IO.StreamReader
         ' Relative path, resolved against the current directory; line i of the file becomes the
         ' text of row i.
-        fp = Compu.FileSystem.OpenTextFileReader("13.txt")
-        Dim i4 As Integer = 0
+        fp = MioComputer.FileSystem.OpenTextFileReader("13.txt")
+        Dim Riga As Integer = 0
         Do Until fp.EndOfStream
-            DGVsintomi.Rows(i4).Cells(0).Value = fp.ReadLine()
+            DGVsintomi.Rows(Riga).Cells(0).Value = fp.ReadLine()
             ' Row index as hex, left-padded to three characters: row 10 gets "00A", row 26 "01A",
             ' row 291 "123". Codes in the rule strings must use this form in upper case, since
             ' matching is plain string equality.
-            RigaLett = Hex(i4)
+            RigaLett = Hex(Riga)
             If RigaLett.Length = 1 Then RigaLett = "00" & RigaLett
             If RigaLett.Length = 2 Then RigaLett = "0" & RigaLett
-            DGVsintomi.Rows(i4).Cells(2).Value = RigaLett
-            i4 += 1
+            DGVsintomi.Rows(Riga).Cells(2).Value = RigaLett
+            Riga += 1
         Loop
         fp.Close()
 
@@ -98,10 +97,10 @@ Public Class Nervi
 
         ' Second layout pass: BHide is now AutoSize with its new text, so its right-aligned Left
         ' has to use the new width.
-        Call PosizionaBottoniTirtom()
+        Call PosizionaBottoni()
         ' This first repaints every row Black, so a state colour set earlier in Load is replaced;
         ' the restore and the FromSearch branch below reapply green.
-        Call AssegnaCodiceAdUnaStringaVariabile()
+        Call AssegnaColori()
         ' Comparing a String with Nothing treats Nothing as empty, so an empty TickedCodes also
         ' skips the restore.
         If DiagnosticState.TickedCodes <> Nothing Then
@@ -162,7 +161,7 @@ Public Class Nervi
     ''' twice in a group would count one tick twice. The five routines below do the same for groups
     ''' B to F.
     ''' </summary>
-    Private Sub AzzeraContaROMANONumeri()
+    Private Sub AzzeraContaA()
         A1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -178,7 +177,7 @@ Public Class Nervi
     End Sub
 
 
-    Private Sub AzzeraContaLATINONumeri()
+    Private Sub AzzeraContaB()
         B1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -193,7 +192,7 @@ Public Class Nervi
         Next
     End Sub
 
-    Private Sub AzzeraContaROMANOESADEC()
+    Private Sub AzzeraContaC()
         C1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -208,7 +207,7 @@ Public Class Nervi
         Next
     End Sub
 
-    Private Sub AzzeraContaROMAESADEC()
+    Private Sub AzzeraContaD()
         D1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -223,7 +222,7 @@ Public Class Nervi
         Next
     End Sub
 
-    Private Sub AzzeraContaESADECNumeri()
+    Private Sub AzzeraContaE()
         E1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -238,7 +237,7 @@ Public Class Nervi
         Next
     End Sub
 
-    Private Sub AzzeraContaAltroNumeri()
+    Private Sub AzzeraContaF()
         F1 = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -278,7 +277,7 @@ Public Class Nervi
     ''' and ticks on 021 and 022 add to B1.
     ''' </summary>
     Private Sub CodiceEsadecDivisoInNumeri(ByVal StringaseglinInNumeri As String)
-        Dim StrProvvisorio As Integer = 1
+        Dim Posizione As Integer = 1
         Dim Lung As Integer
         For k = 0 To 140
             CodiNum(k) = Nothing
@@ -287,15 +286,15 @@ Public Class Nervi
         For i As Integer = 0 To Lung
             ' Each index takes the next three characters; indices past the last code get an empty
             ' string, which matches no row code.
-            CodiNum(i) = Mid(StringaseglinInNumeri, StrProvvisorio, 3)
-            StrProvvisorio += 3
+            CodiNum(i) = Mid(StringaseglinInNumeri, Posizione, 3)
+            Posizione += 3
         Next
-        Call AzzeraContaROMANONumeri()
-        Call AzzeraContaLATINONumeri()
-        Call AzzeraContaROMANOESADEC()
-        Call AzzeraContaROMAESADEC()
-        Call AzzeraContaESADECNumeri()
-        Call AzzeraContaAltroNumeri()
+        Call AzzeraContaA()
+        Call AzzeraContaB()
+        Call AzzeraContaC()
+        Call AzzeraContaD()
+        Call AzzeraContaE()
+        Call AzzeraContaF()
     End Sub
 
     ''' <summary>
@@ -353,9 +352,9 @@ Public Class Nervi
                 ' The form stays hidden while the modal viewer is open; the other viewer handlers
                 ' follow the same pattern.
                 Me.Visible = False
-                Dim ApriPdf As New ZLibro
-                ApriPdf.RTBLibro.LoadFile(StringaMostrabile & ".rtf")
-                ApriPdf.ShowDialog()
+                Dim Libro As New ZLibro
+                Libro.RTBLibro.LoadFile(StringaMostrabile & ".rtf")
+                Libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
             Catch
@@ -378,10 +377,10 @@ Public Class Nervi
             End If
         Next
         Me.Visible = False
-        Dim PDF As New ZLibro
+        Dim Libro As New ZLibro
 
-        PDF.RTBLibro.LoadFile("BN.rtf")
-        PDF.ShowDialog()
+        Libro.RTBLibro.LoadFile("BN.rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -394,10 +393,10 @@ Public Class Nervi
             End If
         Next
         Me.Visible = False
-        Dim PDF As New ZLibro
+        Dim Libro As New ZLibro
 
-        PDF.RTBLibro.LoadFile("Working Groups.rtf")
-        PDF.ShowDialog()
+        Libro.RTBLibro.LoadFile("Working Groups.rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -459,7 +458,7 @@ Public Class Nervi
     ''' BDeseleziona starts at 155 and Button2 at 290. BHide sits 10 pixels from the right edge.
     ''' Me.Height is the outer height, caption and border included.
     ''' </summary>
-    Private Sub PosizionaBottoniTirtom()
+    Private Sub PosizionaBottoni()
         DGVsintomi.Left = 20
         DGVsintomi.Top = 132
 
@@ -500,10 +499,10 @@ Public Class Nervi
 
     Private Sub BHelp0_Click(sender As Object, e As EventArgs) Handles BHelp0.Click
         Me.Visible = False
-        Dim PDF As New ZLibro
+        Dim Libro As New ZLibro
         ' The same name the Red-row link builds for a row whose text starts with "13.".
-        PDF.RTBLibro.LoadFile("13..rtf")
-        PDF.ShowDialog()
+        Libro.RTBLibro.LoadFile("13..rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -595,7 +594,7 @@ Public Class Nervi
     ''' Sets base colours: all rows Black on Gainsboro, then rows listed in Z13.txt DimGray, then
     ''' rows in A13.txt Red. Red comes last, so a row listed in both files ends Red.
     ''' </summary>
-    Private Sub AssegnaCodiceAdUnaStringaVariabile()
+    Private Sub AssegnaColori()
         Dim B As Integer = 0
         For B = 0 To DGVsintomi.Rows.Count - 1
             DGVsintomi.Rows(B).Cells(0).Style.ForeColor = Color.Black
@@ -613,22 +612,22 @@ Public Class Nervi
         Loop
         FileClose(1)
 
-        Dim Stringa As Integer = 0
+        Dim RigaRossa As Integer = 0
         FileOpen(7, "A13.txt", OpenMode.Input)       'Questo è il file con i codici della diagnosi FINALE.
         Do While Not EOF(7)
             ' The line is converted implicitly to Integer; a blank or non-numeric line throws
             ' here.
-            Stringa = LineInput(7)
-            DGVsintomi.Rows(Stringa).Cells(0).Style.ForeColor = Color.Red
+            RigaRossa = LineInput(7)
+            DGVsintomi.Rows(RigaRossa).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
     End Sub
 
     Private Sub LblMigraine_Click(sender As System.Object, e As System.EventArgs) Handles LblMigraine.Click
         Me.Visible = False
-        Dim PDF As New ZLibro
-        PDF.RTBLibro.LoadFile("13..rtf")
-        PDF.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("13..rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
