@@ -8,8 +8,8 @@ Imports App
 ''' which the criteria lists refer to.
 ''' </summary>
 Public Class NonVessel
-    Dim A7() As String = New String(90) {}
-    Dim Z7() As String = New String(140) {}
+    Dim LettereCriteri() As String = New String(90) {}
+    Dim CodiciRighe() As String = New String(140) {}
     Dim A7count As Integer = 0
     Dim B7count As Integer = 0
     Dim C7count As Integer = 0
@@ -212,8 +212,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "A" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then A7count += 1
+                    If LettereCriteri(ik) = "A" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then A7count += 1
 
 
                     End If
@@ -231,8 +231,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "B" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then B7count += 1
+                    If LettereCriteri(ik) = "B" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then B7count += 1
 
 
                     End If
@@ -250,8 +250,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "C" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then C7count += 1
+                    If LettereCriteri(ik) = "C" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then C7count += 1
 
 
                     End If
@@ -269,8 +269,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "D" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then D7count += 1
+                    If LettereCriteri(ik) = "D" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then D7count += 1
 
 
                     End If
@@ -288,8 +288,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "E" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then E7count += 1
+                    If LettereCriteri(ik) = "E" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then E7count += 1
 
 
                     End If
@@ -307,8 +307,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "F" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then F7count += 1
+                    If LettereCriteri(ik) = "F" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then F7count += 1
 
 
                     End If
@@ -327,20 +327,20 @@ Public Class NonVessel
     Sub ClearA7(ByVal lettere As String)
         Dim ik As Integer
         For ik = 0 To 90
-            A7(ik) = Nothing
+            LettereCriteri(ik) = Nothing
 
 
         Next
         For ik = 0 To lettere.Length - 1
 
 
-            A7(ik) = Mid(lettere, ik + 1, 1)
+            LettereCriteri(ik) = Mid(lettere, ik + 1, 1)
         Next
     End Sub
 
     ''' <summary>
     ''' Splits the string into three-character row codes, aligned by position with the letters in
-    ''' A7. For example, "00400500600800900A" gives "004", "005", "006", "008", "009" and "00A".
+    ''' LettereCriteri. For example, "00400500600800900A" gives "004", "005", "006", "008", "009" and "00A".
     ''' Paired with "ABBCCC", 004 counts as A; 005 and 006 count as B; the last three count as C.
     ''' </summary>
     Sub ClearZ7(ByVal codici As String)
@@ -350,13 +350,13 @@ Public Class NonVessel
 
         i = 1
         For ik = 0 To 140
-            Z7(ik) = Nothing
+            CodiciRighe(ik) = Nothing
         Next
 
 
         For ik = 0 To codici.Length - 1
 
-            Z7(ik) = Mid(codici, i, 3)
+            CodiciRighe(ik) = Mid(codici, i, 3)
 
             i = i + 3
 
