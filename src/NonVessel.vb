@@ -16,9 +16,9 @@ Public Class NonVessel
     Dim D7count As Integer = 0
     Dim E7count As Integer = 0
     Dim F7count As Integer = 0
-    Dim Rett0 As Boolean = False
-    Dim Rett1 As Boolean = False
-    Dim Rett2 As Boolean = False
+    Dim Diagnosi7_1 As Boolean = False
+    Dim Diagnosi7_2 As Boolean = False
+    Dim RigheAggiunte As Boolean = False
 
 
 
@@ -28,7 +28,7 @@ Public Class NonVessel
         Dim computer As Microsoft.VisualBasic.Devices.Computer
         Dim reader As StreamReader
 
-        If Rett2 = False Then
+        If RigheAggiunte = False Then
             ' Makes rows 0 to 260 (261 rows). 7.txt may therefore hold at most 261 lines, one per
             ' row.
             For S = 0 To 260
@@ -392,8 +392,8 @@ Public Class NonVessel
 
 
         DiagnosticState.DiagnosisCount = 0
-        Rett0 = False
-        Rett1 = False
+        Diagnosi7_1 = False
+        Diagnosi7_2 = False
 
         For i = 0 To 200
             DiagnosticState.Diagnoses(i) = Nothing
@@ -645,8 +645,8 @@ Public Class NonVessel
     End Sub
 
     ''' <summary>
-    ''' The order of these checks matters. DiagnosisPQ013 sets Rett0 before the 7.1.x checks, which
-    ''' accept it in place of their own A criterion. DiagnosisPQ017 does the same with Rett1 for the
+    ''' The order of these checks matters. DiagnosisPQ013 sets Diagnosi7_1 before the 7.1.x checks, which
+    ''' accept it in place of their own A criterion. DiagnosisPQ017 does the same with Diagnosi7_2 for the
     ''' 7.2.x checks. CeleButton must run first so that flags and results from an earlier click do
     ''' not carry over.
     ''' </summary>
@@ -720,7 +720,7 @@ Public Class NonVessel
                 If C7count >= 2 Then
 
                     Memorizza1("7.1 Headache attributed to increased cerebrospinal fluid (CSF) pressure")
-                    Rett0 = True
+                    Diagnosi7_1 = True
 
 
                 End If
@@ -757,7 +757,7 @@ Public Class NonVessel
         ClearZ7("01A01B01D01F020")
 
 
-        If A7count = 1 Or Rett0 = True Then
+        If A7count = 1 Or Diagnosi7_1 = True Then
 
 
             If B7count = 1 Then
@@ -782,7 +782,7 @@ Public Class NonVessel
         ClearZ7("024025027028029")
 
 
-        If A7count = 1 Or Rett0 = True Then
+        If A7count = 1 Or Diagnosi7_1 = True Then
 
 
             If B7count >= 2 And C7count = 1 Then
@@ -803,7 +803,7 @@ Public Class NonVessel
         ClearZ7("02D02E030032033")
 
 
-        If A7count = 1 Or Rett0 = True Then
+        If A7count = 1 Or Diagnosi7_1 = True Then
 
 
             If (B7count = 1 Or C7count >= 1) And D7count = 1 Then
@@ -826,7 +826,7 @@ Public Class NonVessel
             If B7count = 1 Then
 
                 Memorizza1("7.2 Headache attributed to low cerebrospinal fluid (CSF) pressure")
-                Rett1 = True
+                Diagnosi7_2 = True
             End If
 
         End If
@@ -837,7 +837,7 @@ Public Class NonVessel
         ClearA7("ABB")
         ClearZ7("03F040041")
 
-        If A7count = 1 Or Rett1 = True Then
+        If A7count = 1 Or Diagnosi7_2 = True Then
 
             If B7count = 2 Then
 
@@ -852,7 +852,7 @@ Public Class NonVessel
         ClearA7("ABB")
         ClearZ7("045046047")
 
-        If A7count = 1 Or Rett1 = True Then
+        If A7count = 1 Or Diagnosi7_2 = True Then
 
             If B7count = 2 Then
 
@@ -867,7 +867,7 @@ Public Class NonVessel
         ClearA7("ABB")
         ClearZ7("04B04C04D")
 
-        If A7count = 1 Or Rett1 = True Then
+        If A7count = 1 Or Diagnosi7_2 = True Then
 
             If B7count >= 1 Then
 
