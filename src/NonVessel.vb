@@ -183,16 +183,16 @@ Public Class NonVessel
         ' ****************************************************
         '****A ricostruisce le code##  selezionati*********'
         '********************************************
-        Dim IX As Integer
-        IX = 1
+        Dim Posizione As Integer
+        Posizione = 1
         For K = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.TickedCodes, IX, 3) = DGVsintomi.Rows(K).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, Posizione, 3) = DGVsintomi.Rows(K).Cells(2).Value Then
 
 
                 DGVsintomi.Rows(K).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(K).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(K).Cells(1).Value = Chr(252)
-                IX = IX + 3
+                Posizione = Posizione + 3
 
             End If
         Next
@@ -388,7 +388,7 @@ Public Class NonVessel
     ''' <summary>
     ''' Diagnoses must hold at least 201 entries, because this loop clears indexes 0 to 200.
     ''' </summary>
-    Private Sub CeleButton()
+    Private Sub AzzeraDiagnosi()
 
 
         DiagnosticState.DiagnosisCount = 0
@@ -417,17 +417,17 @@ Public Class NonVessel
 
                 valore = Nothing
 
-                Dim N1 As String
-                Dim N2 As String
-                N1 = Nothing
-                N2 = Nothing
+                Dim Numero As String
+                Dim Carattere As String
+                Numero = Nothing
+                Carattere = Nothing
                 For I = 1 To 20
-                    N2 = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, I, 1)
-                    Select Case N2
+                    Carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, I, 1)
+                    Select Case Carattere
                         Case "0" To "9"
-                            N1 = N1 + N2
+                            Numero = Numero + Carattere
                         Case "."
-                            N1 = N1 + N2
+                            Numero = Numero + Carattere
                         Case Else
                             Exit For
 
@@ -436,7 +436,7 @@ Public Class NonVessel
 
                 Next
 
-                valore = N1
+                valore = Numero
 
 
                 Me.Visible = 0
@@ -538,15 +538,15 @@ Public Class NonVessel
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Visible = 0
 
-        Dim logo As New Contatti
+        Dim FormContatti As New Contatti
 
-        logo.LblChairman.Text = "Working group on headache attributed to non-vascular intracranial disorder." & vbCrLf &
+        FormContatti.LblChairman.Text = "Working group on headache attributed to non-vascular intracranial disorder." & vbCrLf &
                                 "Chairman: AB Sample" & vbCrLf &
                                 "[USA]" & vbCrLf &
                                 "chair.person@workgroup.example"
 
 
-        logo.ShowDialog()
+        FormContatti.ShowDialog()
 
 
         Me.Visible = 1
@@ -647,11 +647,11 @@ Public Class NonVessel
     ''' <summary>
     ''' The order of these checks matters. DiagnosisPQ013 sets Diagnosi7_1 before the 7.1.x checks, which
     ''' accept it in place of their own A criterion. DiagnosisPQ017 does the same with Diagnosi7_2 for the
-    ''' 7.2.x checks. CeleButton must run first so that flags and results from an earlier click do
+    ''' 7.2.x checks. AzzeraDiagnosi must run first so that flags and results from an earlier click do
     ''' not carry over.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-        CeleButton()
+        AzzeraDiagnosi()
 
         DiagnosisPQ013()
         DiagnosisPQ0136()
@@ -1363,18 +1363,18 @@ Public Class NonVessel
         BDeseleziona.ForeColor = Color.ForestGreen
 
         Me.Cursor = Cursors.Hand
-        Dim Z As Integer = 0
+        Dim NumeroSelezionati As Integer = 0
 
 
         For I = 0 To DGVsintomi.Rows.Count - 1
 
             If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then
 
-                Z = Z + 1
+                NumeroSelezionati = NumeroSelezionati + 1
 
             End If
         Next
-        If Z > 0 Then
+        If NumeroSelezionati > 0 Then
 
 
             LblHelp.Text = "Click to reset all diagnostic criteria selected so far"
@@ -1425,14 +1425,14 @@ Public Class NonVessel
     Private Function TestoDiagnosi() As String
 
 
-        Dim Z As Integer = 0
+        Dim NumeroSelezionati As Integer = 0
 
         For I = 0 To DGVsintomi.Rows.Count - 1
 
-            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then Z = Z + 1
+            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then NumeroSelezionati = NumeroSelezionati + 1
 
         Next
-        If Z = 0 Then
+        If NumeroSelezionati = 0 Then
             Return DiagnosticState.NoCriteriaMessage
         Else
             Return DiagnosticState.NoDiagnosisMessage
@@ -1444,8 +1444,8 @@ Public Class NonVessel
 
         Me.Visible = False
 
-        Dim Form5 As New Hide
-        Form5.ShowDialog()
+        Dim FormHide As New Hide
+        FormHide.ShowDialog()
 
         Me.Visible = True
     End Sub
@@ -1459,9 +1459,9 @@ Public Class NonVessel
 
         If DiagnosticState.FromSearch = False Then
 
-            Dim Form7 As New Ricerca
+            Dim FormRicerca As New Ricerca
 
-            Form7.ShowDialog()
+            FormRicerca.ShowDialog()
 
         End If
 
