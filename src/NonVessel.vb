@@ -83,15 +83,13 @@ Public Class NonVessel
         LblSfondo.Left = DGVsintomi.Left - 7
 
 
-        Dim inputString As String
         computer = New Microsoft.VisualBasic.Devices.Computer
         reader = computer.FileSystem.OpenTextFileReader("7.txt")
         K = 0
         Do While reader.EndOfStream = False
-            inputString = reader.ReadLine
 
 
-            DGVsintomi.Rows(K).Cells(0).Value = inputString
+            DGVsintomi.Rows(K).Cells(0).Value = reader.ReadLine
             ' The row code is the row index in hex, left-padded to three digits. For example, 10
             ' gives "00A" and 260 gives "104". The criteria lists in the Diagnosis methods use
             ' these codes.
@@ -143,8 +141,7 @@ Public Class NonVessel
             K = 0
             While (EOF(2) = False)
 
-                riga = LineInput(2)
-                K = riga
+                K = LineInput(2)
                 DGVsintomi.Rows(K).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(K).Cells(1).Value = Chr(252)
 
@@ -404,7 +401,6 @@ Public Class NonVessel
 
     Private Sub DGVsintomi_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
 
-        Dim valore As String
 
         Dim I As Integer
 
@@ -415,7 +411,6 @@ Public Class NonVessel
 
             Try
 
-                valore = Nothing
 
                 Dim Numero As String
                 Dim Carattere As String
@@ -436,14 +431,13 @@ Public Class NonVessel
 
                 Next
 
-                valore = Numero
 
 
                 Me.Visible = 0
 
                 Dim FormLibro1 As New ZLibro()
 
-                FormLibro1.RTBLibro.LoadFile(valore & ".rtf")
+                FormLibro1.RTBLibro.LoadFile(Numero & ".rtf")
 
 
                 FormLibro1.ShowDialog()
