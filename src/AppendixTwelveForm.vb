@@ -97,11 +97,11 @@ Public Class AppendixTwelveForm
         ' throws.
         If DiagnosticState.FromSearch Then
             FileOpen(2, "QAY12.txt", OpenMode.Input)
-            Dim h As Integer = 0
+            Dim Riga As Integer = 0
             Do Until EOF(2)
-                h = LineInput(2)
-                DGVsintomi.Rows(h).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(h).Cells(1).Value = Chr(252)
+                Riga = LineInput(2)
+                DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(Riga).Cells(1).Value = Chr(252)
             Loop
             FileClose(2)
         Else
@@ -290,9 +290,9 @@ Public Class AppendixTwelveForm
         LblHelp.Visible = False
     End Sub
 
-    Private Sub AggiungiNumber(ByVal a As String)
+    Private Sub AggiungiNumber(ByVal Diagnosi As String)
         ' Appends at DiagnosisCount, so AzzeraIndice must run first for entries to start at slot 0.
-        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = a
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = Diagnosi
         DiagnosticState.DiagnosisCount += 1
 
     End Sub
@@ -309,15 +309,15 @@ Public Class AppendixTwelveForm
     End Sub
 
 
-    Private Sub CaricaSelect(ByVal Select90 As String)
+    Private Sub CaricaSelect(ByVal Codici As String)
         Dim n As Integer = 1
         For y = 0 To 140
             CodSelect(y) = Nothing
         Next
         ' The loop runs Length times while taking two characters per slot, so slots past Length/2
         ' get empty strings. With the rules here these slots have no letter and are never counted.
-        For i = 0 To Select90.Length - 1
-            CodSelect(i) = Mid(Select90, n, 2)
+        For i = 0 To Codici.Length - 1
+            CodSelect(i) = Mid(Codici, n, 2)
             n += 2
         Next
         ' The counts read CodDiagnosis, so CaricaDiagnosis must be called before CaricaSelect.
@@ -345,14 +345,14 @@ Public Class AppendixTwelveForm
         BDeseleziona.ForeColor = Color.ForestGreen
 
         Me.Cursor = Cursors.Hand
-        Dim h As Integer = 0
+        Dim NumeroSelezionati As Integer = 0
         Dim i As Integer
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                h += 1
+                NumeroSelezionati += 1
             End If
         Next
-        If h > 0 Then
+        If NumeroSelezionati > 0 Then
             LblHelp.Text = "Click to reset all diagnostic criteria selected so far"
             LblHelp.Top = BDeseleziona.Top - LblHelp.Height
             LblHelp.Left = BDeseleziona.Left - (LblHelp.Width - BDeseleziona.Width) \ 2
@@ -425,10 +425,10 @@ Public Class AppendixTwelveForm
                 DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(y).Cells(2).Value
             End If
         Next
-        Dim i As New Indice
+        Dim FinestraIndice As New Indice
         Me.Visible = False
         ' This form stays hidden after the index dialog closes.
-        i.ShowDialog()
+        FinestraIndice.ShowDialog()
     End Sub
 
     Private Sub Apri_Gruppi(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -451,13 +451,13 @@ Public Class AppendixTwelveForm
     ''' is cleared afterwards so it is restored only once.
     ''' </summary>
     Private Sub CriteriaDA12()
-        Dim s As Integer = 1
+        Dim Posizione As Integer = 1
         For i = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.TickedCodes, s, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, Posizione, 2) = DGVsintomi.Rows(i).Cells(2).Value Then
                 DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(i).Cells(1).Value = Chr(252)
-                s += 2
+                Posizione += 2
             End If
         Next
         DiagnosticState.TickedCodes = Nothing
@@ -485,19 +485,19 @@ Public Class AppendixTwelveForm
         Next
         ' File numbers 1, 2 and 7 must not be open elsewhere when these files are read.
         FileOpen(1, "ZA12.txt", OpenMode.Input)
-        Dim ColoreGrigio As Integer
+        Dim RigaGrigia As Integer
         Do Until EOF(1)
-            ColoreGrigio = CInt(Val(LineInput(1)))
+            RigaGrigia = CInt(Val(LineInput(1)))
 
-            DGVsintomi.Rows(ColoreGrigio).Cells(0).Style.ForeColor = Color.DimGray
+            DGVsintomi.Rows(RigaGrigia).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
 
         FileOpen(7, "AA12.txt", OpenMode.Input)
-        Dim ColoreRosso As Integer
+        Dim RigaRossa As Integer
         Do Until EOF(7)
-            ColoreRosso = LineInput(7)
-            DGVsintomi.Rows(ColoreRosso).Cells(0).Style.ForeColor = Color.Red
+            RigaRossa = LineInput(7)
+            DGVsintomi.Rows(RigaRossa).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
     End Sub
