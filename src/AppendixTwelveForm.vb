@@ -15,8 +15,6 @@ Public Class AppendixTwelveForm
 
 
     Private Sub AppendixTwelveForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim IRiga As String = Nothing
-        Dim k As Integer = 0
         Dim Codice As String = Nothing
         DiagnosticState.InitializeTexts()
         DimensionControl()
@@ -150,7 +148,7 @@ Public Class AppendixTwelveForm
                 Libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
-            Catch ex As Exception
+            Catch
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
             End Try
@@ -487,7 +485,7 @@ Public Class AppendixTwelveForm
         FileOpen(1, "ZA12.txt", OpenMode.Input)
         Dim RigaGrigia As Integer
         Do Until EOF(1)
-            RigaGrigia = CInt(Val(LineInput(1)))
+            RigaGrigia = Val(LineInput(1))
 
             DGVsintomi.Rows(RigaGrigia).Cells(0).Style.ForeColor = Color.DimGray
         Loop
