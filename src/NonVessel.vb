@@ -8,17 +8,17 @@ Imports App
 ''' which the criteria lists refer to.
 ''' </summary>
 Public Class NonVessel
-    Dim A7() As String = New String(90) {}
-    Dim Z7() As String = New String(140) {}
+    Dim LettereCriteri() As String = New String(90) {}
+    Dim CodiciRighe() As String = New String(140) {}
     Dim A7count As Integer = 0
     Dim B7count As Integer = 0
     Dim C7count As Integer = 0
     Dim D7count As Integer = 0
     Dim E7count As Integer = 0
     Dim F7count As Integer = 0
-    Dim Rett0 As Boolean = False
-    Dim Rett1 As Boolean = False
-    Dim Rett2 As Boolean = False
+    Dim Diagnosi7_1 As Boolean = False
+    Dim Diagnosi7_2 As Boolean = False
+    Dim RigheAggiunte As Boolean = False
 
 
 
@@ -28,7 +28,7 @@ Public Class NonVessel
         Dim computer As Microsoft.VisualBasic.Devices.Computer
         Dim reader As StreamReader
 
-        If Rett2 = False Then
+        If RigheAggiunte = False Then
             ' Makes rows 0 to 260 (261 rows). 7.txt may therefore hold at most 261 lines, one per
             ' row.
             For S = 0 To 260
@@ -83,15 +83,13 @@ Public Class NonVessel
         LblSfondo.Left = DGVsintomi.Left - 7
 
 
-        Dim inputString As String
         computer = New Microsoft.VisualBasic.Devices.Computer
         reader = computer.FileSystem.OpenTextFileReader("7.txt")
         K = 0
         Do While reader.EndOfStream = False
-            inputString = reader.ReadLine
 
 
-            DGVsintomi.Rows(K).Cells(0).Value = inputString
+            DGVsintomi.Rows(K).Cells(0).Value = reader.ReadLine
             ' The row code is the row index in hex, left-padded to three digits. For example, 10
             ' gives "00A" and 260 gives "104". The criteria lists in the Diagnosis methods use
             ' these codes.
@@ -143,8 +141,7 @@ Public Class NonVessel
             K = 0
             While (EOF(2) = False)
 
-                riga = LineInput(2)
-                K = riga
+                K = LineInput(2)
                 DGVsintomi.Rows(K).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(K).Cells(1).Value = Chr(252)
 
@@ -183,16 +180,16 @@ Public Class NonVessel
         ' ****************************************************
         '****A ricostruisce le code##  selezionati*********'
         '********************************************
-        Dim IX As Integer
-        IX = 1
+        Dim Posizione As Integer
+        Posizione = 1
         For K = 0 To DGVsintomi.Rows.Count - 1
-            If Mid(DiagnosticState.TickedCodes, IX, 3) = DGVsintomi.Rows(K).Cells(2).Value Then
+            If Mid(DiagnosticState.TickedCodes, Posizione, 3) = DGVsintomi.Rows(K).Cells(2).Value Then
 
 
                 DGVsintomi.Rows(K).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(K).Cells(1).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(K).Cells(1).Value = Chr(252)
-                IX = IX + 3
+                Posizione = Posizione + 3
 
             End If
         Next
@@ -212,8 +209,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "A" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then A7count += 1
+                    If LettereCriteri(ik) = "A" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then A7count += 1
 
 
                     End If
@@ -231,8 +228,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "B" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then B7count += 1
+                    If LettereCriteri(ik) = "B" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then B7count += 1
 
 
                     End If
@@ -250,8 +247,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "C" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then C7count += 1
+                    If LettereCriteri(ik) = "C" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then C7count += 1
 
 
                     End If
@@ -269,8 +266,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "D" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then D7count += 1
+                    If LettereCriteri(ik) = "D" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then D7count += 1
 
 
                     End If
@@ -288,8 +285,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "E" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then E7count += 1
+                    If LettereCriteri(ik) = "E" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then E7count += 1
 
 
                     End If
@@ -307,8 +304,8 @@ Public Class NonVessel
             If DGVsintomi.Rows(K).Cells(1).Value = Chr(252) Then
 
                 For ik = 0 To 90
-                    If A7(ik) = "F" Then
-                        If Z7(ik) = DGVsintomi.Rows(K).Cells(2).Value Then F7count += 1
+                    If LettereCriteri(ik) = "F" Then
+                        If CodiciRighe(ik) = DGVsintomi.Rows(K).Cells(2).Value Then F7count += 1
 
 
                     End If
@@ -327,20 +324,20 @@ Public Class NonVessel
     Sub ClearA7(ByVal lettere As String)
         Dim ik As Integer
         For ik = 0 To 90
-            A7(ik) = Nothing
+            LettereCriteri(ik) = Nothing
 
 
         Next
         For ik = 0 To lettere.Length - 1
 
 
-            A7(ik) = Mid(lettere, ik + 1, 1)
+            LettereCriteri(ik) = Mid(lettere, ik + 1, 1)
         Next
     End Sub
 
     ''' <summary>
     ''' Splits the string into three-character row codes, aligned by position with the letters in
-    ''' A7. For example, "00400500600800900A" gives "004", "005", "006", "008", "009" and "00A".
+    ''' LettereCriteri. For example, "00400500600800900A" gives "004", "005", "006", "008", "009" and "00A".
     ''' Paired with "ABBCCC", 004 counts as A; 005 and 006 count as B; the last three count as C.
     ''' </summary>
     Sub ClearZ7(ByVal codici As String)
@@ -350,13 +347,13 @@ Public Class NonVessel
 
         i = 1
         For ik = 0 To 140
-            Z7(ik) = Nothing
+            CodiciRighe(ik) = Nothing
         Next
 
 
         For ik = 0 To codici.Length - 1
 
-            Z7(ik) = Mid(codici, i, 3)
+            CodiciRighe(ik) = Mid(codici, i, 3)
 
             i = i + 3
 
@@ -388,12 +385,12 @@ Public Class NonVessel
     ''' <summary>
     ''' Diagnoses must hold at least 201 entries, because this loop clears indexes 0 to 200.
     ''' </summary>
-    Private Sub CeleButton()
+    Private Sub AzzeraDiagnosi()
 
 
         DiagnosticState.DiagnosisCount = 0
-        Rett0 = False
-        Rett1 = False
+        Diagnosi7_1 = False
+        Diagnosi7_2 = False
 
         For i = 0 To 200
             DiagnosticState.Diagnoses(i) = Nothing
@@ -404,7 +401,6 @@ Public Class NonVessel
 
     Private Sub DGVsintomi_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
 
-        Dim valore As String
 
         Dim I As Integer
 
@@ -415,19 +411,18 @@ Public Class NonVessel
 
             Try
 
-                valore = Nothing
 
-                Dim N1 As String
-                Dim N2 As String
-                N1 = Nothing
-                N2 = Nothing
+                Dim Numero As String
+                Dim Carattere As String
+                Numero = Nothing
+                Carattere = Nothing
                 For I = 1 To 20
-                    N2 = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, I, 1)
-                    Select Case N2
+                    Carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, I, 1)
+                    Select Case Carattere
                         Case "0" To "9"
-                            N1 = N1 + N2
+                            Numero = Numero + Carattere
                         Case "."
-                            N1 = N1 + N2
+                            Numero = Numero + Carattere
                         Case Else
                             Exit For
 
@@ -436,14 +431,13 @@ Public Class NonVessel
 
                 Next
 
-                valore = N1
 
 
                 Me.Visible = 0
 
                 Dim FormLibro1 As New ZLibro()
 
-                FormLibro1.RTBLibro.LoadFile(valore & ".rtf")
+                FormLibro1.RTBLibro.LoadFile(Numero & ".rtf")
 
 
                 FormLibro1.ShowDialog()
@@ -538,15 +532,15 @@ Public Class NonVessel
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Visible = 0
 
-        Dim logo As New Contatti
+        Dim FormContatti As New Contatti
 
-        logo.LblChairman.Text = "Working group on headache attributed to non-vascular intracranial disorder." & vbCrLf &
+        FormContatti.LblChairman.Text = "Working group on headache attributed to non-vascular intracranial disorder." & vbCrLf &
                                 "Chairman: AB Sample" & vbCrLf &
                                 "[USA]" & vbCrLf &
                                 "chair.person@workgroup.example"
 
 
-        logo.ShowDialog()
+        FormContatti.ShowDialog()
 
 
         Me.Visible = 1
@@ -645,13 +639,13 @@ Public Class NonVessel
     End Sub
 
     ''' <summary>
-    ''' The order of these checks matters. DiagnosisPQ013 sets Rett0 before the 7.1.x checks, which
-    ''' accept it in place of their own A criterion. DiagnosisPQ017 does the same with Rett1 for the
-    ''' 7.2.x checks. CeleButton must run first so that flags and results from an earlier click do
+    ''' The order of these checks matters. DiagnosisPQ013 sets Diagnosi7_1 before the 7.1.x checks, which
+    ''' accept it in place of their own A criterion. DiagnosisPQ017 does the same with Diagnosi7_2 for the
+    ''' 7.2.x checks. AzzeraDiagnosi must run first so that flags and results from an earlier click do
     ''' not carry over.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-        CeleButton()
+        AzzeraDiagnosi()
 
         DiagnosisPQ013()
         DiagnosisPQ0136()
@@ -720,7 +714,7 @@ Public Class NonVessel
                 If C7count >= 2 Then
 
                     Memorizza1("7.1 Headache attributed to increased cerebrospinal fluid (CSF) pressure")
-                    Rett0 = True
+                    Diagnosi7_1 = True
 
 
                 End If
@@ -757,7 +751,7 @@ Public Class NonVessel
         ClearZ7("01A01B01D01F020")
 
 
-        If A7count = 1 Or Rett0 = True Then
+        If A7count = 1 Or Diagnosi7_1 = True Then
 
 
             If B7count = 1 Then
@@ -782,7 +776,7 @@ Public Class NonVessel
         ClearZ7("024025027028029")
 
 
-        If A7count = 1 Or Rett0 = True Then
+        If A7count = 1 Or Diagnosi7_1 = True Then
 
 
             If B7count >= 2 And C7count = 1 Then
@@ -803,7 +797,7 @@ Public Class NonVessel
         ClearZ7("02D02E030032033")
 
 
-        If A7count = 1 Or Rett0 = True Then
+        If A7count = 1 Or Diagnosi7_1 = True Then
 
 
             If (B7count = 1 Or C7count >= 1) And D7count = 1 Then
@@ -826,7 +820,7 @@ Public Class NonVessel
             If B7count = 1 Then
 
                 Memorizza1("7.2 Headache attributed to low cerebrospinal fluid (CSF) pressure")
-                Rett1 = True
+                Diagnosi7_2 = True
             End If
 
         End If
@@ -837,7 +831,7 @@ Public Class NonVessel
         ClearA7("ABB")
         ClearZ7("03F040041")
 
-        If A7count = 1 Or Rett1 = True Then
+        If A7count = 1 Or Diagnosi7_2 = True Then
 
             If B7count = 2 Then
 
@@ -852,7 +846,7 @@ Public Class NonVessel
         ClearA7("ABB")
         ClearZ7("045046047")
 
-        If A7count = 1 Or Rett1 = True Then
+        If A7count = 1 Or Diagnosi7_2 = True Then
 
             If B7count = 2 Then
 
@@ -867,7 +861,7 @@ Public Class NonVessel
         ClearA7("ABB")
         ClearZ7("04B04C04D")
 
-        If A7count = 1 Or Rett1 = True Then
+        If A7count = 1 Or Diagnosi7_2 = True Then
 
             If B7count >= 1 Then
 
@@ -1363,18 +1357,18 @@ Public Class NonVessel
         BDeseleziona.ForeColor = Color.ForestGreen
 
         Me.Cursor = Cursors.Hand
-        Dim Z As Integer = 0
+        Dim NumeroSelezionati As Integer = 0
 
 
         For I = 0 To DGVsintomi.Rows.Count - 1
 
             If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then
 
-                Z = Z + 1
+                NumeroSelezionati = NumeroSelezionati + 1
 
             End If
         Next
-        If Z > 0 Then
+        If NumeroSelezionati > 0 Then
 
 
             LblHelp.Text = "Click to reset all diagnostic criteria selected so far"
@@ -1425,14 +1419,14 @@ Public Class NonVessel
     Private Function TestoDiagnosi() As String
 
 
-        Dim Z As Integer = 0
+        Dim NumeroSelezionati As Integer = 0
 
         For I = 0 To DGVsintomi.Rows.Count - 1
 
-            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then Z = Z + 1
+            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then NumeroSelezionati = NumeroSelezionati + 1
 
         Next
-        If Z = 0 Then
+        If NumeroSelezionati = 0 Then
             Return DiagnosticState.NoCriteriaMessage
         Else
             Return DiagnosticState.NoDiagnosisMessage
@@ -1444,8 +1438,8 @@ Public Class NonVessel
 
         Me.Visible = False
 
-        Dim Form5 As New Hide
-        Form5.ShowDialog()
+        Dim FormHide As New Hide
+        FormHide.ShowDialog()
 
         Me.Visible = True
     End Sub
@@ -1459,9 +1453,9 @@ Public Class NonVessel
 
         If DiagnosticState.FromSearch = False Then
 
-            Dim Form7 As New Ricerca
+            Dim FormRicerca As New Ricerca
 
-            Form7.ShowDialog()
+            FormRicerca.ShowDialog()
 
         End If
 
