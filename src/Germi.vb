@@ -20,8 +20,6 @@ Public Class Germi
 
 #Region "Evento Load"
     Private Sub Germi_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim linea As String = Nothing
-        Dim elemento As Integer = Nothing
         DesignAndPositions_ButDescrizioni()
         ' Must run before the labels below read their texts from DiagnosticState.
         DiagnosticState.InitializeTexts()
@@ -358,7 +356,7 @@ Public Class Germi
     ''' D_9_2_2B and D_9_2_5B. If a parent is moved after its children, the children see only their
     ''' own A criterion.
     ''' </summary>
-    Private Sub Diagnosi_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button1.Click
+    Private Sub Diagnosi_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         CancElenco()
         Diagnosi()
         Diagnosi9111()
@@ -412,7 +410,7 @@ Public Class Germi
     End Function
 #End Region
 
-    Private Sub Elenco_Siefrna(ByVal XD As Object, ByVal YO As EventArgs) Handles Button4.Click
+    Private Sub Elenco_Siefrna(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
         DiagnosticState.TickedCodes = Nothing
         Dim bibliog As ZLibro
         Dim i As Integer = Nothing
@@ -449,7 +447,7 @@ Public Class Germi
         DiagnosticState.TickedCodes = Nothing
 
     End Sub
-    Private Sub Contatto_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button2.Click
+    Private Sub Contatto_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         Me.Visible = False
         Dim bibliog As New Contatti
         bibliog.LblChairman.Text = "Working group on headache attributed to infection: " & Chr(13) & Chr(10) & "Chairman: M Ferraro" & Chr(13) & Chr(10) & "[Italy]" & Chr(13) & Chr(10) & "m.ferraro@clinic.example"
@@ -472,7 +470,7 @@ Public Class Germi
             DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
-    Private Sub BIB_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button3.Click
+    Private Sub BIB_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
         DiagnosticState.TickedCodes = Nothing
         Dim bibliog As ZLibro
         Dim i As Integer = Nothing
@@ -553,7 +551,7 @@ Public Class Germi
     ''' <summary>
     ''' Unlike the other buttons, this one does not show the form again after Indice closes.
     ''' </summary>
-    Private Sub Indice_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button5.Click
+    Private Sub Indice_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button5.Click
         Dim i As Integer = Nothing
         DiagnosticState.TickedCodes = Nothing
         For i = 0 To DGVsintomi.Rows.Count - 1
