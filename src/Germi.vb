@@ -95,11 +95,11 @@ Public Class Germi
         ' from ResultRow, which must be a valid row.
         If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA9.txt", OpenMode.Input)
-            Dim YX As Integer = Nothing
+            Dim riga As Integer = Nothing
             Do While Not EOF(2)
-                YX = LineInput(2)
-                DGVsintomi.Rows(YX).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(YX).Cells(1).Value = Chr(252)
+                riga = LineInput(2)
+                DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(riga).Cells(1).Value = Chr(252)
             Loop
             FileClose(2)
         Else
@@ -130,7 +130,7 @@ Public Class Germi
         If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor = Color.Red Then
             Try
                 Dim numbers, check As String
-                Dim waste As ZLibro
+                Dim libro As ZLibro
                 check = Nothing
                 numbers = Nothing
                 For i = 1 To 20
@@ -145,9 +145,9 @@ Public Class Germi
                     End Select
                 Next
                 Me.Visible = False
-                waste = New ZLibro
-                waste.RTBLibro.LoadFile(numbers + ".rtf")
-                waste.ShowDialog()
+                libro = New ZLibro
+                libro.RTBLibro.LoadFile(numbers + ".rtf")
+                libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
             Catch ex As Exception
@@ -313,14 +313,14 @@ Public Class Germi
     ''' strings. The string may be at most 141 characters long.
     ''' </summary>
     Private Sub Inizializer2(ByVal testoinput2 As String)
-        Dim u As Integer = 1
+        Dim posizione As Integer = 1
         Dim i As Integer = 0
         For i = 0 To 140
             Risposte(i) = Nothing
         Next
         For i = 0 To testoinput2.Length - 1
-            Risposte(i) = Mid(testoinput2, u, 2)
-            u = u + 2
+            Risposte(i) = Mid(testoinput2, posizione, 2)
+            posizione = posizione + 2
         Next
 
         Counter9Ael1()
@@ -449,9 +449,9 @@ Public Class Germi
     End Sub
     Private Sub Contatto_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         Me.Visible = False
-        Dim bibliog As New Contatti
-        bibliog.LblChairman.Text = "Working group on headache attributed to infection: " & Chr(13) & Chr(10) & "Chairman: M Ferraro" & Chr(13) & Chr(10) & "[Italy]" & Chr(13) & Chr(10) & "m.ferraro@clinic.example"
-        bibliog.ShowDialog()
+        Dim contatto As New Contatti
+        contatto.LblChairman.Text = "Working group on headache attributed to infection: " & Chr(13) & Chr(10) & "Chairman: M Ferraro" & Chr(13) & Chr(10) & "[Italy]" & Chr(13) & Chr(10) & "m.ferraro@clinic.example"
+        contatto.ShowDialog()
         Me.Visible = True
     End Sub
     ''' <summary>
@@ -472,7 +472,7 @@ Public Class Germi
     End Sub
     Private Sub BIB_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
         DiagnosticState.TickedCodes = Nothing
-        Dim bibliog As ZLibro
+        Dim gruppi As ZLibro
         Dim i As Integer = Nothing
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
@@ -480,9 +480,9 @@ Public Class Germi
             End If
         Next
         Me.Visible = False
-        bibliog = New ZLibro
-        bibliog.RTBLibro.LoadFile("Working Groups.rtf")
-        bibliog.ShowDialog()
+        gruppi = New ZLibro
+        gruppi.RTBLibro.LoadFile("Working Groups.rtf")
+        gruppi.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -526,7 +526,7 @@ Public Class Germi
     ''' </summary>
     Private Sub DGVDesign()
         Dim i As Integer = Nothing
-        Dim YX As Integer = Nothing
+        Dim riga As Integer = Nothing
         For i = 0 To DGVsintomi.Rows.Count - 1
             DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.Black
             DGVsintomi.Rows(i).Cells(0).Style.BackColor = Color.Gainsboro
@@ -535,14 +535,14 @@ Public Class Germi
         Do While Not EOF(1)
             ' Val turns a non-numeric line into 0, which greys row 0. A9.txt and QA9.txt use
             ' implicit conversion, which throws on such a line.
-            YX = Val(LineInput(1))
-            DGVsintomi.Rows(YX).Cells(0).Style.ForeColor = Color.DimGray
+            riga = Val(LineInput(1))
+            DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
         FileOpen(7, "A9.txt", OpenMode.Input)
         Do While Not EOF(7)
-            YX = LineInput(7)
-            DGVsintomi.Rows(YX).Cells(0).Style.ForeColor = Color.Red
+            riga = LineInput(7)
+            DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
 
