@@ -11,19 +11,19 @@ Public Class Germi
     Dim Q_E As Integer = 0
     Dim Q_F As Integer = 0
     Dim D_9_1_2B As Boolean = False
-    Dim D_9_1_2Bi As Boolean = False
+    Dim D_9_1_1B As Boolean = False
     Dim D_9_1_3B As Boolean = False
-    Dim D_9_1_4B As Boolean = False
+    Dim D_9_2_1B As Boolean = False
     Dim D_9_2_2B As Boolean = False
-    Dim D_9_2_5B As Boolean = False
-    Dim D_9_2_6B As Boolean = False
+    Dim D_9_2_3B As Boolean = False
+    Dim RigheAggiunte As Boolean = False
 
 #Region "Evento Load"
     Private Sub Germi_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         DesignAndPositions_ButDescrizioni()
         ' Must run before the labels below read their texts from DiagnosticState.
         DiagnosticState.InitializeTexts()
-        If D_9_2_6B = False Then
+        If RigheAggiunte = False Then
             Dim i As Integer = Nothing
             For i = 0 To 159
                 DGVsintomi.Rows.Add()
@@ -339,11 +339,11 @@ Public Class Germi
         ' criterion is also needed.
         If Q_A = 1 And Q_B >= 2 Then
             Memorize("9.1.1 Headache attributed to bacterial meningitis or meningoencephalitis")
-            D_9_1_2Bi = True
+            D_9_1_1B = True
         Else
             If Q_A = 1 And Q_B = 1 And Q_C >= 1 Then
                 Memorize("9.1.1 Headache attributed to bacterial meningitis or meningoencephalitis")
-                D_9_1_2Bi = True
+                D_9_1_1B = True
             End If
         End If
     End Sub
@@ -352,8 +352,8 @@ Public Class Germi
 
     ''' <summary>
     ''' The order matters. CancElenco clears the parent flags first. Each parent check then runs
-    ''' before its subtypes, so the subtypes can read D_9_1_2Bi, D_9_1_2B, D_9_1_3B, D_9_1_4B,
-    ''' D_9_2_2B and D_9_2_5B. If a parent is moved after its children, the children see only their
+    ''' before its subtypes, so the subtypes can read D_9_1_1B, D_9_1_2B, D_9_1_3B, D_9_2_1B,
+    ''' D_9_2_2B and D_9_2_3B. If a parent is moved after its children, the children see only their
     ''' own A criterion.
     ''' </summary>
     Private Sub Diagnosi_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
@@ -455,15 +455,15 @@ Public Class Germi
         Me.Visible = True
     End Sub
     ''' <summary>
-    ''' D_9_2_6B is not cleared here. It only decides whether Load adds the 160 rows.
+    ''' RigheAggiunte is not cleared here. It only decides whether Load adds the 160 rows.
     ''' </summary>
     Private Sub CancElenco()
         DiagnosticState.DiagnosisCount = Nothing
         D_9_1_2B = False
-        D_9_1_2Bi = False
-        D_9_1_4B = False
+        D_9_1_1B = False
+        D_9_2_1B = False
         D_9_2_2B = False
-        D_9_2_5B = False
+        D_9_2_3B = False
         D_9_1_3B = False
         Dim i As Integer = Nothing
         For i = 0 To 200
@@ -715,7 +715,7 @@ Public Class Germi
         Inizializer2("1112")
         ' A subtype is accepted either through its own A criterion or because the parent 9.1.1
         ' matched earlier in this run.
-        If Q_B = 1 And (Q_A = 1 Or D_9_1_2Bi) Then
+        If Q_B = 1 And (Q_A = 1 Or D_9_1_1B) Then
             Memorize("9.1.1.1 Acute headache attributed to bacterial meningitis or meningoencephalitis")
         End If
     End Sub
@@ -723,7 +723,7 @@ Public Class Germi
     Private Sub Diagnosi9112()
         Inizializer("ABB")
         Inizializer2("151617")
-        If Q_B = 2 And (Q_A = 1 Or D_9_1_2Bi) Then
+        If Q_B = 2 And (Q_A = 1 Or D_9_1_1B) Then
             Memorize("9.1.1.2 Chronic headache attributed to bacterial meningitis or meningoencephalitis")
         End If
     End Sub
@@ -731,7 +731,7 @@ Public Class Germi
     Private Sub Diagnosi9113()
         Inizializer("ABB")
         Inizializer2("1A1B1C")
-        If Q_B = 2 And (Q_A = 1 Or D_9_1_2Bi) Then
+        If Q_B = 2 And (Q_A = 1 Or D_9_1_1B) Then
             Memorize("9.1.1.3 Persistent headache attributed to bacterial meningitis or meningoencephalitis")
         End If
     End Sub
@@ -813,14 +813,14 @@ Public Class Germi
         ' = 1 with C >= 1.
         If Q_A = 2 And (Q_B >= 2 Or Q_B = 1 And Q_C >= 1) Then
             Memorize("9.2.1 Headache attributed to systemic bacterial infection")
-            D_9_1_4B = True
+            D_9_2_1B = True
         End If
     End Sub
 
     Private Sub Diagnosi9211()
         Inizializer("AB")
         Inizializer2("6D6E")
-        If (Q_A = 1 Or D_9_1_4B) And Q_B = 1 Then
+        If (Q_A = 1 Or D_9_2_1B) And Q_B = 1 Then
             Memorize("9.2.1.1 Acute headache attributed to bacterial systemic infection")
         End If
     End Sub
@@ -828,7 +828,7 @@ Public Class Germi
     Private Sub Diagnosi9212()
         Inizializer("AB")
         Inizializer2("7172")
-        If (Q_A = 1 Or D_9_1_4B) And Q_B = 1 Then
+        If (Q_A = 1 Or D_9_2_1B) And Q_B = 1 Then
             Memorize("9.2.1.2 Chronic headache attributed to bacterial systemic infection")
         End If
     End Sub
@@ -863,21 +863,21 @@ Public Class Germi
         Inizializer2("8E8F9192939596")
         If Q_A = 2 And (Q_B >= 2 Or Q_B >= 1 And Q_C >= 1) Then
             Memorize("9.2.3 Headache attributed to other systemic infection")
-            D_9_2_5B = True
+            D_9_2_3B = True
         End If
     End Sub
 
     Private Sub Diagnosi9231()
         Inizializer("AB")
         Inizializer2("9A9B")
-        If (Q_A = 1 Or D_9_2_5B) And Q_B = 1 Then
+        If (Q_A = 1 Or D_9_2_3B) And Q_B = 1 Then
             Memorize("9.2.3.1 Acute headache attributed to other systemic infection")
         End If
     End Sub
     Private Sub Diagnosi9232()
         Inizializer("AB")
         Inizializer2("9E9F")
-        If (Q_A = 1 Or D_9_2_5B) And Q_B = 1 Then
+        If (Q_A = 1 Or D_9_2_3B) And Q_B = 1 Then
             Memorize("9.2.3.2 Chronic headache attributed to other systemic infection")
         End If
     End Sub
