@@ -44,7 +44,7 @@ Public Class Trigemino
     Dim P As Boolean = False
 
     Private Sub Trigemino_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim vstr As String = Nothing
+        Dim IdRiga As String = Nothing
         RidimensionaMaschera()
         ' Texts must be initialised before the labels below read them.
         DiagnosticState.InitializeTexts()
@@ -90,21 +90,21 @@ Public Class Trigemino
         'Dichiara l'oggetto "My computer" in modo da poter chiamare la funzione 
         'FileSystem Object senza scrivere (MY) davanti
         'Lo usa per aprire e leggere un file qualsiasi
-        Dim FileSystemObject As New Microsoft.VisualBasic.Devices.Computer
+        Dim MioComputer As New Microsoft.VisualBasic.Devices.Computer
         Dim TextReader As System.IO.StreamReader
         'Apre il file e aggiunge le informazioni al datagrid (attraverso la lettura riga x riga)
         '******************************************************************************************
-        TextReader = FileSystemObject.FileSystem.OpenTextFileReader("3.txt")
+        TextReader = MioComputer.FileSystem.OpenTextFileReader("3.txt")
         '******************************************************************************************
         Dim r = 0
         ' One line of 3.txt per row, starting at row 0.
         While TextReader.EndOfStream = False
             DGVsintomi.Rows(r).Cells(0).Value = TextReader.ReadLine()
-            vstr = Hex(r)
+            IdRiga = Hex(r)
             ' Ids are two characters because LeggiIndice and IdCaratteristicadiagnosi1 step by
             ' two. Example: row 10 gives Hex "A", stored as "0A".
-            If vstr.Length = 1 Then vstr = "0" + vstr 'l'indice di riga deve avere due caratteri
-            DGVsintomi.Rows(r).Cells(2).Value = vstr
+            If IdRiga.Length = 1 Then IdRiga = "0" + IdRiga 'l'indice di riga deve avere due caratteri
+            DGVsintomi.Rows(r).Cells(2).Value = IdRiga
             r = r + 1
         End While
         TextReader.Close()
@@ -123,18 +123,16 @@ Public Class Trigemino
 
         If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA3.txt", OpenMode.Input)
-            ' This local a1 hides the field a1 used by the diagnosis counts.
-            Dim a1 As Integer = 0
+            Dim riga As Integer = 0
             While Not EOF(2)
                 ' Each line of QA3.txt is a row index to mark as ticked.
-                a1 = LineInput(2)
-                DGVsintomi.Rows(a1).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(a1).Cells(1).Value = Chr(252)
+                riga = LineInput(2)
+                DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(riga).Cells(1).Value = Chr(252)
             End While
             FileClose(2)
         Else
-            Dim a1 As Integer = DGVsintomi.Rows.Count - 1
-            For i As Integer = 0 To a1
+            For i As Integer = 0 To DGVsintomi.Rows.Count - 1
                 ' Rows still Black lose any tick value, so tick and colour agree.
                 If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.Black Then
                     DGVsintomi.Rows(i).Cells(1).Value = Nothing
@@ -338,12 +336,12 @@ Public Class Trigemino
         ' DiagnosisCount is 0 when no closure called Ricerca2. The label then tells apart "nothing
         ' ticked" from "ticked but nothing met".
         If DiagnosticState.DiagnosisCount = 0 Then
-            Dim mygosd As New DiagnosiT
-            mygosd.LblDiagnosi.Text = DiagnosiTrovata()
-            mygosd.ShowDialog()
+            Dim DiagnosiT1 As New DiagnosiT
+            DiagnosiT1.LblDiagnosi.Text = DiagnosiTrovata()
+            DiagnosiT1.ShowDialog()
         Else
-            Dim mygosd As New DiagnosiT
-            mygosd.ShowDialog()
+            Dim DiagnosiT1 As New DiagnosiT
+            DiagnosiT1.ShowDialog()
         End If
     End Sub
 
@@ -369,7 +367,6 @@ Public Class Trigemino
             Caratteristicadiagnosi(k) = Nothing
             k = k + 1
         Loop Until k > 90
-        Dim Strinco As String
         For i = 0 To AirDati.Length - 1
             'Di seguito funzione STRING DA UNA STRINGA
             'Mid ritorna una specifica parte di una stringa.
@@ -377,8 +374,7 @@ Public Class Trigemino
             'Dove la stringa è la stringa dalla quale mi ritorna la parte che gli compete
             'Start identifica la posizione iniziale del carattere dal quale mi prende la sottostringa
             'length definisce la lunghezza della sottostringa che voglio prendere a partire dalla posizione (start)
-            Strinco = Mid(AirDati, i + 1, 1)
-            Caratteristicadiagnosi(i) = Strinco
+            Caratteristicadiagnosi(i) = Mid(AirDati, i + 1, 1)
         Next i
     End Sub
     ''' <summary>
@@ -387,13 +383,12 @@ Public Class Trigemino
     ''' </summary>
     Private Sub IdCaratteristicadiagnosi1(ByVal AirDati As String)
         Dim posizione As Integer = 1
-        Dim Indice As Integer = 0
+        Dim k As Integer = 0
         Do
-            Idcaratteristicadiagnosi(Indice) = Nothing
-            Indice = Indice + 1
-        Loop Until Indice > 140
-        Dim Indice1 As Integer = AirDati.Length - 1
-        For i = 0 To Indice1
+            Idcaratteristicadiagnosi(k) = Nothing
+            k = k + 1
+        Loop Until k > 140
+        For i = 0 To AirDati.Length - 1
             Idcaratteristicadiagnosi(i) = Mid(AirDati, posizione, 2)
             posizione = posizione + 2
         Next i
@@ -861,13 +856,13 @@ Public Class Trigemino
     End Sub
 
     Private Function DiagnosiTrovata() As String
-        Dim qwerty As Integer = 0
+        Dim conta As Integer = 0
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                qwerty = qwerty + 1
+                conta = conta + 1
             End If
         Next i
-        If qwerty = 0 Then
+        If conta = 0 Then
             Return DiagnosticState.NoCriteriaMessage
         Else
             Return DiagnosticState.NoDiagnosisMessage
