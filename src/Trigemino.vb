@@ -805,15 +805,15 @@ Public Class Trigemino
         Next i
         FileOpen(1, "Z3.txt", OpenMode.Input)
         While Not EOF(1)
-            ' Val turns a non-numeric line into row 0. CInt on A3.txt lines throws instead.
-            riga = CInt(Val(LineInput(1)))
+            ' Val turns a non-numeric line into row 0. The A3.txt lines below throw instead.
+            riga = Val(LineInput(1))
             DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.DimGray
         End While
         FileClose(1)
         ' This runs after Z3.txt, so a row listed in both files ends Red.
         FileOpen(7, "A3.txt", OpenMode.Input)
         While Not EOF(7)
-            riga = CInt(LineInput(7))
+            riga = LineInput(7)
             DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.Red
         End While
         FileClose(7)
