@@ -29,7 +29,7 @@ Public Class Trigemino
     'Variabili per decidere della diagnosi
     Dim A As Boolean = False
     Dim B As Boolean = False
-    Dim BBOTOX As Boolean = False
+    Dim Suna As Boolean = False
     Dim C As Boolean = False
     Dim D As Boolean = False
     Dim PROBABILE As Boolean = False
@@ -38,17 +38,17 @@ Public Class Trigemino
     Dim Bsuncta As Boolean = False
 
     ''' <summary>
-    ''' BTPOA is set when 3.2 is met and is read by Chiusura7 and Chiusura8.
+    ''' ParosHem is set when 3.2 is met and is read by Chiusura7 and Chiusura8.
     ''' </summary>
-    Dim BTPOA As Boolean = False
-    Dim P As Boolean = False
+    Dim ParosHem As Boolean = False
+    Dim RigheAggiunte As Boolean = False
 
     Private Sub Trigemino_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim IdRiga As String = Nothing
         RidimensionaMaschera()
         ' Texts must be initialised before the labels below read them.
         DiagnosticState.InitializeTexts()
-        If P = False Then
+        If RigheAggiunte = False Then
             ' This adds 113 rows, indices 0 to 112. 3.txt and the row numbers in Z3.txt, A3.txt
             ' and QA3.txt must stay within that range, or Rows(r) throws.
             For i = 0 To 112
@@ -312,8 +312,8 @@ Public Class Trigemino
         'Pongo come condizioni principali le diagnosi complesse, Cluster(SxBx) Paroxysmal(SxBx)
         'Short-lasting neuralgiformi(Sx) SUNA(SxBx) SUNCT(SxBx) Hemicrania(BCD) ProbableTACs
         Call VariabiliDiagnosi()
-        ' Order matters. Later closures read flags set by earlier ones: A from Chiusura1, BTPOA
-        ' from ChiusuraParosHem, Asuncta from Chiusura4, D from Chiusura9, BBOTOX from Chiusura5
+        ' Order matters. Later closures read flags set by earlier ones: A from Chiusura1, ParosHem
+        ' from ChiusuraParosHem, Asuncta from Chiusura4, D from Chiusura9, Suna from Chiusura5
         ' and C from Chiusura6. Chiusura16 must stay last, because it only fires when nothing was
         ' recorded before it.
         Call Chiusura1() '3.1 Cluster Headache (SxBx)
@@ -425,14 +425,14 @@ Public Class Trigemino
     Private Sub VariabiliDiagnosi()
         A = False
         B = False
-        BBOTOX = False
+        Suna = False
         C = False
         D = False
         PROBABILE = False
         BBis = False
         Asuncta = False
         Bsuncta = False
-        BTPOA = False
+        ParosHem = False
         '*****************
         DiagnosticState.DiagnosisCount = 0
         ' Clears slots 0 to 200, so Diagnoses must have at least 201 entries. Resetting
@@ -489,7 +489,7 @@ Public Class Trigemino
         IdCaratteristicadiagnosi1("191A1D1E1F2021222324")
         If Sintomo1 = 4 Then 'Il Sintomo1 è solo la condizione "A"
             If a1 >= 1 Or a2 >= 1 Then
-                Ricerca2("3.2 Paroxysmal Hemicrania") : BTPOA = True
+                Ricerca2("3.2 Paroxysmal Hemicrania") : ParosHem = True
             End If
         Else
             ' This B is the form-level flag that Chiusura16 reads.
@@ -502,13 +502,13 @@ Public Class Trigemino
         'restano le condizioni B e C
         Caratteristicadiagnosi1("AB")
         IdCaratteristicadiagnosi1("2829")
-        If (BTPOA = True Or Sintomo1 = 1) And a1 = 1 Then Ricerca2("3.2.1 Episodic Paroxysmal Hemicrania")
+        If (ParosHem = True Or Sintomo1 = 1) And a1 = 1 Then Ricerca2("3.2.1 Episodic Paroxysmal Hemicrania")
     End Sub
     Private Sub Chiusura8()
         'restano le condizioni B e C
         Caratteristicadiagnosi1("AB")
         IdCaratteristicadiagnosi1("2C2D")
-        If (BTPOA = True Or Sintomo1 = 1) And a1 = 1 Then Ricerca2("3.2.2 Chronic Paroxysmal Hemicrania")
+        If (ParosHem = True Or Sintomo1 = 1) And a1 = 1 Then Ricerca2("3.2.2 Chronic Paroxysmal Hemicrania")
     End Sub
 
     Private Sub Chiusura4()
@@ -545,18 +545,18 @@ Public Class Trigemino
         IdCaratteristicadiagnosi1("4A4C4D")
         ' a1 = 1 means exactly one of 4C and 4D, so ticking both fails. Asuncta comes from
         ' Chiusura4, so this must run after it.
-        If (Sintomo1 = 1 Or Asuncta = True) And a1 = 1 Then Ricerca2("3.3.2 SUNA") : BBOTOX = True
+        If (Sintomo1 = 1 Or Asuncta = True) And a1 = 1 Then Ricerca2("3.3.2 SUNA") : Suna = True
     End Sub
     Private Sub Chiusura12()
         Caratteristicadiagnosi1("AB")
         IdCaratteristicadiagnosi1("5051")
-        If (Sintomo1 = 1 Or BBOTOX = True) And a1 = 1 Then Ricerca2("3.3.2.1 Episodic SUNA")
+        If (Sintomo1 = 1 Or Suna = True) And a1 = 1 Then Ricerca2("3.3.2.1 Episodic SUNA")
     End Sub
 
     Private Sub Chiusura13()
         Caratteristicadiagnosi1("AB")
         IdCaratteristicadiagnosi1("5455")
-        If (Sintomo1 = 1 Or BBOTOX = True) And a1 = 1 Then Ricerca2("3.3.2.2 Chronic SUNA")
+        If (Sintomo1 = 1 Or Suna = True) And a1 = 1 Then Ricerca2("3.3.2.2 Chronic SUNA")
     End Sub
 
 
