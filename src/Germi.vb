@@ -332,7 +332,7 @@ Public Class Germi
     End Sub
 
 
-    Private Sub Diagnosi()
+    Private Sub Diagnosi911()
         Inizializer("ABBBCC")
         Inizializer2("0608090A0C0D")
         ' Q_A = 1 with two or more B criteria is enough. With only one B criterion, at least one C
@@ -358,17 +358,17 @@ Public Class Germi
     ''' </summary>
     Private Sub Diagnosi_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         CancElenco()
-        Diagnosi()
+        Diagnosi911()
         Diagnosi9111()
         Diagnosi9112()
         Diagnosi9113()
-        Diagnosi9102()
-        Diagnosi9103()
-        Diagnosi9104()
-        Diagnosi91131()
-        Diagnosi91132()
-        Diagnosi91133()
-        Diagnosi91134()
+        Diagnosi912()
+        Diagnosi9121()
+        Diagnosi9122()
+        Diagnosi913()
+        Diagnosi9131()
+        Diagnosi9132()
+        Diagnosi914()
         Diagnosi921()
         Diagnosi9211()
         Diagnosi9212()
@@ -736,7 +736,7 @@ Public Class Germi
         End If
     End Sub
 
-    Private Sub Diagnosi9102()
+    Private Sub Diagnosi912()
         Inizializer("ABBBCC")
         Inizializer2("212324252728")
         If Q_A = 1 And Q_B >= 2 Then
@@ -749,21 +749,21 @@ Public Class Germi
             End If
         End If
     End Sub
-    Private Sub Diagnosi9103()
+    Private Sub Diagnosi9121()
         Inizializer("AB")
         Inizializer2("2C2D")
         If (Q_A = 1 Or D_9_1_2B) And Q_B = 1 Then
             Memorize("9.1.2.1 Headache attributed to viral meningitis")
         End If
     End Sub
-    Private Sub Diagnosi9104()
+    Private Sub Diagnosi9122()
         Inizializer("ABCCC")
         Inizializer2("3032343536")
         If (Q_A = 1 Or D_9_1_2B) And (Q_B = 1 Or Q_C >= 1) Then
             Memorize("9.1.2.2 Headache attributed to viral encephalitis")
         End If
     End Sub
-    Private Sub Diagnosi91131()
+    Private Sub Diagnosi913()
         Inizializer("ABBBCC")
         Inizializer2("3A3C3D3E4041")
         If Q_A = 1 And ((Q_B = 1 And Q_C = 1) Or Q_B >= 2) Then
@@ -772,7 +772,7 @@ Public Class Germi
         End If
     End Sub
 
-    Private Sub Diagnosi91132()
+    Private Sub Diagnosi9131()
         Inizializer("AB")
         Inizializer2("4546")
         If (Q_A = 1 Or D_9_1_3B) And Q_B = 1 Then
@@ -780,7 +780,7 @@ Public Class Germi
         End If
     End Sub
 
-    Private Sub Diagnosi91133()
+    Private Sub Diagnosi9132()
         Inizializer("AB")
         Inizializer2("494A")
         If (Q_A = 1 Or D_9_1_3B) And Q_B = 1 Then
@@ -788,7 +788,7 @@ Public Class Germi
         End If
     End Sub
 
-    Private Sub Diagnosi91134()
+    Private Sub Diagnosi914()
         Inizializer("ABCCDEEEE")
         Inizializer2("4E5052535456575859")
         ' The three branches accept any two of the C, D and E groups, together with A, or B with
