@@ -450,7 +450,7 @@ Public Class Germi
     Private Sub Contatto_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         Me.Visible = False
         Dim contatto As New Contatti
-        contatto.LblChairman.Text = "Working group on headache attributed to infection: " & Chr(13) & Chr(10) & "Chairman: M Ferraro" & Chr(13) & Chr(10) & "[Italy]" & Chr(13) & Chr(10) & "m.ferraro@clinic.example"
+        contatto.LblChairman.Text = "Working group on headache attributed to infection: " & vbCrLf & "Chairman: M Ferraro" & vbCrLf & "[Italy]" & vbCrLf & "m.ferraro@clinic.example"
         contatto.ShowDialog()
         Me.Visible = True
     End Sub
