@@ -11,21 +11,19 @@ Public Class Germi
     Dim Q_E As Integer = 0
     Dim Q_F As Integer = 0
     Dim D_9_1_2B As Boolean = False
-    Dim D_9_1_2Bi As Boolean = False
+    Dim D_9_1_1B As Boolean = False
     Dim D_9_1_3B As Boolean = False
-    Dim D_9_1_4B As Boolean = False
+    Dim D_9_2_1B As Boolean = False
     Dim D_9_2_2B As Boolean = False
-    Dim D_9_2_5B As Boolean = False
-    Dim D_9_2_6B As Boolean = False
+    Dim D_9_2_3B As Boolean = False
+    Dim RigheAggiunte As Boolean = False
 
 #Region "Evento Load"
     Private Sub Germi_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim linea As String = Nothing
-        Dim elemento As Integer = Nothing
         DesignAndPositions_ButDescrizioni()
         ' Must run before the labels below read their texts from DiagnosticState.
         DiagnosticState.InitializeTexts()
-        If D_9_2_6B = False Then
+        If RigheAggiunte = False Then
             Dim i As Integer = Nothing
             For i = 0 To 159
                 DGVsintomi.Rows.Add()
@@ -97,11 +95,11 @@ Public Class Germi
         ' from ResultRow, which must be a valid row.
         If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA9.txt", OpenMode.Input)
-            Dim YX As Integer = Nothing
+            Dim riga As Integer = Nothing
             Do While Not EOF(2)
-                YX = LineInput(2)
-                DGVsintomi.Rows(YX).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(YX).Cells(1).Value = Chr(252)
+                riga = LineInput(2)
+                DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(riga).Cells(1).Value = Chr(252)
             Loop
             FileClose(2)
         Else
@@ -132,7 +130,7 @@ Public Class Germi
         If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor = Color.Red Then
             Try
                 Dim numbers, check As String
-                Dim waste As ZLibro
+                Dim libro As ZLibro
                 check = Nothing
                 numbers = Nothing
                 For i = 1 To 20
@@ -147,9 +145,9 @@ Public Class Germi
                     End Select
                 Next
                 Me.Visible = False
-                waste = New ZLibro
-                waste.RTBLibro.LoadFile(numbers + ".rtf")
-                waste.ShowDialog()
+                libro = New ZLibro
+                libro.RTBLibro.LoadFile(numbers + ".rtf")
+                libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
             Catch ex As Exception
@@ -315,14 +313,14 @@ Public Class Germi
     ''' strings. The string may be at most 141 characters long.
     ''' </summary>
     Private Sub Inizializer2(ByVal testoinput2 As String)
-        Dim u As Integer = 1
+        Dim posizione As Integer = 1
         Dim i As Integer = 0
         For i = 0 To 140
             Risposte(i) = Nothing
         Next
         For i = 0 To testoinput2.Length - 1
-            Risposte(i) = Mid(testoinput2, u, 2)
-            u = u + 2
+            Risposte(i) = Mid(testoinput2, posizione, 2)
+            posizione = posizione + 2
         Next
 
         Counter9Ael1()
@@ -334,18 +332,18 @@ Public Class Germi
     End Sub
 
 
-    Private Sub Diagnosi()
+    Private Sub Diagnosi911()
         Inizializer("ABBBCC")
         Inizializer2("0608090A0C0D")
         ' Q_A = 1 with two or more B criteria is enough. With only one B criterion, at least one C
         ' criterion is also needed.
         If Q_A = 1 And Q_B >= 2 Then
             Memorize("9.1.1 Headache attributed to bacterial meningitis or meningoencephalitis")
-            D_9_1_2Bi = True
+            D_9_1_1B = True
         Else
             If Q_A = 1 And Q_B = 1 And Q_C >= 1 Then
                 Memorize("9.1.1 Headache attributed to bacterial meningitis or meningoencephalitis")
-                D_9_1_2Bi = True
+                D_9_1_1B = True
             End If
         End If
     End Sub
@@ -354,23 +352,23 @@ Public Class Germi
 
     ''' <summary>
     ''' The order matters. CancElenco clears the parent flags first. Each parent check then runs
-    ''' before its subtypes, so the subtypes can read D_9_1_2Bi, D_9_1_2B, D_9_1_3B, D_9_1_4B,
-    ''' D_9_2_2B and D_9_2_5B. If a parent is moved after its children, the children see only their
+    ''' before its subtypes, so the subtypes can read D_9_1_1B, D_9_1_2B, D_9_1_3B, D_9_2_1B,
+    ''' D_9_2_2B and D_9_2_3B. If a parent is moved after its children, the children see only their
     ''' own A criterion.
     ''' </summary>
-    Private Sub Diagnosi_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button1.Click
+    Private Sub Diagnosi_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         CancElenco()
-        Diagnosi()
+        Diagnosi911()
         Diagnosi9111()
         Diagnosi9112()
         Diagnosi9113()
-        Diagnosi9102()
-        Diagnosi9103()
-        Diagnosi9104()
-        Diagnosi91131()
-        Diagnosi91132()
-        Diagnosi91133()
-        Diagnosi91134()
+        Diagnosi912()
+        Diagnosi9121()
+        Diagnosi9122()
+        Diagnosi913()
+        Diagnosi9131()
+        Diagnosi9132()
+        Diagnosi914()
         Diagnosi921()
         Diagnosi9211()
         Diagnosi9212()
@@ -412,7 +410,7 @@ Public Class Germi
     End Function
 #End Region
 
-    Private Sub Elenco_Siefrna(ByVal XD As Object, ByVal YO As EventArgs) Handles Button4.Click
+    Private Sub Elenco_Siefrna(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
         DiagnosticState.TickedCodes = Nothing
         Dim bibliog As ZLibro
         Dim i As Integer = Nothing
@@ -449,32 +447,32 @@ Public Class Germi
         DiagnosticState.TickedCodes = Nothing
 
     End Sub
-    Private Sub Contatto_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button2.Click
+    Private Sub Contatto_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         Me.Visible = False
-        Dim bibliog As New Contatti
-        bibliog.LblChairman.Text = "Working group on headache attributed to infection: " & Chr(13) & Chr(10) & "Chairman: M Ferraro" & Chr(13) & Chr(10) & "[Italy]" & Chr(13) & Chr(10) & "m.ferraro@clinic.example"
-        bibliog.ShowDialog()
+        Dim contatto As New Contatti
+        contatto.LblChairman.Text = "Working group on headache attributed to infection: " & vbCrLf & "Chairman: M Ferraro" & vbCrLf & "[Italy]" & vbCrLf & "m.ferraro@clinic.example"
+        contatto.ShowDialog()
         Me.Visible = True
     End Sub
     ''' <summary>
-    ''' D_9_2_6B is not cleared here. It only decides whether Load adds the 160 rows.
+    ''' RigheAggiunte is not cleared here. It only decides whether Load adds the 160 rows.
     ''' </summary>
     Private Sub CancElenco()
         DiagnosticState.DiagnosisCount = Nothing
         D_9_1_2B = False
-        D_9_1_2Bi = False
-        D_9_1_4B = False
+        D_9_1_1B = False
+        D_9_2_1B = False
         D_9_2_2B = False
-        D_9_2_5B = False
+        D_9_2_3B = False
         D_9_1_3B = False
         Dim i As Integer = Nothing
         For i = 0 To 200
             DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
-    Private Sub BIB_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button3.Click
+    Private Sub BIB_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
         DiagnosticState.TickedCodes = Nothing
-        Dim bibliog As ZLibro
+        Dim gruppi As ZLibro
         Dim i As Integer = Nothing
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
@@ -482,9 +480,9 @@ Public Class Germi
             End If
         Next
         Me.Visible = False
-        bibliog = New ZLibro
-        bibliog.RTBLibro.LoadFile("Working Groups.rtf")
-        bibliog.ShowDialog()
+        gruppi = New ZLibro
+        gruppi.RTBLibro.LoadFile("Working Groups.rtf")
+        gruppi.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -528,7 +526,7 @@ Public Class Germi
     ''' </summary>
     Private Sub DGVDesign()
         Dim i As Integer = Nothing
-        Dim YX As Integer = Nothing
+        Dim riga As Integer = Nothing
         For i = 0 To DGVsintomi.Rows.Count - 1
             DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.Black
             DGVsintomi.Rows(i).Cells(0).Style.BackColor = Color.Gainsboro
@@ -537,14 +535,14 @@ Public Class Germi
         Do While Not EOF(1)
             ' Val turns a non-numeric line into 0, which greys row 0. A9.txt and QA9.txt use
             ' implicit conversion, which throws on such a line.
-            YX = Val(LineInput(1))
-            DGVsintomi.Rows(YX).Cells(0).Style.ForeColor = Color.DimGray
+            riga = Val(LineInput(1))
+            DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
         FileOpen(7, "A9.txt", OpenMode.Input)
         Do While Not EOF(7)
-            YX = LineInput(7)
-            DGVsintomi.Rows(YX).Cells(0).Style.ForeColor = Color.Red
+            riga = LineInput(7)
+            DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
 
@@ -553,7 +551,7 @@ Public Class Germi
     ''' <summary>
     ''' Unlike the other buttons, this one does not show the form again after Indice closes.
     ''' </summary>
-    Private Sub Indice_Esecutore(ByVal XD As Object, ByVal YO As EventArgs) Handles Button5.Click
+    Private Sub Indice_Esecutore(ByVal sender As Object, ByVal e As EventArgs) Handles Button5.Click
         Dim i As Integer = Nothing
         DiagnosticState.TickedCodes = Nothing
         For i = 0 To DGVsintomi.Rows.Count - 1
@@ -717,7 +715,7 @@ Public Class Germi
         Inizializer2("1112")
         ' A subtype is accepted either through its own A criterion or because the parent 9.1.1
         ' matched earlier in this run.
-        If Q_B = 1 And (Q_A = 1 Or D_9_1_2Bi) Then
+        If Q_B = 1 And (Q_A = 1 Or D_9_1_1B) Then
             Memorize("9.1.1.1 Acute headache attributed to bacterial meningitis or meningoencephalitis")
         End If
     End Sub
@@ -725,7 +723,7 @@ Public Class Germi
     Private Sub Diagnosi9112()
         Inizializer("ABB")
         Inizializer2("151617")
-        If Q_B = 2 And (Q_A = 1 Or D_9_1_2Bi) Then
+        If Q_B = 2 And (Q_A = 1 Or D_9_1_1B) Then
             Memorize("9.1.1.2 Chronic headache attributed to bacterial meningitis or meningoencephalitis")
         End If
     End Sub
@@ -733,12 +731,12 @@ Public Class Germi
     Private Sub Diagnosi9113()
         Inizializer("ABB")
         Inizializer2("1A1B1C")
-        If Q_B = 2 And (Q_A = 1 Or D_9_1_2Bi) Then
+        If Q_B = 2 And (Q_A = 1 Or D_9_1_1B) Then
             Memorize("9.1.1.3 Persistent headache attributed to bacterial meningitis or meningoencephalitis")
         End If
     End Sub
 
-    Private Sub Diagnosi9102()
+    Private Sub Diagnosi912()
         Inizializer("ABBBCC")
         Inizializer2("212324252728")
         If Q_A = 1 And Q_B >= 2 Then
@@ -751,21 +749,21 @@ Public Class Germi
             End If
         End If
     End Sub
-    Private Sub Diagnosi9103()
+    Private Sub Diagnosi9121()
         Inizializer("AB")
         Inizializer2("2C2D")
         If (Q_A = 1 Or D_9_1_2B) And Q_B = 1 Then
             Memorize("9.1.2.1 Headache attributed to viral meningitis")
         End If
     End Sub
-    Private Sub Diagnosi9104()
+    Private Sub Diagnosi9122()
         Inizializer("ABCCC")
         Inizializer2("3032343536")
         If (Q_A = 1 Or D_9_1_2B) And (Q_B = 1 Or Q_C >= 1) Then
             Memorize("9.1.2.2 Headache attributed to viral encephalitis")
         End If
     End Sub
-    Private Sub Diagnosi91131()
+    Private Sub Diagnosi913()
         Inizializer("ABBBCC")
         Inizializer2("3A3C3D3E4041")
         If Q_A = 1 And ((Q_B = 1 And Q_C = 1) Or Q_B >= 2) Then
@@ -774,7 +772,7 @@ Public Class Germi
         End If
     End Sub
 
-    Private Sub Diagnosi91132()
+    Private Sub Diagnosi9131()
         Inizializer("AB")
         Inizializer2("4546")
         If (Q_A = 1 Or D_9_1_3B) And Q_B = 1 Then
@@ -782,7 +780,7 @@ Public Class Germi
         End If
     End Sub
 
-    Private Sub Diagnosi91133()
+    Private Sub Diagnosi9132()
         Inizializer("AB")
         Inizializer2("494A")
         If (Q_A = 1 Or D_9_1_3B) And Q_B = 1 Then
@@ -790,7 +788,7 @@ Public Class Germi
         End If
     End Sub
 
-    Private Sub Diagnosi91134()
+    Private Sub Diagnosi914()
         Inizializer("ABCCDEEEE")
         Inizializer2("4E5052535456575859")
         ' The three branches accept any two of the C, D and E groups, together with A, or B with
@@ -815,14 +813,14 @@ Public Class Germi
         ' = 1 with C >= 1.
         If Q_A = 2 And (Q_B >= 2 Or Q_B = 1 And Q_C >= 1) Then
             Memorize("9.2.1 Headache attributed to systemic bacterial infection")
-            D_9_1_4B = True
+            D_9_2_1B = True
         End If
     End Sub
 
     Private Sub Diagnosi9211()
         Inizializer("AB")
         Inizializer2("6D6E")
-        If (Q_A = 1 Or D_9_1_4B) And Q_B = 1 Then
+        If (Q_A = 1 Or D_9_2_1B) And Q_B = 1 Then
             Memorize("9.2.1.1 Acute headache attributed to bacterial systemic infection")
         End If
     End Sub
@@ -830,7 +828,7 @@ Public Class Germi
     Private Sub Diagnosi9212()
         Inizializer("AB")
         Inizializer2("7172")
-        If (Q_A = 1 Or D_9_1_4B) And Q_B = 1 Then
+        If (Q_A = 1 Or D_9_2_1B) And Q_B = 1 Then
             Memorize("9.2.1.2 Chronic headache attributed to bacterial systemic infection")
         End If
     End Sub
@@ -865,21 +863,21 @@ Public Class Germi
         Inizializer2("8E8F9192939596")
         If Q_A = 2 And (Q_B >= 2 Or Q_B >= 1 And Q_C >= 1) Then
             Memorize("9.2.3 Headache attributed to other systemic infection")
-            D_9_2_5B = True
+            D_9_2_3B = True
         End If
     End Sub
 
     Private Sub Diagnosi9231()
         Inizializer("AB")
         Inizializer2("9A9B")
-        If (Q_A = 1 Or D_9_2_5B) And Q_B = 1 Then
+        If (Q_A = 1 Or D_9_2_3B) And Q_B = 1 Then
             Memorize("9.2.3.1 Acute headache attributed to other systemic infection")
         End If
     End Sub
     Private Sub Diagnosi9232()
         Inizializer("AB")
         Inizializer2("9E9F")
-        If (Q_A = 1 Or D_9_2_5B) And Q_B = 1 Then
+        If (Q_A = 1 Or D_9_2_3B) And Q_B = 1 Then
             Memorize("9.2.3.2 Chronic headache attributed to other systemic infection")
         End If
     End Sub

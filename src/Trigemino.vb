@@ -29,7 +29,7 @@ Public Class Trigemino
     'Variabili per decidere della diagnosi
     Dim A As Boolean = False
     Dim B As Boolean = False
-    Dim BBOTOX As Boolean = False
+    Dim Suna As Boolean = False
     Dim C As Boolean = False
     Dim D As Boolean = False
     Dim PROBABILE As Boolean = False
@@ -38,17 +38,17 @@ Public Class Trigemino
     Dim Bsuncta As Boolean = False
 
     ''' <summary>
-    ''' BTPOA is set when 3.2 is met and is read by Chiusura7 and Chiusura8.
+    ''' ParosHem is set when 3.2 is met and is read by Chiusura7 and Chiusura8.
     ''' </summary>
-    Dim BTPOA As Boolean = False
-    Dim P As Boolean = False
+    Dim ParosHem As Boolean = False
+    Dim RigheAggiunte As Boolean = False
 
     Private Sub Trigemino_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim vstr As String = Nothing
+        Dim IdRiga As String = Nothing
         RidimensionaMaschera()
         ' Texts must be initialised before the labels below read them.
         DiagnosticState.InitializeTexts()
-        If P = False Then
+        If RigheAggiunte = False Then
             ' This adds 113 rows, indices 0 to 112. 3.txt and the row numbers in Z3.txt, A3.txt
             ' and QA3.txt must stay within that range, or Rows(r) throws.
             For i = 0 To 112
@@ -90,21 +90,21 @@ Public Class Trigemino
         'Dichiara l'oggetto "My computer" in modo da poter chiamare la funzione 
         'FileSystem Object senza scrivere (MY) davanti
         'Lo usa per aprire e leggere un file qualsiasi
-        Dim FileSystemObject As New Microsoft.VisualBasic.Devices.Computer
+        Dim MioComputer As New Microsoft.VisualBasic.Devices.Computer
         Dim TextReader As System.IO.StreamReader
         'Apre il file e aggiunge le informazioni al datagrid (attraverso la lettura riga x riga)
         '******************************************************************************************
-        TextReader = FileSystemObject.FileSystem.OpenTextFileReader("3.txt")
+        TextReader = MioComputer.FileSystem.OpenTextFileReader("3.txt")
         '******************************************************************************************
         Dim r = 0
         ' One line of 3.txt per row, starting at row 0.
         While TextReader.EndOfStream = False
             DGVsintomi.Rows(r).Cells(0).Value = TextReader.ReadLine()
-            vstr = Hex(r)
+            IdRiga = Hex(r)
             ' Ids are two characters because LeggiIndice and IdCaratteristicadiagnosi1 step by
             ' two. Example: row 10 gives Hex "A", stored as "0A".
-            If vstr.Length = 1 Then vstr = "0" + vstr 'l'indice di riga deve avere due caratteri
-            DGVsintomi.Rows(r).Cells(2).Value = vstr
+            If IdRiga.Length = 1 Then IdRiga = "0" + IdRiga 'l'indice di riga deve avere due caratteri
+            DGVsintomi.Rows(r).Cells(2).Value = IdRiga
             r = r + 1
         End While
         TextReader.Close()
@@ -123,18 +123,16 @@ Public Class Trigemino
 
         If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA3.txt", OpenMode.Input)
-            ' This local a1 hides the field a1 used by the diagnosis counts.
-            Dim a1 As Integer = 0
+            Dim riga As Integer = 0
             While Not EOF(2)
                 ' Each line of QA3.txt is a row index to mark as ticked.
-                a1 = LineInput(2)
-                DGVsintomi.Rows(a1).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(a1).Cells(1).Value = Chr(252)
+                riga = LineInput(2)
+                DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(riga).Cells(1).Value = Chr(252)
             End While
             FileClose(2)
         Else
-            Dim a1 As Integer = DGVsintomi.Rows.Count - 1
-            For i As Integer = 0 To a1
+            For i As Integer = 0 To DGVsintomi.Rows.Count - 1
                 ' Rows still Black lose any tick value, so tick and colour agree.
                 If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.Black Then
                     DGVsintomi.Rows(i).Cells(1).Value = Nothing
@@ -314,8 +312,8 @@ Public Class Trigemino
         'Pongo come condizioni principali le diagnosi complesse, Cluster(SxBx) Paroxysmal(SxBx)
         'Short-lasting neuralgiformi(Sx) SUNA(SxBx) SUNCT(SxBx) Hemicrania(BCD) ProbableTACs
         Call VariabiliDiagnosi()
-        ' Order matters. Later closures read flags set by earlier ones: A from Chiusura1, BTPOA
-        ' from ChiusuraParosHem, Asuncta from Chiusura4, D from Chiusura9, BBOTOX from Chiusura5
+        ' Order matters. Later closures read flags set by earlier ones: A from Chiusura1, ParosHem
+        ' from ChiusuraParosHem, Asuncta from Chiusura4, D from Chiusura9, Suna from Chiusura5
         ' and C from Chiusura6. Chiusura16 must stay last, because it only fires when nothing was
         ' recorded before it.
         Call Chiusura1() '3.1 Cluster Headache (SxBx)
@@ -338,12 +336,12 @@ Public Class Trigemino
         ' DiagnosisCount is 0 when no closure called Ricerca2. The label then tells apart "nothing
         ' ticked" from "ticked but nothing met".
         If DiagnosticState.DiagnosisCount = 0 Then
-            Dim mygosd As New DiagnosiT
-            mygosd.LblDiagnosi.Text = DiagnosiTrovata()
-            mygosd.ShowDialog()
+            Dim DiagnosiT1 As New DiagnosiT
+            DiagnosiT1.LblDiagnosi.Text = DiagnosiTrovata()
+            DiagnosiT1.ShowDialog()
         Else
-            Dim mygosd As New DiagnosiT
-            mygosd.ShowDialog()
+            Dim DiagnosiT1 As New DiagnosiT
+            DiagnosiT1.ShowDialog()
         End If
     End Sub
 
@@ -369,7 +367,6 @@ Public Class Trigemino
             Caratteristicadiagnosi(k) = Nothing
             k = k + 1
         Loop Until k > 90
-        Dim Strinco As String
         For i = 0 To AirDati.Length - 1
             'Di seguito funzione STRING DA UNA STRINGA
             'Mid ritorna una specifica parte di una stringa.
@@ -377,8 +374,7 @@ Public Class Trigemino
             'Dove la stringa è la stringa dalla quale mi ritorna la parte che gli compete
             'Start identifica la posizione iniziale del carattere dal quale mi prende la sottostringa
             'length definisce la lunghezza della sottostringa che voglio prendere a partire dalla posizione (start)
-            Strinco = Mid(AirDati, i + 1, 1)
-            Caratteristicadiagnosi(i) = Strinco
+            Caratteristicadiagnosi(i) = Mid(AirDati, i + 1, 1)
         Next i
     End Sub
     ''' <summary>
@@ -387,13 +383,12 @@ Public Class Trigemino
     ''' </summary>
     Private Sub IdCaratteristicadiagnosi1(ByVal AirDati As String)
         Dim posizione As Integer = 1
-        Dim Indice As Integer = 0
+        Dim k As Integer = 0
         Do
-            Idcaratteristicadiagnosi(Indice) = Nothing
-            Indice = Indice + 1
-        Loop Until Indice > 140
-        Dim Indice1 As Integer = AirDati.Length - 1
-        For i = 0 To Indice1
+            Idcaratteristicadiagnosi(k) = Nothing
+            k = k + 1
+        Loop Until k > 140
+        For i = 0 To AirDati.Length - 1
             Idcaratteristicadiagnosi(i) = Mid(AirDati, posizione, 2)
             posizione = posizione + 2
         Next i
@@ -430,14 +425,14 @@ Public Class Trigemino
     Private Sub VariabiliDiagnosi()
         A = False
         B = False
-        BBOTOX = False
+        Suna = False
         C = False
         D = False
         PROBABILE = False
         BBis = False
         Asuncta = False
         Bsuncta = False
-        BTPOA = False
+        ParosHem = False
         '*****************
         DiagnosticState.DiagnosisCount = 0
         ' Clears slots 0 to 200, so Diagnoses must have at least 201 entries. Resetting
@@ -494,7 +489,7 @@ Public Class Trigemino
         IdCaratteristicadiagnosi1("191A1D1E1F2021222324")
         If Sintomo1 = 4 Then 'Il Sintomo1 è solo la condizione "A"
             If a1 >= 1 Or a2 >= 1 Then
-                Ricerca2("3.2 Paroxysmal Hemicrania") : BTPOA = True
+                Ricerca2("3.2 Paroxysmal Hemicrania") : ParosHem = True
             End If
         Else
             ' This B is the form-level flag that Chiusura16 reads.
@@ -507,13 +502,13 @@ Public Class Trigemino
         'restano le condizioni B e C
         Caratteristicadiagnosi1("AB")
         IdCaratteristicadiagnosi1("2829")
-        If (BTPOA = True Or Sintomo1 = 1) And a1 = 1 Then Ricerca2("3.2.1 Episodic Paroxysmal Hemicrania")
+        If (ParosHem = True Or Sintomo1 = 1) And a1 = 1 Then Ricerca2("3.2.1 Episodic Paroxysmal Hemicrania")
     End Sub
     Private Sub Chiusura8()
         'restano le condizioni B e C
         Caratteristicadiagnosi1("AB")
         IdCaratteristicadiagnosi1("2C2D")
-        If (BTPOA = True Or Sintomo1 = 1) And a1 = 1 Then Ricerca2("3.2.2 Chronic Paroxysmal Hemicrania")
+        If (ParosHem = True Or Sintomo1 = 1) And a1 = 1 Then Ricerca2("3.2.2 Chronic Paroxysmal Hemicrania")
     End Sub
 
     Private Sub Chiusura4()
@@ -550,18 +545,18 @@ Public Class Trigemino
         IdCaratteristicadiagnosi1("4A4C4D")
         ' a1 = 1 means exactly one of 4C and 4D, so ticking both fails. Asuncta comes from
         ' Chiusura4, so this must run after it.
-        If (Sintomo1 = 1 Or Asuncta = True) And a1 = 1 Then Ricerca2("3.3.2 SUNA") : BBOTOX = True
+        If (Sintomo1 = 1 Or Asuncta = True) And a1 = 1 Then Ricerca2("3.3.2 SUNA") : Suna = True
     End Sub
     Private Sub Chiusura12()
         Caratteristicadiagnosi1("AB")
         IdCaratteristicadiagnosi1("5051")
-        If (Sintomo1 = 1 Or BBOTOX = True) And a1 = 1 Then Ricerca2("3.3.2.1 Episodic SUNA")
+        If (Sintomo1 = 1 Or Suna = True) And a1 = 1 Then Ricerca2("3.3.2.1 Episodic SUNA")
     End Sub
 
     Private Sub Chiusura13()
         Caratteristicadiagnosi1("AB")
         IdCaratteristicadiagnosi1("5455")
-        If (Sintomo1 = 1 Or BBOTOX = True) And a1 = 1 Then Ricerca2("3.3.2.2 Chronic SUNA")
+        If (Sintomo1 = 1 Or Suna = True) And a1 = 1 Then Ricerca2("3.3.2.2 Chronic SUNA")
     End Sub
 
 
@@ -810,15 +805,15 @@ Public Class Trigemino
         Next i
         FileOpen(1, "Z3.txt", OpenMode.Input)
         While Not EOF(1)
-            ' Val turns a non-numeric line into row 0. CInt on A3.txt lines throws instead.
-            riga = CInt(Val(LineInput(1)))
+            ' Val turns a non-numeric line into row 0. The A3.txt lines below throw instead.
+            riga = Val(LineInput(1))
             DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.DimGray
         End While
         FileClose(1)
         ' This runs after Z3.txt, so a row listed in both files ends Red.
         FileOpen(7, "A3.txt", OpenMode.Input)
         While Not EOF(7)
-            riga = CInt(LineInput(7))
+            riga = LineInput(7)
             DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.Red
         End While
         FileClose(7)
@@ -861,13 +856,13 @@ Public Class Trigemino
     End Sub
 
     Private Function DiagnosiTrovata() As String
-        Dim qwerty As Integer = 0
+        Dim conta As Integer = 0
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                qwerty = qwerty + 1
+                conta = conta + 1
             End If
         Next i
-        If qwerty = 0 Then
+        If conta = 0 Then
             Return DiagnosticState.NoCriteriaMessage
         Else
             Return DiagnosticState.NoDiagnosisMessage
