@@ -110,7 +110,6 @@ Public Class Ricerca
 
         Dim I2 As New Microsoft.VisualBasic.Devices.Computer
         Dim F As System.IO.StreamReader
-        Dim Righe As Integer = 0
 
         ' The path is relative to the working directory. Every line must contain "#": without it
         ' InStr returns 0 and Left gets a length of -1, which throws. At most 501 lines fit in
@@ -130,7 +129,6 @@ Public Class Ricerca
     ''' ascending, each with "+" in column 1. Criteria already picked get a red "+".
     ''' </summary>
     Private Sub CGetCriteriS(X As String)
-        Dim tempstr As String = Nothing
         Dim SaveArray(60) As String
         Dim Count As Integer = 0
 
@@ -317,7 +315,7 @@ Public Class Ricerca
     ''' A click on column 1 removes that selection.
     ''' </summary>
     Private Sub DGVSelezionatiMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVSelezionati.CellMouseClick
-        Dim T As String = Nothing, Temp As String = Nothing
+        Dim T As String = Nothing
 
         If e.RowIndex < 0 Then Exit Sub
         If e.ColumnIndex = 1 Then
@@ -683,7 +681,6 @@ Public Class Ricerca
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim Diagnosi(300) As String
         Dim Diagnosi2(449) As String
-        Dim DiagnosiTmp(299) As String
         Dim DiagnosiN(499) As String
         Dim DiagnosiC(310) As Integer
         Dim NNe As Integer = 0
@@ -697,9 +694,7 @@ Public Class Ricerca
         Dim FileDiag(17) As String
         Dim FileDiagN(17) As String
         Dim FileDiagT(17) As String
-        Dim Flag As Integer = 0
         Dim ANumero As Integer = 0
-        Dim Criteri_lanciati As Boolean = False
 
         DGVCefalee.FirstDisplayedScrollingRowIndex = 0
         FileDiag(0) = "1.txt"
