@@ -27,9 +27,9 @@ Public Class Ricerca
     ''' </summary>
     Private Sub FormResize(sender As Object, e As EventArgs) Handles MyBase.Load
         ' With the designer widths, 438 + 520 + 823 + 12 = 1793, so Lx = (1920 - 1793) \ 2 = 63.
-        Dim LTotDgvR As Integer = DGVLista.Width + DGVSelezionati.Width + DGVCefalee.Width + 12
-        Dim Lx As Integer = (1920 - LTotDgvR) \ 2
-        Dim Unita As String = Nothing
+        Dim LarghezzaGriglie As Integer = DGVLista.Width + DGVSelezionati.Width + DGVCefalee.Width + 12
+        Dim Lx As Integer = (1920 - LarghezzaGriglie) \ 2
+        Dim Riga As String = Nothing
         Dim Start As Integer, Count As Integer = 0
 
         DGVLista.Left = Lx
@@ -108,18 +108,18 @@ Public Class Ricerca
         BNota.Left = BMenu.Left + BMenu.Width + 5
         BNota.Top = BMenu.Top
 
-        Dim I2 As New Microsoft.VisualBasic.Devices.Computer
+        Dim MioComputer As New Microsoft.VisualBasic.Devices.Computer
         Dim F As System.IO.StreamReader
 
         ' The path is relative to the working directory. Every line must contain "#": without it
         ' InStr returns 0 and Left gets a length of -1, which throws. At most 501 lines fit in
         ' CriteriCompleti.
-        F = I2.FileSystem.OpenTextFileReader("WL.txt")
+        F = MioComputer.FileSystem.OpenTextFileReader("WL.txt")
         Do While F.EndOfStream = False
-            Unita = F.ReadLine
-            Start = InStr(Unita, "#", CompareMethod.Binary)
-            Criteri(Count) = Microsoft.VisualBasic.Left(Unita, Start - 1)
-            CriteriCompleti(Count) = Unita
+            Riga = F.ReadLine
+            Start = InStr(Riga, "#", CompareMethod.Binary)
+            Criteri(Count) = Microsoft.VisualBasic.Left(Riga, Start - 1)
+            CriteriCompleti(Count) = Riga
             Count = Count + 1
         Loop
         F.Close()
