@@ -129,7 +129,7 @@ Public Class Ricerca
     ''' ascending, each with "+" in column 1. Criteria already picked get a red "+".
     ''' </summary>
     Private Sub CGetCriteriS(X As String)
-        Dim SaveArray(60) As String
+        Dim CriteriOrdinati(60) As String
         Dim Count As Integer = 0
 
         For I As Integer = 0 To DGVLista.Rows.Count - 1 ' This part clear all possible left searching
@@ -159,14 +159,14 @@ Public Class Ricerca
         DGVS.Sort(DGVS.Columns(0), ListSortDirection.Ascending)
         For I As Integer = 0 To DGVS.Rows.Count - 1
             If DGVS.Rows(I).Cells(0).Value <> Nothing Then
-                SaveArray(Count) = DGVS.Rows(I).Cells(0).Value
+                CriteriOrdinati(Count) = DGVS.Rows(I).Cells(0).Value
                 Count = Count + 1
             End If
         Next
         ' Only as many matches as DGVLista has rows (35) are shown.
         For I As Integer = 0 To DGVLista.Rows.Count - 1
-            If SaveArray(I) <> Nothing Then
-                DGVLista.Rows(I).Cells(0).Value = SaveArray(I)
+            If CriteriOrdinati(I) <> Nothing Then
+                DGVLista.Rows(I).Cells(0).Value = CriteriOrdinati(I)
                 DGVLista.Rows(I).Cells(1).Value = "+"
             End If
         Next
@@ -268,7 +268,7 @@ Public Class Ricerca
             Beep()
             Exit Sub
         End If
-        Dim Flag As Boolean = False
+        Dim GiaSelezionato As Boolean = False
 
         If e.RowIndex >= 0 Then
             If Me.DGVLista.Rows(e.RowIndex).Cells(0).Value = Nothing Then
@@ -277,11 +277,11 @@ Public Class Ricerca
             End If
             For X As Integer = 0 To DGVSelezionati.Rows.Count - 1
                 If DGVSelezionati.Rows(X).Cells(0).Value = DGVLista.Rows(e.RowIndex).Cells(0).Value Then
-                    Flag = True
+                    GiaSelezionato = True
                     Exit For
                 End If
             Next
-            If Flag = False Then
+            If GiaSelezionato = False Then
                 If DGVLista.Rows(e.RowIndex).Cells(1).Value = "+" Then
                     If e.ColumnIndex = 1 Then
                         ' Writes into the next free row, which relies on the rows being packed.
@@ -315,15 +315,15 @@ Public Class Ricerca
     ''' A click on column 1 removes that selection.
     ''' </summary>
     Private Sub DGVSelezionatiMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVSelezionati.CellMouseClick
-        Dim T As String = Nothing
+        Dim Rimosso As String = Nothing
 
         If e.RowIndex < 0 Then Exit Sub
         If e.ColumnIndex = 1 Then
-            T = DGVSelezionati.Rows(e.RowIndex).Cells(0).Value
+            Rimosso = DGVSelezionati.Rows(e.RowIndex).Cells(0).Value
             DGVSelezionati.Rows(e.RowIndex).Cells(0).Value = Nothing
             DGVSelezionati.Rows(e.RowIndex).Cells(1).Value = Nothing
             For I As Integer = 0 To DGVLista.Rows.Count - 1
-                If T = DGVLista.Rows(I).Cells(0).Value Then
+                If Rimosso = DGVLista.Rows(I).Cells(0).Value Then
                     DGVLista.Rows(I).Cells(1).Style.ForeColor = Color.Black
                 End If
             Next
@@ -341,7 +341,7 @@ Public Class Ricerca
             Next
             ' A click on column 1 of an empty row also reaches here; it removes nothing, so the
             ' count stays. The floor keeps the count from going below zero.
-            If T <> Nothing Then NSelezionati -= 1
+            If Rimosso <> Nothing Then NSelezionati -= 1
             If NSelezionati < 0 Then NSelezionati = 0
             DGVSelezionati.Columns(0).HeaderText = "Selected diagnostic criterium[a] [Max: 20] [" + (20 - NSelezionati).ToString + "]"
         End If
