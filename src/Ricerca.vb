@@ -679,18 +679,18 @@ Public Class Ricerca
     ''' FileDiagT holds pairs of 1-based start and end line numbers, one pair per entry.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim Diagnosi(300) As String
+        Dim Scelti(300) As String
         Dim Diagnosi2(449) As String
         Dim DiagnosiN(499) As String
         Dim DiagnosiC(310) As Integer
-        Dim NNe As Integer = 0
+        Dim NScelti As Integer = 0
         Dim NVe As Integer = 0
         Dim DiagnosiS As Integer = 0
         Dim DiagnosiF As Integer = 0
-        Dim Buffer_max As Integer = 0
-        Dim Buffer3 As String = Nothing
-        Dim Buffer1 As Integer = 0
-        Dim Buffer2 As Integer = 0
+        Dim NRigheNe As Integer = 0
+        Dim Titolo As String = Nothing
+        Dim Inizio As Integer = 0
+        Dim Fine As Integer = 0
         Dim FileDiag(17) As String
         Dim FileDiagN(17) As String
         Dim FileDiagT(17) As String
@@ -773,22 +773,22 @@ Public Class Ricerca
             DGVCefalee.Rows(I).Cells(3).Value = Nothing
         Next
 
-        ' Copies the selected criteria until the first empty row, leaving their count in NNe. At
+        ' Copies the selected criteria until the first empty row, leaving their count in NScelti. At
         ' most 20 of the 34 rows are filled, so an empty row is always reached.
         For K As Integer = 0 To 80
             If DGVSelezionati.Rows(K).Cells(0).Value <> Nothing Then
-                Diagnosi(K) = DGVSelezionati.Rows(K).Cells(0).Value
+                Scelti(K) = DGVSelezionati.Rows(K).Cells(0).Value
             Else
-                NNe = K
+                NScelti = K
                 Exit For
             End If
         Next
-        Dim I1 As New Microsoft.VisualBasic.Devices.Computer
+        Dim MioComputer As New Microsoft.VisualBasic.Devices.Computer
         Dim F As System.IO.StreamReader
         ' The 18 indexes line up across FileDiag, FileDiagN and FileDiagT, and with the Select
         ' Case in DGVCefaleeClick. Adding a chapter needs all four plus this bound.
         For Filei As Integer = 0 To 17
-            F = I1.FileSystem.OpenTextFileReader(FileDiag(Filei))
+            F = MioComputer.FileSystem.OpenTextFileReader(FileDiag(Filei))
             Do While F.EndOfStream = False
                 ' DiagnosiS first counts the lines of each file and is reset after each one; later
                 ' it indexes DiagnosiC. A chapter text file must fit in 450 lines and its flag
@@ -799,7 +799,7 @@ Public Class Ricerca
             F.Close()
             DiagnosiS = 0
 
-            F = I1.FileSystem.OpenTextFileReader(FileDiagN(Filei))
+            F = MioComputer.FileSystem.OpenTextFileReader(FileDiagN(Filei))
             Do While F.EndOfStream = False
                 DiagnosiN(DiagnosiS) = F.ReadLine
                 DiagnosiS = DiagnosiS + 1
@@ -807,24 +807,24 @@ Public Class Ricerca
             F.Close()
             DiagnosiS = 0
 
-            F = I1.FileSystem.OpenTextFileReader(FileDiagT(Filei))
+            F = MioComputer.FileSystem.OpenTextFileReader(FileDiagT(Filei))
             Do While F.EndOfStream = False
                 ' Each entry takes two lines of this file, start then end. Both become 0-based
                 ' indexes into Diagnosi2 and DiagnosiN, so the file must hold an even number of
                 ' lines.
-                Buffer1 = CInt(F.ReadLine) - 1
-                Buffer2 = CInt(F.ReadLine) - 1
+                Inizio = CInt(F.ReadLine) - 1
+                Fine = CInt(F.ReadLine) - 1
                 ' The first line of an entry is its title, which is shown in the results grid.
-                Buffer3 = Diagnosi2(Buffer1)
-                For X As Integer = Buffer1 To Buffer2
+                Titolo = Diagnosi2(Inizio)
+                For X As Integer = Inizio To Fine
                     ' Only lines flagged "Ne" take part. Each one adds to the denominator once,
                     ' however many criteria are selected.
                     If DiagnosiN(X) = "Ne" Then
-                        Buffer_max = Buffer_max + 1
-                        For Z As Integer = 0 To NNe - 1
+                        NRigheNe = NRigheNe + 1
+                        For Z As Integer = 0 To NScelti - 1
                             ' Each selected criterion is tested as a case-insensitive substring of
                             ' the whole line.
-                            DiagnosiF = InStr(1, UCase(Diagnosi2(X)), UCase(Diagnosi(Z)))
+                            DiagnosiF = InStr(1, UCase(Diagnosi2(X)), UCase(Scelti(Z)))
                             ' A line that already matched is flagged "Ve", so a second criterion
                             ' found in the same line is not counted again.
                             If DiagnosiF > 0 And DiagnosiN(X) <> ("Ve") Then
@@ -841,19 +841,19 @@ Public Class Ricerca
                 If NVe > 0 Then
                     ' Results are listed in chapter and file order, not by percentage. DGVCefalee
                     ' has 311 rows, which bounds the number of listed entries.
-                    DGVCefalee.Rows(ANumero).Cells(0).Value = Buffer3
-                    ' NVe only grows inside the "Ne" branch, so Buffer_max is at least NVe here.
+                    DGVCefalee.Rows(ANumero).Cells(0).Value = Titolo
+                    ' NVe only grows inside the "Ne" branch, so NRigheNe is at least NVe here.
                     ' There is no division by zero and the value never exceeds 100%. Math.Round
                     ' rounds halves to even: 5 of 8 lines gives 62.5, shown as "62%", while 3 of 8
                     ' gives 37.5, shown as "38%".
-                    DGVCefalee.Rows(ANumero).Cells(1).Value = (Math.Round((NVe * 100) / Buffer_max, 0)).ToString + "%"
+                    DGVCefalee.Rows(ANumero).Cells(1).Value = (Math.Round((NVe * 100) / NRigheNe, 0)).ToString + "%"
                     DGVCefalee.Rows(ANumero).Cells(2).Value = Chr(240)
                     ' The 0-based start line goes in the hidden fourth column. DGVCefaleeClick
                     ' copies it to ResultRow.
-                    DGVCefalee.Rows(ANumero).Cells(3).Value = Buffer1.ToString
+                    DGVCefalee.Rows(ANumero).Cells(3).Value = Inizio.ToString
                     ANumero = ANumero + 1
                 End If
-                Buffer_max = 0
+                NRigheNe = 0
                 NVe = 0
             Loop
             DiagnosiS = 0
