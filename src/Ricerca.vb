@@ -912,14 +912,14 @@ Public Class Ricerca
     ''' </summary>
     Private Sub DGVCefaleeClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVCefalee.CellMouseClick
         If e.RowIndex < 0 Then Exit Sub
-        Dim T1 As String = Nothing
+        Dim Capitolo As String = Nothing
         If e.ColumnIndex = 2 Then
             For I As Integer = 1 To 10
                 Dim C As String = Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
                 If C = "A" Then
-                    T1 = T1 + Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
+                    Capitolo = Capitolo + Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
                 ElseIf C >= "0" And C <= "9" Then
-                    T1 = T1 + Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
+                    Capitolo = Capitolo + Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
                 ElseIf C = "." Then
                     Exit For
                 End If
@@ -929,7 +929,7 @@ Public Class Ricerca
             ' The result's form shows only the rows that the search matched, not the ticks that a form
             ' left before the search saved in TickedCodes.
             App.DiagnosticState.TickedCodes = Nothing
-            Select Case T1
+            Select Case Capitolo
                 Case "1"
                     Visible = False
                     App.DiagnosticState.FromSearch = True
