@@ -27,8 +27,6 @@ Public Class Varie
     Private Sub Varie_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Dim RESULT As String
-        Dim RESULT2 As String = Nothing
-        Dim n As Integer = 0
 
         Call Correggi_Dimensioni()
 
