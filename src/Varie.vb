@@ -14,7 +14,7 @@ Public Class Varie
     Dim D As Integer = 0
     Dim CritE As Integer = 0
     Dim F As Integer = 0
-    Dim Blink As Boolean = False
+    Dim RigheCreate As Boolean = False
     Sub New()
         QA = New String(90) {}
         code = New String(140) {}
@@ -26,7 +26,7 @@ Public Class Varie
 
     Private Sub Varie_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim RESULT As String
+        Dim CodiceRiga As String
 
         Call Correggi_Dimensioni()
 
@@ -47,8 +47,8 @@ Public Class Varie
         LblMigraine.Text = "The Primary Headaches: Other primary headache disorders"
         Label2.Text = "The International Classification of Headache Disorders, 3rd edition"
 
-        ' Blink is only ever False in this form, so the rows are added once, on load.
-        If Blink = False Then
+        ' RigheCreate is only ever False in this form, so the rows are added once, on load.
+        If RigheCreate = False Then
             For i As Integer = 0 To 172
                 DGVsintomi.Rows.Add()
                 DGVsintomi.Rows.Item(i).Height = 25
@@ -73,10 +73,10 @@ Public Class Varie
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
 
-        Dim File As Microsoft.VisualBasic.Devices.Computer = New Microsoft.VisualBasic.Devices.Computer()
+        Dim MioComputer As Microsoft.VisualBasic.Devices.Computer = New Microsoft.VisualBasic.Devices.Computer()
         Dim Leggi As IO.StreamReader
 
-        Leggi = File.FileSystem.OpenTextFileReader("4.txt")
+        Leggi = MioComputer.FileSystem.OpenTextFileReader("4.txt")
 
         Dim J As Integer = 0
         Do Until Leggi.EndOfStream = True
@@ -88,13 +88,13 @@ Public Class Varie
             ' Hex returns upper case, and short values are padded to two digits. For example, row
             ' 11 becomes "0B" and row 172 becomes "AC". These strings must match the path codes
             ' exactly.
-            RESULT = Hex(J)
+            CodiceRiga = Hex(J)
 
-            If RESULT.Length = 1 Then
-                RESULT = "0" + RESULT
+            If CodiceRiga.Length = 1 Then
+                CodiceRiga = "0" + CodiceRiga
             End If
 
-            DGVsintomi.Rows(J).Cells(2).Value = RESULT
+            DGVsintomi.Rows(J).Cells(2).Value = CodiceRiga
 
             J = J + 1
         Loop
