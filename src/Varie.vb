@@ -228,21 +228,21 @@ Public Class Varie
 
             Try
 
-                Dim RESULT As String = Nothing
-                Dim RESULT2 As String = Nothing
+                Dim NomeFile As String = Nothing
+                Dim Carattere As String = Nothing
                 Dim n As Integer = 1
 
                 ' Builds the file name from the leading digits and dots of the row text, reading
                 ' up to 20 characters. For example, "4.1 Primary..." opens "4.1.rtf".
                 Do
 
-                    RESULT2 = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, n, 1)
+                    Carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, n, 1)
 
-                    Select Case RESULT2
+                    Select Case Carattere
                         Case "0" To "9"
-                            RESULT = RESULT + RESULT2
+                            NomeFile = NomeFile + Carattere
                         Case "."
-                            RESULT = RESULT + RESULT2
+                            NomeFile = NomeFile + Carattere
                         Case Else
                             Exit Do
                     End Select
@@ -252,7 +252,7 @@ Public Class Varie
                 Me.Visible = False
 
                 Dim Libro As New ZLibro
-                Libro.RTBLibro.LoadFile(RESULT + ".rtf")
+                Libro.RTBLibro.LoadFile(NomeFile + ".rtf")
                 Libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
@@ -402,10 +402,10 @@ Public Class Varie
     ''' Appends at DiagnosisCount. AzzeraDatabase clears slots 0 to 200, which is well above the 21
     ''' paths that can add a result.
     ''' </summary>
-    Private Sub MostraPercorso_Cefalea(ByVal RESULT As String)
+    Private Sub MostraPercorso_Cefalea(ByVal Cefalea As String)
 
 
-        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = RESULT
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = Cefalea
         DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
 
     End Sub
@@ -847,13 +847,13 @@ Public Class Varie
 
         BDeseleziona.ForeColor = Color.ForestGreen
         Me.Cursor = Cursors.Hand
-        Dim RESULT As Integer = 0
+        Dim NSelezionati As Integer = 0
         For IND = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(IND).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                RESULT = RESULT + 1
+                NSelezionati = NSelezionati + 1
             End If
         Next
-        If RESULT > 0 Then
+        If NSelezionati > 0 Then
             LblHelp.Text = "Click to reset all diagnostic criteria selected so far"
             LblHelp.Top = BDeseleziona.Top - LblHelp.Height
             ' Centres the hint above the button. For example, a 300-wide label over a 127-wide
@@ -936,12 +936,12 @@ Public Class Varie
             DGVsintomi.Rows(K).Cells(0).Style.BackColor = Color.Gainsboro
         Next
 
-        Dim Blocco As Integer = 0
+        Dim Riga As Integer = 0
         FileOpen(1, "Z4.txt", OpenMode.Input)
 
         Do Until EOF(1) = True
-            Blocco = Val(LineInput(1))
-            DGVsintomi.Rows(Blocco).Cells(0).Style.ForeColor = Color.DimGray
+            Riga = Val(LineInput(1))
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.DimGray
 
         Loop
         FileClose(1)
@@ -949,8 +949,8 @@ Public Class Varie
         FileOpen(7, "A4.txt", OpenMode.Input)
 
         Do Until EOF(7) = True
-            Blocco = LineInput(7)
-            DGVsintomi.Rows(Blocco).Cells(0).Style.ForeColor = Color.Red
+            Riga = LineInput(7)
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.Red
 
         Loop
 
@@ -990,13 +990,13 @@ Public Class Varie
     ''' Counts ForestGreen rows, so the message depends on whether anything was ticked at all.
     ''' </summary>
     Private Function Diagnosi() As String
-        Dim VLD As Integer = 0
+        Dim NSelezionati As Integer = 0
         For IND = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(IND).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                VLD = VLD + 1
+                NSelezionati = NSelezionati + 1
             End If
         Next
-        If VLD = 0 Then
+        If NSelezionati = 0 Then
             Return DiagnosticState.NoCriteriaMessage
         Else
             Return DiagnosticState.NoDiagnosisMessage
