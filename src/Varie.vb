@@ -814,9 +814,9 @@ Public Class Varie
             End If
         Next
 
-        Dim NES As New Indice
+        Dim FinestraIndice As New Indice
         Me.Visible = False
-        NES.ShowDialog()
+        FinestraIndice.ShowDialog()
 
     End Sub
 
@@ -1025,8 +1025,8 @@ Public Class Varie
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
         If DiagnosticState.FromSearch = False Then
-            Dim RCR As New Ricerca
-            RCR.ShowDialog()
+            Dim FinestraRicerca As New Ricerca
+            FinestraRicerca.ShowDialog()
         End If
         Me.Close()
     End Sub
