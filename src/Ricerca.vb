@@ -680,7 +680,7 @@ Public Class Ricerca
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim Scelti(300) As String
-        Dim Diagnosi2(449) As String
+        Dim RigheCapitolo(449) As String
         Dim DiagnosiN(499) As String
         Dim DiagnosiC(310) As Integer
         Dim NScelti As Integer = 0
@@ -793,7 +793,7 @@ Public Class Ricerca
                 ' DiagnosiS first counts the lines of each file and is reset after each one; later
                 ' it indexes DiagnosiC. A chapter text file must fit in 450 lines and its flag
                 ' file in 500.
-                Diagnosi2(DiagnosiS) = F.ReadLine
+                RigheCapitolo(DiagnosiS) = F.ReadLine
                 DiagnosiS = DiagnosiS + 1
             Loop
             F.Close()
@@ -810,12 +810,12 @@ Public Class Ricerca
             F = MioComputer.FileSystem.OpenTextFileReader(FileDiagT(Filei))
             Do While F.EndOfStream = False
                 ' Each entry takes two lines of this file, start then end. Both become 0-based
-                ' indexes into Diagnosi2 and DiagnosiN, so the file must hold an even number of
+                ' indexes into RigheCapitolo and DiagnosiN, so the file must hold an even number of
                 ' lines.
                 Inizio = CInt(F.ReadLine) - 1
                 Fine = CInt(F.ReadLine) - 1
                 ' The first line of an entry is its title, which is shown in the results grid.
-                Titolo = Diagnosi2(Inizio)
+                Titolo = RigheCapitolo(Inizio)
                 For X As Integer = Inizio To Fine
                     ' Only lines flagged "Ne" take part. Each one adds to the denominator once,
                     ' however many criteria are selected.
@@ -824,7 +824,7 @@ Public Class Ricerca
                         For Z As Integer = 0 To NScelti - 1
                             ' Each selected criterion is tested as a case-insensitive substring of
                             ' the whole line.
-                            DiagnosiF = InStr(1, UCase(Diagnosi2(X)), UCase(Scelti(Z)))
+                            DiagnosiF = InStr(1, UCase(RigheCapitolo(X)), UCase(Scelti(Z)))
                             ' A line that already matched is flagged "Ve", so a second criterion
                             ' found in the same line is not counted again.
                             If DiagnosiF > 0 And DiagnosiN(X) <> ("Ve") Then
