@@ -27,9 +27,9 @@ Public Class Ricerca
     ''' </summary>
     Private Sub FormResize(sender As Object, e As EventArgs) Handles MyBase.Load
         ' With the designer widths, 438 + 520 + 823 + 12 = 1793, so Lx = (1920 - 1793) \ 2 = 63.
-        Dim LTotDgvR As Integer = DGVLista.Width + DGVSelezionati.Width + DGVCefalee.Width + 12
-        Dim Lx As Integer = (1920 - LTotDgvR) \ 2
-        Dim Unita As String = Nothing
+        Dim LarghezzaGriglie As Integer = DGVLista.Width + DGVSelezionati.Width + DGVCefalee.Width + 12
+        Dim Lx As Integer = (1920 - LarghezzaGriglie) \ 2
+        Dim Riga As String = Nothing
         Dim Start As Integer, Count As Integer = 0
 
         DGVLista.Left = Lx
@@ -108,19 +108,18 @@ Public Class Ricerca
         BNota.Left = BMenu.Left + BMenu.Width + 5
         BNota.Top = BMenu.Top
 
-        Dim I2 As New Microsoft.VisualBasic.Devices.Computer
+        Dim MioComputer As New Microsoft.VisualBasic.Devices.Computer
         Dim F As System.IO.StreamReader
-        Dim Righe As Integer = 0
 
         ' The path is relative to the working directory. Every line must contain "#": without it
         ' InStr returns 0 and Left gets a length of -1, which throws. At most 501 lines fit in
         ' CriteriCompleti.
-        F = I2.FileSystem.OpenTextFileReader("WL.txt")
+        F = MioComputer.FileSystem.OpenTextFileReader("WL.txt")
         Do While F.EndOfStream = False
-            Unita = F.ReadLine
-            Start = InStr(Unita, "#", CompareMethod.Binary)
-            Criteri(Count) = Microsoft.VisualBasic.Left(Unita, Start - 1)
-            CriteriCompleti(Count) = Unita
+            Riga = F.ReadLine
+            Start = InStr(Riga, "#", CompareMethod.Binary)
+            Criteri(Count) = Microsoft.VisualBasic.Left(Riga, Start - 1)
+            CriteriCompleti(Count) = Riga
             Count = Count + 1
         Loop
         F.Close()
@@ -130,8 +129,7 @@ Public Class Ricerca
     ''' ascending, each with "+" in column 1. Criteria already picked get a red "+".
     ''' </summary>
     Private Sub CGetCriteriS(X As String)
-        Dim tempstr As String = Nothing
-        Dim SaveArray(60) As String
+        Dim CriteriOrdinati(60) As String
         Dim Count As Integer = 0
 
         For I As Integer = 0 To DGVLista.Rows.Count - 1 ' This part clear all possible left searching
@@ -161,14 +159,14 @@ Public Class Ricerca
         DGVS.Sort(DGVS.Columns(0), ListSortDirection.Ascending)
         For I As Integer = 0 To DGVS.Rows.Count - 1
             If DGVS.Rows(I).Cells(0).Value <> Nothing Then
-                SaveArray(Count) = DGVS.Rows(I).Cells(0).Value
+                CriteriOrdinati(Count) = DGVS.Rows(I).Cells(0).Value
                 Count = Count + 1
             End If
         Next
         ' Only as many matches as DGVLista has rows (35) are shown.
         For I As Integer = 0 To DGVLista.Rows.Count - 1
-            If SaveArray(I) <> Nothing Then
-                DGVLista.Rows(I).Cells(0).Value = SaveArray(I)
+            If CriteriOrdinati(I) <> Nothing Then
+                DGVLista.Rows(I).Cells(0).Value = CriteriOrdinati(I)
                 DGVLista.Rows(I).Cells(1).Value = "+"
             End If
         Next
@@ -270,7 +268,7 @@ Public Class Ricerca
             Beep()
             Exit Sub
         End If
-        Dim Flag As Boolean = False
+        Dim GiaSelezionato As Boolean = False
 
         If e.RowIndex >= 0 Then
             If Me.DGVLista.Rows(e.RowIndex).Cells(0).Value = Nothing Then
@@ -279,11 +277,11 @@ Public Class Ricerca
             End If
             For X As Integer = 0 To DGVSelezionati.Rows.Count - 1
                 If DGVSelezionati.Rows(X).Cells(0).Value = DGVLista.Rows(e.RowIndex).Cells(0).Value Then
-                    Flag = True
+                    GiaSelezionato = True
                     Exit For
                 End If
             Next
-            If Flag = False Then
+            If GiaSelezionato = False Then
                 If DGVLista.Rows(e.RowIndex).Cells(1).Value = "+" Then
                     If e.ColumnIndex = 1 Then
                         ' Writes into the next free row, which relies on the rows being packed.
@@ -317,15 +315,15 @@ Public Class Ricerca
     ''' A click on column 1 removes that selection.
     ''' </summary>
     Private Sub DGVSelezionatiMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVSelezionati.CellMouseClick
-        Dim T As String = Nothing, Temp As String = Nothing
+        Dim Rimosso As String = Nothing
 
         If e.RowIndex < 0 Then Exit Sub
         If e.ColumnIndex = 1 Then
-            T = DGVSelezionati.Rows(e.RowIndex).Cells(0).Value
+            Rimosso = DGVSelezionati.Rows(e.RowIndex).Cells(0).Value
             DGVSelezionati.Rows(e.RowIndex).Cells(0).Value = Nothing
             DGVSelezionati.Rows(e.RowIndex).Cells(1).Value = Nothing
             For I As Integer = 0 To DGVLista.Rows.Count - 1
-                If T = DGVLista.Rows(I).Cells(0).Value Then
+                If Rimosso = DGVLista.Rows(I).Cells(0).Value Then
                     DGVLista.Rows(I).Cells(1).Style.ForeColor = Color.Black
                 End If
             Next
@@ -343,7 +341,7 @@ Public Class Ricerca
             Next
             ' A click on column 1 of an empty row also reaches here; it removes nothing, so the
             ' count stays. The floor keeps the count from going below zero.
-            If T <> Nothing Then NSelezionati -= 1
+            If Rimosso <> Nothing Then NSelezionati -= 1
             If NSelezionati < 0 Then NSelezionati = 0
             DGVSelezionati.Columns(0).HeaderText = "Selected diagnostic criterium[a] [Max: 20] [" + (20 - NSelezionati).ToString + "]"
         End If
@@ -681,25 +679,22 @@ Public Class Ricerca
     ''' FileDiagT holds pairs of 1-based start and end line numbers, one pair per entry.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim Diagnosi(300) As String
-        Dim Diagnosi2(449) As String
-        Dim DiagnosiTmp(299) As String
+        Dim Scelti(300) As String
+        Dim RigheCapitolo(449) As String
         Dim DiagnosiN(499) As String
         Dim DiagnosiC(310) As Integer
-        Dim NNe As Integer = 0
+        Dim NScelti As Integer = 0
         Dim NVe As Integer = 0
         Dim DiagnosiS As Integer = 0
         Dim DiagnosiF As Integer = 0
-        Dim Buffer_max As Integer = 0
-        Dim Buffer3 As String = Nothing
-        Dim Buffer1 As Integer = 0
-        Dim Buffer2 As Integer = 0
+        Dim NRigheNe As Integer = 0
+        Dim Titolo As String = Nothing
+        Dim Inizio As Integer = 0
+        Dim Fine As Integer = 0
         Dim FileDiag(17) As String
         Dim FileDiagN(17) As String
         Dim FileDiagT(17) As String
-        Dim Flag As Integer = 0
         Dim ANumero As Integer = 0
-        Dim Criteri_lanciati As Boolean = False
 
         DGVCefalee.FirstDisplayedScrollingRowIndex = 0
         FileDiag(0) = "1.txt"
@@ -778,33 +773,33 @@ Public Class Ricerca
             DGVCefalee.Rows(I).Cells(3).Value = Nothing
         Next
 
-        ' Copies the selected criteria until the first empty row, leaving their count in NNe. At
+        ' Copies the selected criteria until the first empty row, leaving their count in NScelti. At
         ' most 20 of the 34 rows are filled, so an empty row is always reached.
         For K As Integer = 0 To 80
             If DGVSelezionati.Rows(K).Cells(0).Value <> Nothing Then
-                Diagnosi(K) = DGVSelezionati.Rows(K).Cells(0).Value
+                Scelti(K) = DGVSelezionati.Rows(K).Cells(0).Value
             Else
-                NNe = K
+                NScelti = K
                 Exit For
             End If
         Next
-        Dim I1 As New Microsoft.VisualBasic.Devices.Computer
+        Dim MioComputer As New Microsoft.VisualBasic.Devices.Computer
         Dim F As System.IO.StreamReader
         ' The 18 indexes line up across FileDiag, FileDiagN and FileDiagT, and with the Select
         ' Case in DGVCefaleeClick. Adding a chapter needs all four plus this bound.
         For Filei As Integer = 0 To 17
-            F = I1.FileSystem.OpenTextFileReader(FileDiag(Filei))
+            F = MioComputer.FileSystem.OpenTextFileReader(FileDiag(Filei))
             Do While F.EndOfStream = False
                 ' DiagnosiS first counts the lines of each file and is reset after each one; later
                 ' it indexes DiagnosiC. A chapter text file must fit in 450 lines and its flag
                 ' file in 500.
-                Diagnosi2(DiagnosiS) = F.ReadLine
+                RigheCapitolo(DiagnosiS) = F.ReadLine
                 DiagnosiS = DiagnosiS + 1
             Loop
             F.Close()
             DiagnosiS = 0
 
-            F = I1.FileSystem.OpenTextFileReader(FileDiagN(Filei))
+            F = MioComputer.FileSystem.OpenTextFileReader(FileDiagN(Filei))
             Do While F.EndOfStream = False
                 DiagnosiN(DiagnosiS) = F.ReadLine
                 DiagnosiS = DiagnosiS + 1
@@ -812,24 +807,24 @@ Public Class Ricerca
             F.Close()
             DiagnosiS = 0
 
-            F = I1.FileSystem.OpenTextFileReader(FileDiagT(Filei))
+            F = MioComputer.FileSystem.OpenTextFileReader(FileDiagT(Filei))
             Do While F.EndOfStream = False
                 ' Each entry takes two lines of this file, start then end. Both become 0-based
-                ' indexes into Diagnosi2 and DiagnosiN, so the file must hold an even number of
+                ' indexes into RigheCapitolo and DiagnosiN, so the file must hold an even number of
                 ' lines.
-                Buffer1 = CInt(F.ReadLine) - 1
-                Buffer2 = CInt(F.ReadLine) - 1
+                Inizio = CInt(F.ReadLine) - 1
+                Fine = CInt(F.ReadLine) - 1
                 ' The first line of an entry is its title, which is shown in the results grid.
-                Buffer3 = Diagnosi2(Buffer1)
-                For X As Integer = Buffer1 To Buffer2
+                Titolo = RigheCapitolo(Inizio)
+                For X As Integer = Inizio To Fine
                     ' Only lines flagged "Ne" take part. Each one adds to the denominator once,
                     ' however many criteria are selected.
                     If DiagnosiN(X) = "Ne" Then
-                        Buffer_max = Buffer_max + 1
-                        For Z As Integer = 0 To NNe - 1
+                        NRigheNe = NRigheNe + 1
+                        For Z As Integer = 0 To NScelti - 1
                             ' Each selected criterion is tested as a case-insensitive substring of
                             ' the whole line.
-                            DiagnosiF = InStr(1, UCase(Diagnosi2(X)), UCase(Diagnosi(Z)))
+                            DiagnosiF = InStr(1, UCase(RigheCapitolo(X)), UCase(Scelti(Z)))
                             ' A line that already matched is flagged "Ve", so a second criterion
                             ' found in the same line is not counted again.
                             If DiagnosiF > 0 And DiagnosiN(X) <> ("Ve") Then
@@ -846,19 +841,19 @@ Public Class Ricerca
                 If NVe > 0 Then
                     ' Results are listed in chapter and file order, not by percentage. DGVCefalee
                     ' has 311 rows, which bounds the number of listed entries.
-                    DGVCefalee.Rows(ANumero).Cells(0).Value = Buffer3
-                    ' NVe only grows inside the "Ne" branch, so Buffer_max is at least NVe here.
+                    DGVCefalee.Rows(ANumero).Cells(0).Value = Titolo
+                    ' NVe only grows inside the "Ne" branch, so NRigheNe is at least NVe here.
                     ' There is no division by zero and the value never exceeds 100%. Math.Round
                     ' rounds halves to even: 5 of 8 lines gives 62.5, shown as "62%", while 3 of 8
                     ' gives 37.5, shown as "38%".
-                    DGVCefalee.Rows(ANumero).Cells(1).Value = (Math.Round((NVe * 100) / Buffer_max, 0)).ToString + "%"
+                    DGVCefalee.Rows(ANumero).Cells(1).Value = (Math.Round((NVe * 100) / NRigheNe, 0)).ToString + "%"
                     DGVCefalee.Rows(ANumero).Cells(2).Value = Chr(240)
                     ' The 0-based start line goes in the hidden fourth column. DGVCefaleeClick
                     ' copies it to ResultRow.
-                    DGVCefalee.Rows(ANumero).Cells(3).Value = Buffer1.ToString
+                    DGVCefalee.Rows(ANumero).Cells(3).Value = Inizio.ToString
                     ANumero = ANumero + 1
                 End If
-                Buffer_max = 0
+                NRigheNe = 0
                 NVe = 0
             Loop
             DiagnosiS = 0
@@ -917,14 +912,14 @@ Public Class Ricerca
     ''' </summary>
     Private Sub DGVCefaleeClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVCefalee.CellMouseClick
         If e.RowIndex < 0 Then Exit Sub
-        Dim T1 As String = Nothing
+        Dim Capitolo As String = Nothing
         If e.ColumnIndex = 2 Then
             For I As Integer = 1 To 10
                 Dim C As String = Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
                 If C = "A" Then
-                    T1 = T1 + Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
+                    Capitolo = Capitolo + Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
                 ElseIf C >= "0" And C <= "9" Then
-                    T1 = T1 + Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
+                    Capitolo = Capitolo + Mid(Me.DGVCefalee.Rows(e.RowIndex).Cells(0).Value, I, 1)
                 ElseIf C = "." Then
                     Exit For
                 End If
@@ -934,7 +929,7 @@ Public Class Ricerca
             ' The result's form shows only the rows that the search matched, not the ticks that a form
             ' left before the search saved in TickedCodes.
             App.DiagnosticState.TickedCodes = Nothing
-            Select Case T1
+            Select Case Capitolo
                 Case "1"
                     Visible = False
                     App.DiagnosticState.FromSearch = True

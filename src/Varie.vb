@@ -14,7 +14,7 @@ Public Class Varie
     Dim D As Integer = 0
     Dim CritE As Integer = 0
     Dim F As Integer = 0
-    Dim Blink As Boolean = False
+    Dim RigheCreate As Boolean = False
     Sub New()
         QA = New String(90) {}
         code = New String(140) {}
@@ -26,9 +26,7 @@ Public Class Varie
 
     Private Sub Varie_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim RESULT As String
-        Dim RESULT2 As String = Nothing
-        Dim n As Integer = 0
+        Dim CodiceRiga As String
 
         Call Correggi_Dimensioni()
 
@@ -49,8 +47,8 @@ Public Class Varie
         LblMigraine.Text = "The Primary Headaches: Other primary headache disorders"
         Label2.Text = "The International Classification of Headache Disorders, 3rd edition"
 
-        ' Blink is only ever False in this form, so the rows are added once, on load.
-        If Blink = False Then
+        ' RigheCreate is only ever False in this form, so the rows are added once, on load.
+        If RigheCreate = False Then
             For i As Integer = 0 To 172
                 DGVsintomi.Rows.Add()
                 DGVsintomi.Rows.Item(i).Height = 25
@@ -75,10 +73,10 @@ Public Class Varie
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
 
-        Dim File As Microsoft.VisualBasic.Devices.Computer = New Microsoft.VisualBasic.Devices.Computer()
+        Dim MioComputer As Microsoft.VisualBasic.Devices.Computer = New Microsoft.VisualBasic.Devices.Computer()
         Dim Leggi As IO.StreamReader
 
-        Leggi = File.FileSystem.OpenTextFileReader("4.txt")
+        Leggi = MioComputer.FileSystem.OpenTextFileReader("4.txt")
 
         Dim J As Integer = 0
         Do Until Leggi.EndOfStream = True
@@ -90,13 +88,13 @@ Public Class Varie
             ' Hex returns upper case, and short values are padded to two digits. For example, row
             ' 11 becomes "0B" and row 172 becomes "AC". These strings must match the path codes
             ' exactly.
-            RESULT = Hex(J)
+            CodiceRiga = Hex(J)
 
-            If RESULT.Length = 1 Then
-                RESULT = "0" + RESULT
+            If CodiceRiga.Length = 1 Then
+                CodiceRiga = "0" + CodiceRiga
             End If
 
-            DGVsintomi.Rows(J).Cells(2).Value = RESULT
+            DGVsintomi.Rows(J).Cells(2).Value = CodiceRiga
 
             J = J + 1
         Loop
@@ -230,21 +228,21 @@ Public Class Varie
 
             Try
 
-                Dim RESULT As String = Nothing
-                Dim RESULT2 As String = Nothing
+                Dim NomeFile As String = Nothing
+                Dim Carattere As String = Nothing
                 Dim n As Integer = 1
 
                 ' Builds the file name from the leading digits and dots of the row text, reading
                 ' up to 20 characters. For example, "4.1 Primary..." opens "4.1.rtf".
                 Do
 
-                    RESULT2 = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, n, 1)
+                    Carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, n, 1)
 
-                    Select Case RESULT2
+                    Select Case Carattere
                         Case "0" To "9"
-                            RESULT = RESULT + RESULT2
+                            NomeFile = NomeFile + Carattere
                         Case "."
-                            RESULT = RESULT + RESULT2
+                            NomeFile = NomeFile + Carattere
                         Case Else
                             Exit Do
                     End Select
@@ -254,7 +252,7 @@ Public Class Varie
                 Me.Visible = False
 
                 Dim Libro As New ZLibro
-                Libro.RTBLibro.LoadFile(RESULT + ".rtf")
+                Libro.RTBLibro.LoadFile(NomeFile + ".rtf")
                 Libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
@@ -404,10 +402,10 @@ Public Class Varie
     ''' Appends at DiagnosisCount. AzzeraDatabase clears slots 0 to 200, which is well above the 21
     ''' paths that can add a result.
     ''' </summary>
-    Private Sub MostraPercorso_Cefalea(ByVal RESULT As String)
+    Private Sub MostraPercorso_Cefalea(ByVal Cefalea As String)
 
 
-        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = RESULT
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = Cefalea
         DiagnosticState.DiagnosisCount = DiagnosticState.DiagnosisCount + 1
 
     End Sub
@@ -816,9 +814,9 @@ Public Class Varie
             End If
         Next
 
-        Dim NES As New Indice
+        Dim FinestraIndice As New Indice
         Me.Visible = False
-        NES.ShowDialog()
+        FinestraIndice.ShowDialog()
 
     End Sub
 
@@ -849,13 +847,13 @@ Public Class Varie
 
         BDeseleziona.ForeColor = Color.ForestGreen
         Me.Cursor = Cursors.Hand
-        Dim RESULT As Integer = 0
+        Dim NSelezionati As Integer = 0
         For IND = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(IND).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                RESULT = RESULT + 1
+                NSelezionati = NSelezionati + 1
             End If
         Next
-        If RESULT > 0 Then
+        If NSelezionati > 0 Then
             LblHelp.Text = "Click to reset all diagnostic criteria selected so far"
             LblHelp.Top = BDeseleziona.Top - LblHelp.Height
             ' Centres the hint above the button. For example, a 300-wide label over a 127-wide
@@ -938,12 +936,12 @@ Public Class Varie
             DGVsintomi.Rows(K).Cells(0).Style.BackColor = Color.Gainsboro
         Next
 
-        Dim Blocco As Integer = 0
+        Dim Riga As Integer = 0
         FileOpen(1, "Z4.txt", OpenMode.Input)
 
         Do Until EOF(1) = True
-            Blocco = Val(LineInput(1))
-            DGVsintomi.Rows(Blocco).Cells(0).Style.ForeColor = Color.DimGray
+            Riga = Val(LineInput(1))
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.DimGray
 
         Loop
         FileClose(1)
@@ -951,8 +949,8 @@ Public Class Varie
         FileOpen(7, "A4.txt", OpenMode.Input)
 
         Do Until EOF(7) = True
-            Blocco = LineInput(7)
-            DGVsintomi.Rows(Blocco).Cells(0).Style.ForeColor = Color.Red
+            Riga = LineInput(7)
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.Red
 
         Loop
 
@@ -992,13 +990,13 @@ Public Class Varie
     ''' Counts ForestGreen rows, so the message depends on whether anything was ticked at all.
     ''' </summary>
     Private Function Diagnosi() As String
-        Dim VLD As Integer = 0
+        Dim NSelezionati As Integer = 0
         For IND = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(IND).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                VLD = VLD + 1
+                NSelezionati = NSelezionati + 1
             End If
         Next
-        If VLD = 0 Then
+        If NSelezionati = 0 Then
             Return DiagnosticState.NoCriteriaMessage
         Else
             Return DiagnosticState.NoDiagnosisMessage
@@ -1027,8 +1025,8 @@ Public Class Varie
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
         If DiagnosticState.FromSearch = False Then
-            Dim RCR As New Ricerca
-            RCR.ShowDialog()
+            Dim FinestraRicerca As New Ricerca
+            FinestraRicerca.ShowDialog()
         End If
         Me.Close()
     End Sub
