@@ -10,16 +10,16 @@ Public Class Tensive
     Dim CriteriD_C As Integer = 0
     Dim CriteriE_C As Integer = 0
     Dim CriteriF_C As Integer = 0
-    Dim PericranialTenderness As Boolean = False
-    Dim FrequentEnis As Boolean = False
+    Dim InfrequentTension As Boolean = False
+    Dim FrequentTension As Boolean = False
     Dim ChronicTension As Boolean = False
     Dim ProbabileInfreq As Boolean = False
-    Dim SignificativoFreq As Boolean = False
+    Dim ProbabileFreq As Boolean = False
     Dim ProbabileChro As Boolean = False
     Dim GrigliaCaricata As Boolean = False
     ' ----------------------------------------------------------FORM_LOAD------------------------------------------------------------------
     Private Sub Tensive_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim LetterVoid As String = Nothing
+        Dim CodiceRiga As String = Nothing
         Dim I As Integer
         Call Button_Setting()
         Call DiagnosticState.InitializeTexts()
@@ -69,9 +69,9 @@ Public Class Tensive
             ' Cells(2) holds the row index as two upper-case hex digits, and this is the key the
             ' criteria tables use: row 11 becomes "0B", row 80 becomes "50". Codes passed to
             ' SearchCode must match this spelling exactly, so "0b" would never count.
-            LetterVoid = Hex(I)
-            If LetterVoid.Length = 1 Then LetterVoid = "0" & LetterVoid
-            DGVsintomi.Rows(I).Cells(2).Value = LetterVoid
+            CodiceRiga = Hex(I)
+            If CodiceRiga.Length = 1 Then CodiceRiga = "0" & CodiceRiga
+            DGVsintomi.Rows(I).Cells(2).Value = CodiceRiga
             I = I + 1
         Loop
         Miofile.Close()
@@ -347,10 +347,10 @@ Public Class Tensive
     End Sub
     Private Sub Void_Diag_To()
         DiagnosticState.DiagnosisCount = 0
-        PericranialTenderness = False
+        InfrequentTension = False
         ProbabileInfreq = False
-        FrequentEnis = False
-        SignificativoFreq = False
+        FrequentTension = False
+        ProbabileFreq = False
         ChronicTension = False
         ProbabileChro = False
         For I = 0 To 200
@@ -423,7 +423,7 @@ Public Class Tensive
             If CriteriB_C >= 2 Then
                 If CriteriC_C = 2 Then ' ""2.1 Infrequent episodic tension type headache""
                     TS_PASTE("2.1 Infrequent episodic tension type headache")
-                    PericranialTenderness = True
+                    InfrequentTension = True
                 Else
                     If CriteriC_C = 1 Then
                         ProbabileInfreq = True
@@ -450,7 +450,7 @@ Public Class Tensive
         SearchCode("1011")
         ' Here A comes from the row coded "10", or from 2.1 being met, and B from the row coded
         ' "11".
-        If (CriteriA_C = 1 Or PericranialTenderness) And CriteriB_C = 1 Then
+        If (CriteriA_C = 1 Or InfrequentTension) And CriteriB_C = 1 Then
             TS_PASTE("2.1.1 Infrequent episodic tension type headache associated with pericranial tenderness")
         End If
     End Sub
@@ -459,7 +459,7 @@ Public Class Tensive
         ' caricamento valore dei sintomi possibili per la diagnosi
         SearchSymp("AB")
         SearchCode("1415")
-        If (CriteriA_C = 1 Or PericranialTenderness) And CriteriB_C = 1 Then
+        If (CriteriA_C = 1 Or InfrequentTension) And CriteriB_C = 1 Then
             TS_PASTE("2.1.2 Infrequent episodic tension type headache not associated with pericranial tenderness")
         End If
     End Sub
@@ -475,20 +475,20 @@ Public Class Tensive
             If CriteriB_C >= 2 Then
                 If CriteriC_C >= 2 Then
                     TS_PASTE("2.2 Frequent episodic tension type headache")
-                    FrequentEnis = True
+                    FrequentTension = True
                 Else
                     If CriteriC_C = 1 Then
-                        SignificativoFreq = True
+                        ProbabileFreq = True
                     End If
                 End If
             Else
                 If CriteriC_C = 2 And CriteriB_C = 1 Then
-                    SignificativoFreq = True
+                    ProbabileFreq = True
                 End If
             End If
         Else
             If CriteriC_C = 2 And CriteriA_C = 1 And CriteriB_C = 2 Then
-                SignificativoFreq = True
+                ProbabileFreq = True
             End If
         End If
     End Sub
@@ -498,7 +498,7 @@ Public Class Tensive
     Private Sub Diag_2_2_1_Freq_TEps_was_assoc_to_periCrani_TOs()
         SearchSymp("AB")
         SearchCode("2526")
-        If (CriteriA_C >= 1 Or FrequentEnis = True) And CriteriB_C >= 1 Then
+        If (CriteriA_C >= 1 Or FrequentTension = True) And CriteriB_C >= 1 Then
             TS_PASTE("2.2.1 Frequent episodic tension type headache associated with pericranial tenderness")
         End If
     End Sub
@@ -507,7 +507,7 @@ Public Class Tensive
         ' caricamento valore dei sintomi possibili per la diagnosi
         SearchSymp("AB")
         SearchCode("292A")
-        If (CriteriA_C >= 1 Or FrequentEnis = True) And CriteriB_C >= 1 Then
+        If (CriteriA_C >= 1 Or FrequentTension = True) And CriteriB_C >= 1 Then
             TS_PASTE("2.2.2 Frequent episodic tension type headache not associated with pericranial tenderness")
         End If
     End Sub
@@ -572,7 +572,7 @@ Public Class Tensive
     Private Sub Diag_2_4_2_Prob_Freq_TenTY()
         SearchSymp("A")
         SearchCode("49")
-        If CriteriA_C = 1 Or SignificativoFreq Then
+        If CriteriA_C = 1 Or ProbabileFreq Then
             TS_PASTE("2.4.2 Probable frequent episodic tension-type headache")
         End If
     End Sub
