@@ -84,7 +84,7 @@ Public Class Tensive
         DGVsintomi.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
         Call Button_Setting()
         ' -------------------------------------------------------------------------------------
-        Call Check_SelectedItem()
+        Call Colora_Righe()
         If DiagnosticState.TickedCodes <> Nothing Then Ripristina_Selezione()
         ' MOSTRA I SINTOMI GIA SELEZIONATI, RICAVANDOLI DAL FILE QA2.TXT
         If DiagnosticState.FromSearch Then
@@ -345,7 +345,7 @@ Public Class Tensive
         FinestraChairman.ShowDialog()
         Visible = True
     End Sub
-    Private Sub Void_Diag_To()
+    Private Sub Azzera_Diagnosi()
         DiagnosticState.DiagnosisCount = 0
         InfrequentTension = False
         ProbabileInfreq = False
@@ -375,16 +375,17 @@ Public Class Tensive
     '--------------------------------DIAGNOSI-----------------------------------------------------------------------
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Flags and the result list are cleared first so a previous press leaves nothing behind.
-        Void_Diag_To()
-        ' The order matters. DiagA_TS, DiagC_TS and Diag_2_3_Chronic_TenTY set the flags read by
-        ' their 2.1.x, 2.2.x and 2.3.x subtypes, and DiagA_TS, DiagC_TS and Diag_2_3_Chronic_TenTY set the probable
-        ' flags read by the 2.4.x checks, so each check must run after the one that sets its flag.
-        DiagA_TS()
-        DiagB_TS()
-        Diag_2_1_2_Infreq_TEps_was_NOT_assoc_to_periCrani_TOs()
-        DiagC_TS()
-        Diag_2_2_1_Freq_TEps_was_assoc_to_periCrani_TOs()
-        Diag_2_2_2_Freq_TEps_was_NOT_assoc_to_periCrani_TOs()
+        Azzera_Diagnosi()
+        ' The order matters. Diag_2_1_Infreq_TenTY, Diag_2_2_Freq_TenTY and
+        ' Diag_2_3_Chronic_TenTY set the flags read by their 2.1.x, 2.2.x and 2.3.x subtypes, and
+        ' the probable flags read by the 2.4.x checks, so each check must run after the one that
+        ' sets its flag.
+        Diag_2_1_Infreq_TenTY()
+        Diag_2_1_1_Infreq_TenTY_was_assCrani()
+        Diag_2_1_2_Infreq_TenTY_was_NOTassCrani()
+        Diag_2_2_Freq_TenTY()
+        Diag_2_2_1_Freq_TenTY_was_assCrani()
+        Diag_2_2_2_Freq_TenTY_was_NOTassCrani()
         Diag_2_3_Chronic_TenTY()
         Diag_2_3_1_Chr_TenTY_was_assCrani()
         Diag_2_3_2_Chr_TenTY_was_NOTassCrani()
@@ -402,7 +403,7 @@ Public Class Tensive
             FinestraDiagnosi.ShowDialog()
         End If
     End Sub
-    Private Sub TS_PASTE(ByVal ValoreCifraDiagnosi As String)
+    Private Sub Aggiungi_Diagnosi(ByVal ValoreCifraDiagnosi As String)
         ' Results are appended at DiagnosisCount, so DiagnosisCount is both the number of results
         ' and the next free slot.
         DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = ValoreCifraDiagnosi
@@ -412,7 +413,7 @@ Public Class Tensive
     '-----------------------------------------------------------------------------------------------------------------------
     '------------------------------------------------------------------------------------------------------------A (aa)
     '-----------------------------------------------------------------------------------------------------------------------
-    Private Sub DiagA_TS()
+    Private Sub Diag_2_1_Infreq_TenTY()
         ' caricamento valore dei sintomi possibili per la diagnosi
         SearchSymp("AABBBBCC")
         SearchCode("0304060708090B0C")
@@ -422,7 +423,7 @@ Public Class Tensive
         If CriteriA_C = 2 Then
             If CriteriB_C >= 2 Then
                 If CriteriC_C = 2 Then ' ""2.1 Infrequent episodic tension type headache""
-                    TS_PASTE("2.1 Infrequent episodic tension type headache")
+                    Aggiungi_Diagnosi("2.1 Infrequent episodic tension type headache")
                     InfrequentTension = True
                 Else
                     If CriteriC_C = 1 Then
@@ -445,36 +446,36 @@ Public Class Tensive
     ' ---------------------------------------------------------------------------------------------------------------------
     '  ------------------------------------------------------------------------------------------------------------------- (ab-2-1-1)
     ' ---------------------------------------------------------------------------------------------------------------------
-    Private Sub DiagB_TS()
+    Private Sub Diag_2_1_1_Infreq_TenTY_was_assCrani()
         SearchSymp("AB")
         SearchCode("1011")
         ' Here A comes from the row coded "10", or from 2.1 being met, and B from the row coded
         ' "11".
         If (CriteriA_C = 1 Or InfrequentTension) And CriteriB_C = 1 Then
-            TS_PASTE("2.1.1 Infrequent episodic tension type headache associated with pericranial tenderness")
+            Aggiungi_Diagnosi("2.1.1 Infrequent episodic tension type headache associated with pericranial tenderness")
         End If
     End Sub
     '  ------------------------------------------------------------------------------------------------------------------- (ab-2-1-2)
-    Private Sub Diag_2_1_2_Infreq_TEps_was_NOT_assoc_to_periCrani_TOs()
+    Private Sub Diag_2_1_2_Infreq_TenTY_was_NOTassCrani()
         ' caricamento valore dei sintomi possibili per la diagnosi
         SearchSymp("AB")
         SearchCode("1415")
         If (CriteriA_C = 1 Or InfrequentTension) And CriteriB_C = 1 Then
-            TS_PASTE("2.1.2 Infrequent episodic tension type headache not associated with pericranial tenderness")
+            Aggiungi_Diagnosi("2.1.2 Infrequent episodic tension type headache not associated with pericranial tenderness")
         End If
     End Sub
     ' ---------------------------------------------------------------------------------------------------------------------
     ' ------------------------------------------------------------------------------------------------------------------- (aa)
     ' ---------------------------------------------------------------------------------------------------------------------
-    Private Sub DiagC_TS()
+    Private Sub Diag_2_2_Freq_TenTY()
         SearchSymp("AABBBBCC")
         SearchCode("18191B1C1D1E2021")
-        ' This follows the pattern of DiagA_TS, but the full match accepts 2 or more in each
-        ' group. The probable cases still need the exact counts shown.
+        ' This follows the pattern of Diag_2_1_Infreq_TenTY, but the full match accepts 2 or more
+        ' in each group. The probable cases still need the exact counts shown.
         If CriteriA_C >= 2 Then
             If CriteriB_C >= 2 Then
                 If CriteriC_C >= 2 Then
-                    TS_PASTE("2.2 Frequent episodic tension type headache")
+                    Aggiungi_Diagnosi("2.2 Frequent episodic tension type headache")
                     FrequentTension = True
                 Else
                     If CriteriC_C = 1 Then
@@ -495,20 +496,20 @@ Public Class Tensive
     ' ---------------------------------------------------------------------------------------------------------------------
     '  ------------------------------------------------------------------------------------------------------------------- (ab-2-2-1)
     ' ---------------------------------------------------------------------------------------------------------------------
-    Private Sub Diag_2_2_1_Freq_TEps_was_assoc_to_periCrani_TOs()
+    Private Sub Diag_2_2_1_Freq_TenTY_was_assCrani()
         SearchSymp("AB")
         SearchCode("2526")
         If (CriteriA_C >= 1 Or FrequentTension = True) And CriteriB_C >= 1 Then
-            TS_PASTE("2.2.1 Frequent episodic tension type headache associated with pericranial tenderness")
+            Aggiungi_Diagnosi("2.2.1 Frequent episodic tension type headache associated with pericranial tenderness")
         End If
     End Sub
     '  ------------------------------------------------------------------------------------------------------------------- (ab-2-2-2)
-    Private Sub Diag_2_2_2_Freq_TEps_was_NOT_assoc_to_periCrani_TOs()
+    Private Sub Diag_2_2_2_Freq_TenTY_was_NOTassCrani()
         ' caricamento valore dei sintomi possibili per la diagnosi
         SearchSymp("AB")
         SearchCode("292A")
         If (CriteriA_C >= 1 Or FrequentTension = True) And CriteriB_C >= 1 Then
-            TS_PASTE("2.2.2 Frequent episodic tension type headache not associated with pericranial tenderness")
+            Aggiungi_Diagnosi("2.2.2 Frequent episodic tension type headache not associated with pericranial tenderness")
         End If
     End Sub
     '--------------------------------------------------------------------------------------------------------------------
@@ -520,7 +521,7 @@ Public Class Tensive
         If CriteriA_C >= 2 Then
             If CriteriB_C >= 2 Then
                 If CriteriC_C >= 2 Then
-                    TS_PASTE("2.3 Chronic tension-type headache")
+                    Aggiungi_Diagnosi("2.3 Chronic tension-type headache")
                     ChronicTension = True
                 Else
                     If CriteriC_C = 1 Then
@@ -545,7 +546,7 @@ Public Class Tensive
         SearchSymp("AB")
         SearchCode("3A3B")
         If (CriteriA_C >= 1 Or ChronicTension = True) And CriteriB_C >= 1 Then
-            TS_PASTE("2.3.1 Chronic tension type headache associated with pericranial tenderness")
+            Aggiungi_Diagnosi("2.3.1 Chronic tension type headache associated with pericranial tenderness")
         End If
     End Sub
     '  ------------------------------------------------------------------------------------------------------------------- (ab-2-3-2)
@@ -553,7 +554,7 @@ Public Class Tensive
         SearchSymp("AB")
         SearchCode("3E3F")
         If (CriteriA_C >= 1 Or ChronicTension = True) And CriteriB_C >= 1 Then
-            TS_PASTE("2.3.2 Chronic tension type headache not associated with pericranial tenderness")
+            Aggiungi_Diagnosi("2.3.2 Chronic tension type headache not associated with pericranial tenderness")
         End If
     End Sub
     '--------------------------------------------------------------------------------------------------------------------
@@ -565,7 +566,7 @@ Public Class Tensive
         SearchSymp("A")
         SearchCode("44")
         If CriteriA_C = 1 Or ProbabileInfreq Then
-            TS_PASTE("2.4.1 Probable infrequent episodic tension-type headache")
+            Aggiungi_Diagnosi("2.4.1 Probable infrequent episodic tension-type headache")
         End If
     End Sub
     '-----------------aa-----------------------------------
@@ -573,14 +574,14 @@ Public Class Tensive
         SearchSymp("A")
         SearchCode("49")
         If CriteriA_C = 1 Or ProbabileFreq Then
-            TS_PASTE("2.4.2 Probable frequent episodic tension-type headache")
+            Aggiungi_Diagnosi("2.4.2 Probable frequent episodic tension-type headache")
         End If
     End Sub
     Private Sub Diag_2_4_3_Prob_Chro_TenTY()
         SearchSymp("A")
         SearchCode("4E")
         If CriteriA_C = 1 Or ProbabileChro Then
-            TS_PASTE("2.4.3 Probable chronic tension-type headache")
+            Aggiungi_Diagnosi("2.4.3 Probable chronic tension-type headache")
         End If
     End Sub
     ' --------------------------------------------------------------------------------GRIGLIA-MOVIMENTI-MOUSE_SU_CELLE-----------------------------------
@@ -642,7 +643,7 @@ Public Class Tensive
         Visible = False
         FinestraIndice.ShowDialog()
     End Sub
-    Private Sub Check_SelectedItem() ' cella colore
+    Private Sub Colora_Righe() ' cella colore
         Dim INDEX As Integer = 0
         ' -----------------------------------------------------------------------_____Main
         For I = 0 To DGVsintomi.Rows.Count - 1
