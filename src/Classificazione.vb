@@ -1,11 +1,11 @@
 Imports System.IO
 Public Class Classificazione
     ''' <summary>
-    ''' F holds one criterion letter per slot and T the row code for the same slot. Every check
-    ''' reloads both through Caratteri and Numeri.
+    ''' Lettere holds one criterion letter per slot and Codici the row code for the same slot. Every
+    ''' check reloads both through Caratteri and Numeri.
     ''' </summary>
-    Dim F As String() = New String(90) {}
-    Dim T As String() = New String(140) {}
+    Dim Lettere As String() = New String(90) {}
+    Dim Codici As String() = New String(140) {}
     ''' <summary>
     ''' Ticked-row counts per letter for the current pair, recomputed by Numeri.
     ''' </summary>
@@ -51,7 +51,7 @@ Public Class Classificazione
 
         Dim i As Integer = 0
         Dim Ts As StreamReader
-        Dim x1 As Microsoft.VisualBasic.Devices.Computer
+        Dim MyComputer As Microsoft.VisualBasic.Devices.Computer
 
         If Primavolta = False Then
             Dim r As Integer = 0
@@ -82,8 +82,8 @@ Public Class Classificazione
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
 
-        x1 = New Microsoft.VisualBasic.Devices.Computer
-        Ts = x1.FileSystem.OpenTextFileReader("1.txt")
+        MyComputer = New Microsoft.VisualBasic.Devices.Computer
+        Ts = MyComputer.FileSystem.OpenTextFileReader("1.txt")
 
         i = 0
         Do While Not Ts.EndOfStream
@@ -223,7 +223,7 @@ Public Class Classificazione
     '____________________________________________________________________________________________________________________________
 
     Private Sub Azzera_punteggio_A()
-        ' Counts ticked rows whose code equals a T slot labelled "A". A code listed twice in
+        ' Counts ticked rows whose code equals a Codici slot labelled "A". A code listed twice in
         ' Numeri counts twice. The result is zero when nothing is ticked.
         NumeroA = 0
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
@@ -231,8 +231,8 @@ Public Class Classificazione
             ' written by the click handler and the restore paths.
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If F(j) = "A" Then
-                        If T(j) = DGVsintomi.Rows(i).Cells(2).Value Then
+                    If Lettere(j) = "A" Then
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             NumeroA += 1
                         End If
                     End If
@@ -250,8 +250,8 @@ Public Class Classificazione
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If F(j) = "B" Then
-                        If T(j) = DGVsintomi.Rows(i).Cells(2).Value Then
+                    If Lettere(j) = "B" Then
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             NumeroB += 1
                         End If
                     End If
@@ -269,8 +269,8 @@ Public Class Classificazione
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If F(j) = "C" Then
-                        If T(j) = DGVsintomi.Rows(i).Cells(2).Value Then
+                    If Lettere(j) = "C" Then
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             NumeroC += 1
                         End If
                     End If
@@ -288,8 +288,8 @@ Public Class Classificazione
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If F(j) = "E" Then
-                        If T(j) = DGVsintomi.Rows(i).Cells(2).Value Then
+                    If Lettere(j) = "E" Then
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             NumeroE += 1
                         End If
                     End If
@@ -307,8 +307,8 @@ Public Class Classificazione
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If F(j) = "F" Then
-                        If T(j) = DGVsintomi.Rows(i).Cells(2).Value Then
+                    If Lettere(j) = "F" Then
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             NumeroF += 1
                         End If
                     End If
@@ -417,7 +417,7 @@ Public Class Classificazione
 
     Private Function Classificazione_diagnosi_s() As Boolean
         ' Same test as Classificazione_diagnosi without setting flags or adding a diagnosis, but
-        ' it still reloads F, T and the counts.
+        ' it still reloads Lettere, Codici and the counts.
         Caratteri("AABBBBCC")
         Numeri("0304060708090B0C")
 
@@ -475,42 +475,43 @@ Public Class Classificazione
     End Sub
     '____________________________________________________________________________________________________________________________
 
-    Private Sub Caratteri(ByVal T As String)
+    Private Sub Caratteri(ByVal ElencoLettere As String)
 
-        ' Letter k labels slot k, and slot k pairs with the k-th two-char code passed to Numeri. F
-        ' holds at most 91 letters. Slots past the string stay Nothing and match no letter. The
-        ' parameter T hides the field T here, and only F is written.
+        ' Letter k labels slot k, and slot k pairs with the k-th two-char code passed to Numeri.
+        ' Lettere holds at most 91 letters. Slots past the string stay Nothing and match no letter.
+        ' Only Lettere is written here.
         Dim S As Integer
 
         'PULISCI I CARATTERI------------------
         For S = 0 To 90
-            F(S) = Nothing
+            Lettere(S) = Nothing
         Next
 
         'AGGIUNGI I CARATTERI-----------------
-        For S = 0 To T.Length - 1
-            F(S) = Mid(T, S + 1, 1)
+        For S = 0 To ElencoLettere.Length - 1
+            Lettere(S) = Mid(ElencoLettere, S + 1, 1)
         Next
 
     End Sub
     '____________________________________________________________________________________________________________________________
 
-    Private Sub Numeri(ByVal TN As String)
-        ' Splits TN into two-char codes, so "0304060708090B0C" gives T(0) = "03", T(1) = "04" up
-        ' to T(7) = "0C". Must be called after Caratteri, because it recounts NumeroA to NumeroF
-        ' against the letters now in F. Only slots 0 to 90 are counted.
+    Private Sub Numeri(ByVal ElencoCodici As String)
+        ' Splits ElencoCodici into two-char codes, so "0304060708090B0C" gives Codici(0) = "03",
+        ' Codici(1) = "04" up to Codici(7) = "0C". Must be called after Caratteri, because it
+        ' recounts NumeroA to NumeroF against the letters now in Lettere. Only slots 0 to 90 are
+        ' counted.
         Dim n As Integer = 1
         Dim i As Integer
         'PULISCI I NUMERI--------------------
 
         For i = 0 To 140
-            T(i) = Nothing
+            Codici(i) = Nothing
         Next
 
         'AGGIUNGI I NUMERI------------------
 
-        For i = 0 To TN.Length - 1
-            T(i) = Mid(TN, n, 2)
+        For i = 0 To ElencoCodici.Length - 1
+            Codici(i) = Mid(ElencoCodici, n, 2)
             n = n + 2
         Next
 
@@ -585,8 +586,8 @@ Public Class Classificazione
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If F(j) = "D" Then
-                        If T(j) = DGVsintomi.Rows(i).Cells(2).Value Then
+                    If Lettere(j) = "D" Then
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             NumeroD += 1
                         End If
                     End If
