@@ -943,9 +943,9 @@ Public Class Classificazione
 
     Private Sub ChiudiPopup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Visible = False
-        Dim Form_new As New Contatti
-        Form_new.LblChairman.Text = "Working group on migraine" & Chr(13) & Chr(10) & "Chairman: Erik Sample" & Chr(13) & Chr(10) & "[Denmark]" & Chr(13) & Chr(10) & "chairman@migraine-group.example"
-        Form_new.ShowDialog()
+        Dim FinestraChairman As New Contatti
+        FinestraChairman.LblChairman.Text = "Working group on migraine" & Chr(13) & Chr(10) & "Chairman: Erik Sample" & Chr(13) & Chr(10) & "[Denmark]" & Chr(13) & Chr(10) & "chairman@migraine-group.example"
+        FinestraChairman.ShowDialog()
         Me.Visible = True
     End Sub
     '____________________________________________________________________________________________________________________________
