@@ -944,7 +944,7 @@ Public Class Classificazione
     Private Sub ChiudiPopup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Visible = False
         Dim FinestraChairman As New Contatti
-        FinestraChairman.LblChairman.Text = "Working group on migraine" & Chr(13) & Chr(10) & "Chairman: Erik Sample" & Chr(13) & Chr(10) & "[Denmark]" & Chr(13) & Chr(10) & "chairman@migraine-group.example"
+        FinestraChairman.LblChairman.Text = "Working group on migraine" & vbCrLf & "Chairman: Erik Sample" & vbCrLf & "[Denmark]" & vbCrLf & "chairman@migraine-group.example"
         FinestraChairman.ShowDialog()
         Me.Visible = True
     End Sub
