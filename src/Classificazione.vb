@@ -1046,7 +1046,6 @@ Public Class Classificazione
         Dim i As Integer
         Dim q As Integer = 0
 
-        Dim W As String
         For i = 0 To DGVsintomi.Rows.Count - 1
             ' The count of ticked rows decides between the reset hint and the nothing-to-reset
             ' message.
@@ -1054,9 +1053,8 @@ Public Class Classificazione
         Next
 
         If q > 0 Then
-            W = App.DiagnosticState.ResetTooltip
 
-            LblHelp.Text = W
+            LblHelp.Text = App.DiagnosticState.ResetTooltip
             LblHelp.Top = BDeseleziona.Top - LblHelp.Height
             ' Centres the hint over the button. A 200-wide label over the 127-wide button starts
             ' 36 px to its left, (200 − 127) \ 2.
@@ -1066,9 +1064,8 @@ Public Class Classificazione
 
             LblHelp.Visible = True
         Else
-            W = App.DiagnosticState.NothingToResetMessage
 
-            LblHelp.Text = W
+            LblHelp.Text = App.DiagnosticState.NothingToResetMessage
             LblHelp.Top = BDeseleziona.Top - LblHelp.Height
             LblHelp.Left = BDeseleziona.Left - ((LblHelp.Width - BDeseleziona.Width) \ 2)
 
@@ -1297,13 +1294,11 @@ Public Class Classificazione
         FileClose(1)
 
 
-        Dim valore8 As String
         FileOpen(7, "A1.txt", OpenMode.Input)
         Do Until EOF(7)
-            valore8 = LineInput(7)
             ' Implicit String to Integer conversion, so a non-numeric line throws here rather than
             ' mapping to row 0. A1.txt is read after Z1.txt, so a row listed in both ends Red.
-            z = valore8
+            z = LineInput(7)
             DGVsintomi.Rows(z).Cells(0).Style.ForeColor = Color.Red
 
 
