@@ -7,7 +7,7 @@ Imports App
 ''' </summary>
 Public Class Withdrawal
 
-    Dim ARG() As String = New String(90) {}
+    Dim Lettere() As String = New String(90) {}
     Dim COD() As String = New String(140) {}
     Dim COntatoreCriteriaA As Integer = 0
     Dim COntatoreCriteriaB As Integer = 0
@@ -16,16 +16,16 @@ Public Class Withdrawal
     Dim COntatoreCriteriaE As Integer = 0
     Dim COntatoreCriteriaF As Integer = 0
     Dim CriteriA As Boolean = False
-    Dim MXxxx As Boolean = False
+    Dim RigheAggiunte As Boolean = False
     Private Sub UC_Withdrawal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim s1 As String
+        Dim CodiceRiga As String
         Dim C As Integer = 0
 
         Sposta()
 
         DiagnosticState.InitializeTexts()
 
-        If MXxxx = False Then
+        If RigheAggiunte = False Then
             For A = 0 To 257
                 DGVsintomi.Rows.Add()
             Next
@@ -66,23 +66,23 @@ Public Class Withdrawal
         LblSfondo.Left = DGVsintomi.Left - 7
 
         'READING from physical file... 
-        Dim MyT As New Microsoft.VisualBasic.Devices.Computer
-        Dim MyFilea As System.IO.StreamReader
-        MyFilea = MyT.FileSystem.OpenTextFileReader("8.txt")
+        Dim MyComputer As New Microsoft.VisualBasic.Devices.Computer
+        Dim MyFile As System.IO.StreamReader
+        MyFile = MyComputer.FileSystem.OpenTextFileReader("8.txt")
         Dim INd As Integer = 0
-        While MyFilea.EndOfStream = False
+        While MyFile.EndOfStream = False
             ' Each line of 8.txt becomes one row in file order. The grid holds 258 rows, so the
             ' file must have at most 258 lines.
-            DGVsintomi.Rows(INd).Cells(0).Value = MyFilea.ReadLine() 'Update DGV rows
+            DGVsintomi.Rows(INd).Cells(0).Value = MyFile.ReadLine() 'Update DGV rows
             ' The row code is the row index in hex, left-padded to three characters: row 26 gives
             ' "01A" and row 257 gives "101". Rule strings in Codice must use this exact form.
-            s1 = Hex(INd)
-            If s1.Length = 1 Then s1 = "00" + s1
-            If s1.Length = 2 Then s1 = "0" + s1
-            DGVsintomi.Rows(INd).Cells(2).Value = s1
+            CodiceRiga = Hex(INd)
+            If CodiceRiga.Length = 1 Then CodiceRiga = "00" + CodiceRiga
+            If CodiceRiga.Length = 2 Then CodiceRiga = "0" + CodiceRiga
+            DGVsintomi.Rows(INd).Cells(2).Value = CodiceRiga
             INd = INd + 1
         End While
-        MyFilea.Close()
+        MyFile.Close()
 
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
@@ -199,7 +199,7 @@ Public Class Withdrawal
         For Cont = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(Cont).Cells(1).Value = Chr(252) Then
                 For Cont2 = 0 To 90
-                    If ARG(Cont2) = "A" Then
+                    If Lettere(Cont2) = "A" Then
                         If COD(Cont2) = DGVsintomi.Rows(Cont).Cells(2).Value Then
                             COntatoreCriteriaA += 1
                         End If
@@ -215,7 +215,7 @@ Public Class Withdrawal
         For Cont = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(Cont).Cells(1).Value = Chr(252) Then
                 For Cont2 = 0 To 90
-                    If ARG(Cont2) = "B" Then
+                    If Lettere(Cont2) = "B" Then
                         If COD(Cont2) = DGVsintomi.Rows(Cont).Cells(2).Value Then
                             COntatoreCriteriaB += 1
                         End If
@@ -231,7 +231,7 @@ Public Class Withdrawal
         For Cont = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(Cont).Cells(1).Value = Chr(252) Then
                 For Cont2 = 0 To 90
-                    If ARG(Cont2) = "C" Then
+                    If Lettere(Cont2) = "C" Then
                         If COD(Cont2) = DGVsintomi.Rows(Cont).Cells(2).Value Then
                             COntatoreCriteriaC += 1
                         End If
@@ -247,7 +247,7 @@ Public Class Withdrawal
         For Cont = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(Cont).Cells(1).Value = Chr(252) Then
                 For Cont2 = 0 To 90
-                    If ARG(Cont2) = "D" Then
+                    If Lettere(Cont2) = "D" Then
                         If COD(Cont2) = DGVsintomi.Rows(Cont).Cells(2).Value Then
                             COntatoreCriteriaD += 1
                         End If
@@ -263,7 +263,7 @@ Public Class Withdrawal
         For Cont = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(Cont).Cells(1).Value = Chr(252) Then
                 For Cont2 = 0 To 90
-                    If ARG(Cont2) = "E" Then
+                    If Lettere(Cont2) = "E" Then
                         If COD(Cont2) = DGVsintomi.Rows(Cont).Cells(2).Value Then
                             COntatoreCriteriaE += 1
                         End If
@@ -279,7 +279,7 @@ Public Class Withdrawal
         For Cont = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(Cont).Cells(1).Value = Chr(252) Then
                 For Cont2 = 0 To 90
-                    If ARG(Cont2) = "F" Then
+                    If Lettere(Cont2) = "F" Then
                         If COD(Cont2) = DGVsintomi.Rows(Cont).Cells(2).Value Then
                             COntatoreCriteriaF += 1
                         End If
@@ -296,17 +296,17 @@ Public Class Withdrawal
     ''' shorter string.
     ''' </summary>
     Private Sub Background(CC As String)
-        For kkkaaa = 0 To 90
-            ARG(kkkaaa) = Nothing
+        For Cont1 = 0 To 90
+            Lettere(Cont1) = Nothing
         Next
         For Cont = 0 To CC.Length - 1
-            ARG(Cont) = Mid(CC, Cont + 1, 1)
+            Lettere(Cont) = Mid(CC, Cont + 1, 1)
         Next
     End Sub
 
     ''' <summary>
     ''' Codice expects back-to-back three-character row codes and must be called after Background,
-    ''' because it runs the six counters at once and they pair COD(i) with the letter in ARG(i). For
+    ''' because it runs the six counters at once and they pair COD(i) with the letter in Lettere(i). For
     ''' example, "014015017018" fills COD(0..3) with 014, 015, 017 and 018.
     ''' </summary>
     Private Sub Codice(CC As String)
@@ -331,8 +331,8 @@ Public Class Withdrawal
     ''' Appends one diagnosis line. A DiagnosisCount of 0 afterwards is what makes the Diagnosis
     ''' click show the no-diagnosis text.
     ''' </summary>
-    Private Sub Scrivi(AAA As String)
-        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = AAA
+    Private Sub Scrivi(TestoDiagnosi As String)
+        DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = TestoDiagnosi
         DiagnosticState.DiagnosisCount += 1
     End Sub
 
@@ -1065,11 +1065,11 @@ Public Class Withdrawal
     ''' rows.
     ''' </summary>
     Private Function NoDiagnosis() As String
-        Dim ccc As Integer = 0
+        Dim Selezionati As Integer = 0
         For Cont = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(Cont).Cells(0).Style.ForeColor = Color.ForestGreen Then ccc = ccc + 1
+            If DGVsintomi.Rows(Cont).Cells(0).Style.ForeColor = Color.ForestGreen Then Selezionati = Selezionati + 1
         Next
-        If ccc = 0 Then
+        If Selezionati = 0 Then
             Return DiagnosticState.NoCriteriaMessage
         Else
             Return DiagnosticState.NoDiagnosisMessage
@@ -1089,8 +1089,8 @@ Public Class Withdrawal
     Private Sub Look_Click(sender As Object, e As EventArgs) Handles Look.Click
         Me.Visible = False
         If Not DiagnosticState.FromSearch Then
-            Dim OOO As New Ricerca
-            OOO.ShowDialog()
+            Dim FinestraRicerca As New Ricerca
+            FinestraRicerca.ShowDialog()
         End If
         Me.Close()
     End Sub
