@@ -15,7 +15,7 @@ Public Class Withdrawal
     Dim COntatoreCriteriaD As Integer = 0
     Dim COntatoreCriteriaE As Integer = 0
     Dim COntatoreCriteriaF As Integer = 0
-    Dim CriteriA As Boolean = False
+    Dim DiagnosiMOH As Boolean = False
     Dim RigheAggiunte As Boolean = False
     Private Sub UC_Withdrawal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim CodiceRiga As String
@@ -342,7 +342,7 @@ Public Class Withdrawal
     ''' </summary>
     Private Sub Resett()
         DiagnosticState.DiagnosisCount = 0
-        CriteriA = False
+        DiagnosiMOH = False
         For c1 = 0 To 200
             DiagnosticState.Diagnoses(c1) = Nothing
         Next
@@ -490,7 +490,7 @@ Public Class Withdrawal
 
     ''' <summary>
     ''' Resett must run first, because Scrivi appends and the overuse flag is shared. Headache16
-    ''' must stay ahead of Headache17 to Headache27, because it sets CriteriA, which those rules
+    ''' must stay ahead of Headache17 to Headache27, because it sets DiagnosiMOH, which those rules
     ''' accept in place of their own A criterion.
     ''' </summary>
     Private Sub BDiagnosi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -889,7 +889,7 @@ Public Class Withdrawal
     End Sub
 
     ''' <summary>
-    ''' Meeting both A criteria names the general overuse diagnosis. It also sets CriteriA so that
+    ''' Meeting both A criteria names the general overuse diagnosis. It also sets DiagnosiMOH so that
     ''' each specific overuse rule after it needs only its own B criteria.
     ''' </summary>
     Private Sub Headache16()
@@ -898,7 +898,7 @@ Public Class Withdrawal
 
         If COntatoreCriteriaA = 2 Then
             Scrivi("8.2 Medication-overuse headache (MOH)")
-            CriteriA = True
+            DiagnosiMOH = True
         End If
     End Sub
 
@@ -906,7 +906,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0B00B1")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.1 Ergotamine-overuse headache")
             End If
@@ -917,7 +917,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0B40B5")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.2 Triptan-overuse headache")
             End If
@@ -928,7 +928,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0BA0BB")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.3.1 Paracetamol (Acetaminophen)-overuse headache")
             End If
@@ -939,7 +939,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0BE0BF")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.3.2 Non steroidal anti inflammatory drug (NSAID)-overuse headache")
             End If
@@ -950,7 +950,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0C20C3")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.3.2.1 Acetylsalicylic acid-overuse headache")
             End If
@@ -961,7 +961,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0C60C7")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.3.3 Other non-opioid analgesic-overuse headache")
             End If
@@ -972,7 +972,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0CA0CB")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.4 Opioid-overuse headache")
             End If
@@ -983,7 +983,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0CE0CF")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.5 Combination-analgesic-overuse headache")
             End If
@@ -994,7 +994,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0D20D3")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.6 Medication-overuse headache attributed to multiple drug classes not individually overused")
             End If
@@ -1005,7 +1005,7 @@ Public Class Withdrawal
         Background("ABB")
         Codice("0D60D80D9")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 2 Then
                 Scrivi("8.2.7 Medication-overuse headache attributed to nspecified or unverified overuse of multiple drug classes")
             End If
@@ -1016,7 +1016,7 @@ Public Class Withdrawal
         Background("AB")
         Codice("0DC0DD")
 
-        If COntatoreCriteriaA = 1 Or CriteriA = True Then
+        If COntatoreCriteriaA = 1 Or DiagnosiMOH = True Then
             If COntatoreCriteriaB = 1 Then
                 Scrivi("8.2.8 Medication-overuse headache attributed to other medication")
             End If
