@@ -160,8 +160,8 @@ Public Class Withdrawal
 
     ''' <summary>
     ''' Resets every criterion text to black, then colours the rows listed in Z8.txt dim grey and
-    ''' those in A8.txt red. Val turns a blank or non-numeric line in Z8.txt into row 0, while CInt
-    ''' throws on such a line in A8.txt. File numbers 1 and 7 must not already be open.
+    ''' those in A8.txt red. Val turns a blank or non-numeric line in Z8.txt into row 0, while such a
+    ''' line in A8.txt throws. File numbers 1 and 7 must not already be open.
     ''' </summary>
     Private Sub SElezionaFromfile()
 
@@ -174,14 +174,14 @@ Public Class Withdrawal
 
         FileOpen(1, "Z8.txt", OpenMode.Input)
         Do Until EOF(1)
-            INDCONT = CInt(Val(LineInput(1)))
+            INDCONT = Val(LineInput(1))
             DGVsintomi.Rows(INDCONT).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
 
         FileOpen(7, "A8.txt", OpenMode.Input)
         Do Until EOF(7)
-            INDCONT = CInt(LineInput(7))
+            INDCONT = LineInput(7)
             DGVsintomi.Rows(INDCONT).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
