@@ -8,17 +8,17 @@ Public Class Vessel
     Private iD As Integer = 0
     Private iE As Integer = 0
     Private [iF] As Integer = 0
-    Private bolF722 As Boolean = False
-    Private bolF89 As Boolean = False
-    Private bolF801 As Boolean = False
-    Private bolF800 As Boolean = False
-    Private bolF83 As Boolean = False
-    Private bolF95 As Boolean = False
-    Private bolF802 As Boolean = False
+    Private bolIctusIschemico As Boolean = False
+    Private bolEmorragiaIntracerebrale As Boolean = False
+    Private bolEmorragiaSubdurale As Boolean = False
+    Private bolEmorragiaSubaracnoidea As Boolean = False
+    Private bolDissezioneCervicale As Boolean = False
+    Private bolRCVS As Boolean = False
+    Private bolRigheAggiunte As Boolean = False
     Private Sub Vessel_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim RigaCodice As String = Nothing
         Dim contatore As Integer = 0
-        If Not bolF802 Then
+        If Not bolRigheAggiunte Then
             For i = 0 To 404
                 DGVsintomi.Rows.Add()
                 DGVsintomi.Rows(i).Height = 25
@@ -47,9 +47,9 @@ Public Class Vessel
         LblSfondo.Height = DGVsintomi.Height + 34
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
-        Dim Mia2 = New Microsoft.VisualBasic.Devices.Computer()
+        Dim MioComputer = New Microsoft.VisualBasic.Devices.Computer()
         Dim filereader2 As System.IO.StreamReader
-        filereader2 = Mia2.FileSystem.OpenTextFileReader("6.txt")
+        filereader2 = MioComputer.FileSystem.OpenTextFileReader("6.txt")
         Dim j As Integer = 0
         Do Until filereader2.EndOfStream
             DGVsintomi.Rows(j).Cells(0).Value = CType(filereader2.ReadLine, String)
@@ -216,12 +216,12 @@ Public Class Vessel
     End Sub
     Private Sub AzzeraValori()
         DiagnosticState.DiagnosisCount = 0
-        bolF722 = False
-        bolF89 = False
-        bolF801 = False
-        bolF800 = False
-        bolF83 = False
-        bolF95 = False
+        bolIctusIschemico = False
+        bolEmorragiaIntracerebrale = False
+        bolEmorragiaSubdurale = False
+        bolEmorragiaSubaracnoidea = False
+        bolDissezioneCervicale = False
+        bolRCVS = False
         For i = 0 To 200
             DiagnosticState.Diagnoses(i) = Nothing
         Next
@@ -429,7 +429,7 @@ Public Class Vessel
                 If iC = 1 Then
                     'diagnosi Ischaemic stroke
                     Call AggiungiElenco("6.1.1.1 Acute headache attributed to ischaemic stroke (cerebral infarction)")
-                    bolF722 = True
+                    bolIctusIschemico = True
                 End If
             End If
         End If
@@ -437,7 +437,7 @@ Public Class Vessel
     Private Sub ABB()
         ElencoDeiCriteri("ABC")
         CodiciDeiCriteri("012013014")
-        If iA = 1 Or bolF722 = True Then
+        If iA = 1 Or bolIctusIschemico = True Then
             If iB = 1 Then
                 If iC = 1 Then
                     'diagnosi Past Ischaemic stroke
@@ -468,7 +468,7 @@ Public Class Vessel
                         'diagnosi Non-traumatic intracerebral haemorrhage
                         '6.2.1 Acute headache attributed to non-traumatic intracerebral haemorrhage
                         Call AggiungiElenco("6.2.1 Acute headache attributed to non-traumatic intracerebral haemorrhage")
-                        bolF89 = True
+                        bolEmorragiaIntracerebrale = True
                         Exit Sub
                     End If
                 End If
@@ -481,7 +481,7 @@ Public Class Vessel
                         'diagnosi Non-traumatic intracerebral haemorrhage
                         '6.2.1 Acute headache attributed to non-traumatic intracerebral haemorrhage
                         Call AggiungiElenco("6.2.1 Acute headache attributed to non-traumatic intracerebral haemorrhage")
-                        bolF89 = True
+                        bolEmorragiaIntracerebrale = True
                     End If
                 End If
             End If
@@ -495,7 +495,7 @@ Public Class Vessel
                 If iC = 1 Then
                     'diagnosi Non-traumatic subarachnoid haemorrhage
                     Call AggiungiElenco("6.2.2 Acute headache attributed to non-traumatic subarachnoid haemorrhage (SAH)")
-                    bolF800 = True
+                    bolEmorragiaSubaracnoidea = True
                 End If
             End If
         End If
@@ -507,14 +507,14 @@ Public Class Vessel
             If (iB = 1 And (iC >= 1 Or iD >= 1)) Or (iB = 0 And (iC >= 1 And iD >= 1)) Then
                 'diagnosi Non-traumatic subdural haemorrhage
                 Call AggiungiElenco("6.2.3 Acute headache attributed to non-traumatic subdural haemorrhage (ASDH)")
-                bolF801 = True
+                bolEmorragiaSubdurale = True
             End If
         End If
     End Sub
     Private Sub DDAandD()
         ElencoDeiCriteri("ABC")
         CodiciDeiCriteri("04D04E04F")
-        If iA = 1 Or bolF89 Or bolF800 Or bolF801 Then
+        If iA = 1 Or bolEmorragiaIntracerebrale Or bolEmorragiaSubaracnoidea Or bolEmorragiaSubdurale Then
             If iB = 1 Then
                 If iC = 1 Then
                     'diagnosi Persistent headache attributed to past non-traumatic intracranial haemorrhage
@@ -731,13 +731,13 @@ Public Class Vessel
                 If iB = 1 And (iC >= 1 Or iD >= 1) Or iB = 1 And (iC >= 1 Or iE >= 1) Or iB = 1 And (iD >= 1 Or iE >= 1) Then
                     'diagnisi Carotid vertebral dissection
                     Call AggiungiElenco("6.5.1.1 Acute headache or facial or neck pain attributed to carotid or vertebral artery dissection")
-                    bolF83 = True
+                    bolDissezioneCervicale = True
                     Exit Sub
                 End If
                 If iB = 0 And (iC >= 1 Or iD >= 1) Or iB = 0 And (iC >= 1 Or iE >= 1) Or iB = 0 And (iD >= 1 Or iE >= 1) Then
                     'diagnisi Carotid vertebral dissection
                     Call AggiungiElenco("6.5.1.1 Acute headache or facial or neck pain attributed to carotid or vertebral artery dissection")
-                    bolF83 = True
+                    bolDissezioneCervicale = True
                 End If
             End If
         End If
@@ -745,7 +745,7 @@ Public Class Vessel
     Private Sub Q9394()
         ElencoDeiCriteri("ABB")
         CodiciDeiCriteri("0D70D80D9")
-        If (iA = 1 Or bolF83) And iB = 2 Then Call AggiungiElenco("6.5.1.2 Persistent headache or facial or neck pain attributed to past carotid or vertebral artery dissection")
+        If (iA = 1 Or bolDissezioneCervicale) And iB = 2 Then Call AggiungiElenco("6.5.1.2 Persistent headache or facial or neck pain attributed to past carotid or vertebral artery dissection")
     End Sub
     Private Sub R9899()
         Dim bolA, bolB, bolC, bolD, bolE, bolAnessuno As Boolean
@@ -829,7 +829,7 @@ Public Class Vessel
         If bolA And bolC And bolB Then bolAnessuno = True
         If bolAnessuno Then
             Call AggiungiElenco("6.7.3.1 Acute headache attributed to reversible cerebral vasoconstriction syndrome (RCVS)")
-            bolF95 = True
+            bolRCVS = True
         End If
     End Sub
     Private Sub XXX()
@@ -849,7 +849,7 @@ Public Class Vessel
         'diagnosi Persistent headache attributed to past reversible cerebral vasoconstriction syndrome 6.7.3.3
         ElencoDeiCriteri("ABB")
         CodiciDeiCriteri("14914A14B")
-        If (iA = 1 Or bolF95 = True) And iB = 2 Then
+        If (iA = 1 Or bolRCVS = True) And iB = 2 Then
             Call AggiungiElenco("6.7.3.3 Persistent headache attributed to past reversible cerebral vasoconstriction syndrome (RCVS)")
         End If
     End Sub
