@@ -573,17 +573,17 @@ Public Class Vessel
         End If
     End Sub
     Private Sub FFF()
-        Dim bolFFF As Boolean = False
+        Dim bolAnessuno As Boolean = False
         ElencoDeiCriteri("ABCCD")
         CodiciDeiCriteri("063065067068069")
         Select Case iA
             Case 1
-                If iB = 1 And iC >= 1 Then bolFFF = True
-                If iB = 1 And iD = 1 Then bolFFF = True
-                If iC >= 1 And iD = 1 Then bolFFF = True
-                If iC >= 1 And iD = 1 And iB = 1 Then bolFFF = True
+                If iB = 1 And iC >= 1 Then bolAnessuno = True
+                If iB = 1 And iD = 1 Then bolAnessuno = True
+                If iC >= 1 And iD = 1 Then bolAnessuno = True
+                If iC >= 1 And iD = 1 And iB = 1 Then bolAnessuno = True
         End Select
-        If bolFFF Then
+        If bolAnessuno Then
             'diagnosi arteriovenous malformation
             Call AggiungiElenco("6.3.2 Headache attributed to arteriovenous malformation (AVM)")
         End If
@@ -857,22 +857,22 @@ Public Class Vessel
         'diagnosi Headache attributed to intracranial artery dissection
         ElencoDeiCriteri("ABCDDE")
         CodiciDeiCriteri("150152153155156157")
-        Dim bolA, bolB, bolC, bolD, bolE, bolF As Boolean
+        Dim bolA, bolB, bolC, bolD, bolE, bolAnessuno As Boolean
         If iA = 1 Then bolA = True
         If iB = 1 Then bolB = True
         If iC = 1 Then bolC = True
         If iD >= 1 Then bolD = True
         If iE = 1 Then bolE = True
         If bolA Then
-            If bolB And bolC Then bolF = True
-            If bolB And bolD Then bolF = True
-            If bolB And bolE Then bolF = True
-            If bolC And bolD Then bolF = True
-            If bolC And bolE Then bolF = True
-            If bolD And bolE Then bolF = True
+            If bolB And bolC Then bolAnessuno = True
+            If bolB And bolD Then bolAnessuno = True
+            If bolB And bolE Then bolAnessuno = True
+            If bolC And bolD Then bolAnessuno = True
+            If bolC And bolE Then bolAnessuno = True
+            If bolD And bolE Then bolAnessuno = True
         End If
-        If bolA And bolE And bolC And bolB And bolD Then bolF = True
-        If bolF Then Call AggiungiElenco("6.7.4 Headache attributed to intracranial artery dissection")
+        If bolA And bolE And bolC And bolB And bolD Then bolAnessuno = True
+        If bolAnessuno Then Call AggiungiElenco("6.7.4 Headache attributed to intracranial artery dissection")
     End Sub
     Private Sub Z158()
         ElencoDeiCriteri("AABB")
@@ -910,7 +910,7 @@ Public Class Vessel
         If iA = 3 Then Call AggiungiElenco("6.8.6 Headache attributed to other chronic vasculopathy")
     End Sub
     Private Sub Z189()
-        Dim bolA, bolB, bolC, bolD, bolF As Boolean
+        Dim bolA, bolB, bolC, bolD, bolAnessuno As Boolean
         ElencoDeiCriteri("ABCCD")
         CodiciDeiCriteri("18D18F191192193")
         If iA = 1 Then bolA = True
@@ -918,13 +918,13 @@ Public Class Vessel
         If iC >= 1 Then bolC = True
         If iD = 1 Then bolD = True
         If bolA Then
-            If bolB And bolC Then bolF = True
-            If bolB And bolD Then bolF = True
-            If bolC And bolD Then bolF = True
+            If bolB And bolC Then bolAnessuno = True
+            If bolB And bolD Then bolAnessuno = True
+            If bolC And bolD Then bolAnessuno = True
         End If
-        If bolA And bolC And bolB And bolD Then bolF = True
+        If bolA And bolC And bolB And bolD Then bolAnessuno = True
 
-        If bolF Then Call AggiungiElenco("6.9 Headache attributed to pituitary apoplexy")
+        If bolAnessuno Then Call AggiungiElenco("6.9 Headache attributed to pituitary apoplexy")
     End Sub
     Private Sub BHelp0_MouseHover(sender As Object, e As EventArgs) Handles BHelp0.MouseHover
         BHelp0.ForeColor = Color.ForestGreen
