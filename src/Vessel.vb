@@ -52,7 +52,7 @@ Public Class Vessel
         filereader2 = MioComputer.FileSystem.OpenTextFileReader("6.txt")
         Dim j As Integer = 0
         Do Until filereader2.EndOfStream
-            DGVsintomi.Rows(j).Cells(0).Value = CType(filereader2.ReadLine, String)
+            DGVsintomi.Rows(j).Cells(0).Value = filereader2.ReadLine
             RigaCodice = Hex(j)
             If RigaCodice.Length = 1 Then RigaCodice = "00" & RigaCodice
             If RigaCodice.Length = 2 Then RigaCodice = "0" & RigaCodice
@@ -72,7 +72,7 @@ Public Class Vessel
             FileOpen(2, "QA6.txt", OpenMode.Input)
             Dim contatore2 As Integer = 0
             Do Until EOF(2)
-                contatore2 = CType(LineInput(2), Integer)
+                contatore2 = LineInput(2)
                 DGVsintomi.Rows(contatore2).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(contatore2).Cells(1).Value = Chr(252)
             Loop
@@ -191,7 +191,7 @@ Public Class Vessel
             ElencoCriteri(i) = Nothing
         Next
         For i = 0 To cadena.Length - 1
-            ElencoCriteri(i) = CStr(Mid(cadena, i + 1, 1))
+            ElencoCriteri(i) = Mid(cadena, i + 1, 1)
         Next
     End Sub
     Private Sub CodiciDeiCriteri(Codici As String)
@@ -200,7 +200,7 @@ Public Class Vessel
             ElencoCodici(i) = Nothing
         Next
         For i = 0 To Codici.Length - 1
-            ElencoCodici(i) = CStr(Mid(Codici, m, 3))
+            ElencoCodici(i) = Mid(Codici, m, 3)
             m = m + 3
         Next
         ContoA()
@@ -227,10 +227,10 @@ Public Class Vessel
         Next
     End Sub
     Private Sub DGVsintomi_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
-        If CType(DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor, System.Drawing.Color) <> Color.Red Then
+        If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor <> Color.Red Then
             If e.ColumnIndex = 0 Or e.ColumnIndex = 1 Then
                 If DGVsintomi.Rows(e.RowIndex).Cells(1).Value = Nothing Then
-                    If CType(DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor, System.Drawing.Color) = Color.Black Then
+                    If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor = Color.Black Then
                         If DGVsintomi.Rows(e.RowIndex).Cells(0).Value <> Nothing Then
                             DGVsintomi.Rows(e.RowIndex).Cells(1).Value = Chr(252)
                             DGVsintomi.Rows(e.RowIndex).Cells(1).Style.ForeColor = Color.ForestGreen
@@ -252,7 +252,7 @@ Public Class Vessel
                 Dim strNumLibro As String = Nothing
                 Dim carattere As String = Nothing
                 For i = 1 To 20
-                    carattere = Mid(CType(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, String), i, 1)
+                    carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
                     Select Case carattere
                         Case "0" To "9"
                             strNumLibro = strNumLibro & carattere
@@ -279,7 +279,7 @@ Public Class Vessel
         Dim frmLibro As ZLibro
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.TickedCodes = CStr(DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value)
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -293,7 +293,7 @@ Public Class Vessel
         Dim frmLibro As ZLibro
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.TickedCodes = CStr(DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value)
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -387,7 +387,7 @@ Public Class Vessel
         Dim myIndice As Indice
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.TickedCodes = CStr(DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value)
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         myIndice = New Indice
@@ -1018,13 +1018,13 @@ Public Class Vessel
         Next
         FileOpen(1, "Z6.txt", OpenMode.Input)
         Do Until EOF(1)
-            r = CInt((Val(LineInput(1))))
+            r = Val(LineInput(1))
             DGVsintomi.Rows(r).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
         FileOpen(7, "A6.txt", OpenMode.Input)
         Do Until EOF(7)
-            r = CType(LineInput(7), Integer)
+            r = LineInput(7)
             DGVsintomi.Rows(r).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
