@@ -17,7 +17,6 @@ Public Class Vessel
     Private bolRigheAggiunte As Boolean = False
     Private Sub Vessel_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim RigaCodice As String = Nothing
-        Dim contatore As Integer = 0
         If Not bolRigheAggiunte Then
             For i = 0 To 404
                 DGVsintomi.Rows.Add()
