@@ -8,17 +8,16 @@ Public Class Vessel
     Private iD As Integer = 0
     Private iE As Integer = 0
     Private [iF] As Integer = 0
-    Private bolF722 As Boolean = False
-    Private bolF89 As Boolean = False
-    Private bolF801 As Boolean = False
-    Private bolF800 As Boolean = False
-    Private bolF83 As Boolean = False
-    Private bolF95 As Boolean = False
-    Private bolF802 As Boolean = False
+    Private bolIctusIschemico As Boolean = False
+    Private bolEmorragiaIntracerebrale As Boolean = False
+    Private bolEmorragiaSubdurale As Boolean = False
+    Private bolEmorragiaSubaracnoidea As Boolean = False
+    Private bolDissezioneCervicale As Boolean = False
+    Private bolRCVS As Boolean = False
+    Private bolRigheAggiunte As Boolean = False
     Private Sub Vessel_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim RigaCodice As String = Nothing
-        Dim contatore As Integer = 0
-        If Not bolF802 Then
+        If Not bolRigheAggiunte Then
             For i = 0 To 404
                 DGVsintomi.Rows.Add()
                 DGVsintomi.Rows(i).Height = 25
@@ -47,12 +46,12 @@ Public Class Vessel
         LblSfondo.Height = DGVsintomi.Height + 34
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
-        Dim Mia2 = New Microsoft.VisualBasic.Devices.Computer()
+        Dim MioComputer = New Microsoft.VisualBasic.Devices.Computer()
         Dim filereader2 As System.IO.StreamReader
-        filereader2 = Mia2.FileSystem.OpenTextFileReader("6.txt")
+        filereader2 = MioComputer.FileSystem.OpenTextFileReader("6.txt")
         Dim j As Integer = 0
         Do Until filereader2.EndOfStream
-            DGVsintomi.Rows(j).Cells(0).Value = CType(filereader2.ReadLine, String)
+            DGVsintomi.Rows(j).Cells(0).Value = filereader2.ReadLine
             RigaCodice = Hex(j)
             If RigaCodice.Length = 1 Then RigaCodice = "00" & RigaCodice
             If RigaCodice.Length = 2 Then RigaCodice = "0" & RigaCodice
@@ -72,7 +71,7 @@ Public Class Vessel
             FileOpen(2, "QA6.txt", OpenMode.Input)
             Dim contatore2 As Integer = 0
             Do Until EOF(2)
-                contatore2 = CType(LineInput(2), Integer)
+                contatore2 = LineInput(2)
                 DGVsintomi.Rows(contatore2).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(contatore2).Cells(1).Value = Chr(252)
             Loop
@@ -191,7 +190,7 @@ Public Class Vessel
             ElencoCriteri(i) = Nothing
         Next
         For i = 0 To cadena.Length - 1
-            ElencoCriteri(i) = CStr(Mid(cadena, i + 1, 1))
+            ElencoCriteri(i) = Mid(cadena, i + 1, 1)
         Next
     End Sub
     Private Sub CodiciDeiCriteri(Codici As String)
@@ -200,7 +199,7 @@ Public Class Vessel
             ElencoCodici(i) = Nothing
         Next
         For i = 0 To Codici.Length - 1
-            ElencoCodici(i) = CStr(Mid(Codici, m, 3))
+            ElencoCodici(i) = Mid(Codici, m, 3)
             m = m + 3
         Next
         ContoA()
@@ -216,21 +215,21 @@ Public Class Vessel
     End Sub
     Private Sub AzzeraValori()
         DiagnosticState.DiagnosisCount = 0
-        bolF722 = False
-        bolF89 = False
-        bolF801 = False
-        bolF800 = False
-        bolF83 = False
-        bolF95 = False
+        bolIctusIschemico = False
+        bolEmorragiaIntracerebrale = False
+        bolEmorragiaSubdurale = False
+        bolEmorragiaSubaracnoidea = False
+        bolDissezioneCervicale = False
+        bolRCVS = False
         For i = 0 To 200
             DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
     Private Sub DGVsintomi_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
-        If CType(DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor, System.Drawing.Color) <> Color.Red Then
+        If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor <> Color.Red Then
             If e.ColumnIndex = 0 Or e.ColumnIndex = 1 Then
                 If DGVsintomi.Rows(e.RowIndex).Cells(1).Value = Nothing Then
-                    If CType(DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor, System.Drawing.Color) = Color.Black Then
+                    If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor = Color.Black Then
                         If DGVsintomi.Rows(e.RowIndex).Cells(0).Value <> Nothing Then
                             DGVsintomi.Rows(e.RowIndex).Cells(1).Value = Chr(252)
                             DGVsintomi.Rows(e.RowIndex).Cells(1).Style.ForeColor = Color.ForestGreen
@@ -252,7 +251,7 @@ Public Class Vessel
                 Dim strNumLibro As String = Nothing
                 Dim carattere As String = Nothing
                 For i = 1 To 20
-                    carattere = Mid(CType(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, String), i, 1)
+                    carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
                     Select Case carattere
                         Case "0" To "9"
                             strNumLibro = strNumLibro & carattere
@@ -279,7 +278,7 @@ Public Class Vessel
         Dim frmLibro As ZLibro
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.TickedCodes = CStr(DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value)
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -293,7 +292,7 @@ Public Class Vessel
         Dim frmLibro As ZLibro
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.TickedCodes = CStr(DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value)
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         Me.Visible = False
@@ -387,7 +386,7 @@ Public Class Vessel
         Dim myIndice As Indice
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                DiagnosticState.TickedCodes = CStr(DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value)
+                DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(i).Cells(2).Value
             End If
         Next
         myIndice = New Indice
@@ -429,7 +428,7 @@ Public Class Vessel
                 If iC = 1 Then
                     'diagnosi Ischaemic stroke
                     Call AggiungiElenco("6.1.1.1 Acute headache attributed to ischaemic stroke (cerebral infarction)")
-                    bolF722 = True
+                    bolIctusIschemico = True
                 End If
             End If
         End If
@@ -437,7 +436,7 @@ Public Class Vessel
     Private Sub ABB()
         ElencoDeiCriteri("ABC")
         CodiciDeiCriteri("012013014")
-        If iA = 1 Or bolF722 = True Then
+        If iA = 1 Or bolIctusIschemico = True Then
             If iB = 1 Then
                 If iC = 1 Then
                     'diagnosi Past Ischaemic stroke
@@ -468,7 +467,7 @@ Public Class Vessel
                         'diagnosi Non-traumatic intracerebral haemorrhage
                         '6.2.1 Acute headache attributed to non-traumatic intracerebral haemorrhage
                         Call AggiungiElenco("6.2.1 Acute headache attributed to non-traumatic intracerebral haemorrhage")
-                        bolF89 = True
+                        bolEmorragiaIntracerebrale = True
                         Exit Sub
                     End If
                 End If
@@ -481,7 +480,7 @@ Public Class Vessel
                         'diagnosi Non-traumatic intracerebral haemorrhage
                         '6.2.1 Acute headache attributed to non-traumatic intracerebral haemorrhage
                         Call AggiungiElenco("6.2.1 Acute headache attributed to non-traumatic intracerebral haemorrhage")
-                        bolF89 = True
+                        bolEmorragiaIntracerebrale = True
                     End If
                 End If
             End If
@@ -495,7 +494,7 @@ Public Class Vessel
                 If iC = 1 Then
                     'diagnosi Non-traumatic subarachnoid haemorrhage
                     Call AggiungiElenco("6.2.2 Acute headache attributed to non-traumatic subarachnoid haemorrhage (SAH)")
-                    bolF800 = True
+                    bolEmorragiaSubaracnoidea = True
                 End If
             End If
         End If
@@ -507,14 +506,14 @@ Public Class Vessel
             If (iB = 1 And (iC >= 1 Or iD >= 1)) Or (iB = 0 And (iC >= 1 And iD >= 1)) Then
                 'diagnosi Non-traumatic subdural haemorrhage
                 Call AggiungiElenco("6.2.3 Acute headache attributed to non-traumatic subdural haemorrhage (ASDH)")
-                bolF801 = True
+                bolEmorragiaSubdurale = True
             End If
         End If
     End Sub
     Private Sub DDAandD()
         ElencoDeiCriteri("ABC")
         CodiciDeiCriteri("04D04E04F")
-        If iA = 1 Or bolF89 Or bolF800 Or bolF801 Then
+        If iA = 1 Or bolEmorragiaIntracerebrale Or bolEmorragiaSubaracnoidea Or bolEmorragiaSubdurale Then
             If iB = 1 Then
                 If iC = 1 Then
                     'diagnosi Persistent headache attributed to past non-traumatic intracranial haemorrhage
@@ -573,17 +572,17 @@ Public Class Vessel
         End If
     End Sub
     Private Sub FFF()
-        Dim bolFFF As Boolean = False
+        Dim bolAnessuno As Boolean = False
         ElencoDeiCriteri("ABCCD")
         CodiciDeiCriteri("063065067068069")
         Select Case iA
             Case 1
-                If iB = 1 And iC >= 1 Then bolFFF = True
-                If iB = 1 And iD = 1 Then bolFFF = True
-                If iC >= 1 And iD = 1 Then bolFFF = True
-                If iC >= 1 And iD = 1 And iB = 1 Then bolFFF = True
+                If iB = 1 And iC >= 1 Then bolAnessuno = True
+                If iB = 1 And iD = 1 Then bolAnessuno = True
+                If iC >= 1 And iD = 1 Then bolAnessuno = True
+                If iC >= 1 And iD = 1 And iB = 1 Then bolAnessuno = True
         End Select
-        If bolFFF Then
+        If bolAnessuno Then
             'diagnosi arteriovenous malformation
             Call AggiungiElenco("6.3.2 Headache attributed to arteriovenous malformation (AVM)")
         End If
@@ -731,13 +730,13 @@ Public Class Vessel
                 If iB = 1 And (iC >= 1 Or iD >= 1) Or iB = 1 And (iC >= 1 Or iE >= 1) Or iB = 1 And (iD >= 1 Or iE >= 1) Then
                     'diagnisi Carotid vertebral dissection
                     Call AggiungiElenco("6.5.1.1 Acute headache or facial or neck pain attributed to carotid or vertebral artery dissection")
-                    bolF83 = True
+                    bolDissezioneCervicale = True
                     Exit Sub
                 End If
                 If iB = 0 And (iC >= 1 Or iD >= 1) Or iB = 0 And (iC >= 1 Or iE >= 1) Or iB = 0 And (iD >= 1 Or iE >= 1) Then
                     'diagnisi Carotid vertebral dissection
                     Call AggiungiElenco("6.5.1.1 Acute headache or facial or neck pain attributed to carotid or vertebral artery dissection")
-                    bolF83 = True
+                    bolDissezioneCervicale = True
                 End If
             End If
         End If
@@ -745,7 +744,7 @@ Public Class Vessel
     Private Sub Q9394()
         ElencoDeiCriteri("ABB")
         CodiciDeiCriteri("0D70D80D9")
-        If (iA = 1 Or bolF83) And iB = 2 Then Call AggiungiElenco("6.5.1.2 Persistent headache or facial or neck pain attributed to past carotid or vertebral artery dissection")
+        If (iA = 1 Or bolDissezioneCervicale) And iB = 2 Then Call AggiungiElenco("6.5.1.2 Persistent headache or facial or neck pain attributed to past carotid or vertebral artery dissection")
     End Sub
     Private Sub R9899()
         Dim bolA, bolB, bolC, bolD, bolE, bolAnessuno As Boolean
@@ -829,7 +828,7 @@ Public Class Vessel
         If bolA And bolC And bolB Then bolAnessuno = True
         If bolAnessuno Then
             Call AggiungiElenco("6.7.3.1 Acute headache attributed to reversible cerebral vasoconstriction syndrome (RCVS)")
-            bolF95 = True
+            bolRCVS = True
         End If
     End Sub
     Private Sub XXX()
@@ -849,7 +848,7 @@ Public Class Vessel
         'diagnosi Persistent headache attributed to past reversible cerebral vasoconstriction syndrome 6.7.3.3
         ElencoDeiCriteri("ABB")
         CodiciDeiCriteri("14914A14B")
-        If (iA = 1 Or bolF95 = True) And iB = 2 Then
+        If (iA = 1 Or bolRCVS = True) And iB = 2 Then
             Call AggiungiElenco("6.7.3.3 Persistent headache attributed to past reversible cerebral vasoconstriction syndrome (RCVS)")
         End If
     End Sub
@@ -857,22 +856,22 @@ Public Class Vessel
         'diagnosi Headache attributed to intracranial artery dissection
         ElencoDeiCriteri("ABCDDE")
         CodiciDeiCriteri("150152153155156157")
-        Dim bolA, bolB, bolC, bolD, bolE, bolF As Boolean
+        Dim bolA, bolB, bolC, bolD, bolE, bolAnessuno As Boolean
         If iA = 1 Then bolA = True
         If iB = 1 Then bolB = True
         If iC = 1 Then bolC = True
         If iD >= 1 Then bolD = True
         If iE = 1 Then bolE = True
         If bolA Then
-            If bolB And bolC Then bolF = True
-            If bolB And bolD Then bolF = True
-            If bolB And bolE Then bolF = True
-            If bolC And bolD Then bolF = True
-            If bolC And bolE Then bolF = True
-            If bolD And bolE Then bolF = True
+            If bolB And bolC Then bolAnessuno = True
+            If bolB And bolD Then bolAnessuno = True
+            If bolB And bolE Then bolAnessuno = True
+            If bolC And bolD Then bolAnessuno = True
+            If bolC And bolE Then bolAnessuno = True
+            If bolD And bolE Then bolAnessuno = True
         End If
-        If bolA And bolE And bolC And bolB And bolD Then bolF = True
-        If bolF Then Call AggiungiElenco("6.7.4 Headache attributed to intracranial artery dissection")
+        If bolA And bolE And bolC And bolB And bolD Then bolAnessuno = True
+        If bolAnessuno Then Call AggiungiElenco("6.7.4 Headache attributed to intracranial artery dissection")
     End Sub
     Private Sub Z158()
         ElencoDeiCriteri("AABB")
@@ -910,7 +909,7 @@ Public Class Vessel
         If iA = 3 Then Call AggiungiElenco("6.8.6 Headache attributed to other chronic vasculopathy")
     End Sub
     Private Sub Z189()
-        Dim bolA, bolB, bolC, bolD, bolF As Boolean
+        Dim bolA, bolB, bolC, bolD, bolAnessuno As Boolean
         ElencoDeiCriteri("ABCCD")
         CodiciDeiCriteri("18D18F191192193")
         If iA = 1 Then bolA = True
@@ -918,13 +917,13 @@ Public Class Vessel
         If iC >= 1 Then bolC = True
         If iD = 1 Then bolD = True
         If bolA Then
-            If bolB And bolC Then bolF = True
-            If bolB And bolD Then bolF = True
-            If bolC And bolD Then bolF = True
+            If bolB And bolC Then bolAnessuno = True
+            If bolB And bolD Then bolAnessuno = True
+            If bolC And bolD Then bolAnessuno = True
         End If
-        If bolA And bolC And bolB And bolD Then bolF = True
+        If bolA And bolC And bolB And bolD Then bolAnessuno = True
 
-        If bolF Then Call AggiungiElenco("6.9 Headache attributed to pituitary apoplexy")
+        If bolAnessuno Then Call AggiungiElenco("6.9 Headache attributed to pituitary apoplexy")
     End Sub
     Private Sub BHelp0_MouseHover(sender As Object, e As EventArgs) Handles BHelp0.MouseHover
         BHelp0.ForeColor = Color.ForestGreen
@@ -1018,13 +1017,13 @@ Public Class Vessel
         Next
         FileOpen(1, "Z6.txt", OpenMode.Input)
         Do Until EOF(1)
-            r = CInt((Val(LineInput(1))))
+            r = Val(LineInput(1))
             DGVsintomi.Rows(r).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
         FileOpen(7, "A6.txt", OpenMode.Input)
         Do Until EOF(7)
-            r = CType(LineInput(7), Integer)
+            r = LineInput(7)
             DGVsintomi.Rows(r).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
