@@ -18,18 +18,16 @@ Public Class TacAppendixForm
     Dim ce As Integer = 0
     Dim cf As Integer = 0
 
-    Dim filtered As Boolean = False
+    Dim GrigliaCaricata As Boolean = False
 
 
     Private Sub TacAppendixForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Call DiagnosticState.InitializeTexts()
-        Call ScrollBar()
+        Call PosizionaControlli()
 
         Dim rigacitata As String = Nothing
-        Dim rigani As Integer = 0
-        Dim carattere As String = Nothing
 
-        If filtered = False Then
+        If GrigliaCaricata = False Then
 
 
             For d = 0 To 65
@@ -67,15 +65,15 @@ Public Class TacAppendixForm
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
 
-        Dim fileartFile1 As New Microsoft.VisualBasic.Devices.Computer
+        Dim computer As New Microsoft.VisualBasic.Devices.Computer
 
-        Dim readFile1 As System.IO.StreamReader = fileartFile1.FileSystem.OpenTextFileReader("Y3.txt")
+        Dim reader As System.IO.StreamReader = computer.FileSystem.OpenTextFileReader("Y3.txt")
         Dim j As Integer = 0
 
         ' Each line becomes one row, in order. A file with more lines than the 66 rows added above
         ' would throw.
-        Do Until readFile1.EndOfStream = True
-            DGVsintomi.Rows(j).Cells(0).Value = readFile1.ReadLine()
+        Do Until reader.EndOfStream = True
+            DGVsintomi.Rows(j).Cells(0).Value = reader.ReadLine()
 
             ' The code is the row index padded to two digits, for example 7 -> "07" and 42 ->
             ' "42". Filters and TickedCodes are built from these fixed-width codes, and only 66
@@ -92,7 +90,7 @@ Public Class TacAppendixForm
         Loop
 
 
-        readFile1.Close()
+        reader.Close()
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
 
@@ -100,7 +98,7 @@ Public Class TacAppendixForm
 
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = Windows.Forms.DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
-        Call ScrollBar()
+        Call PosizionaControlli()
 
         ' Every row is reset to black first. Then rows listed in ZA3.txt turn dim grey (they
         ' cannot be ticked) and rows listed in AA3.txt turn red (clicking them opens a text).
@@ -114,14 +112,14 @@ Public Class TacAppendixForm
         DGVsintomi.Rows(0).Cells(0).Selected = False
         If DiagnosticState.FromSearch Then
 
-            ' Each line is a row index. CInt throws on a non-numeric line, and an index past the
-            ' last row throws too.
+            ' Each line is a row index. A non-numeric line throws, and so does an index past the
+            ' last row.
             FileOpen(2, "QAY3.txt", OpenMode.Input, OpenAccess.Default, OpenShare.Default)
 
             Dim r As Integer = 0
             While Not EOF(2)
                 rigacitata = LineInput(2)
-                r = CInt(rigacitata)
+                r = rigacitata
                 DGVsintomi.Rows(r).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(r).Cells(1).Value = Chr(252)
             End While
@@ -154,17 +152,17 @@ Public Class TacAppendixForm
         If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor = Color.Red Then
             Try
                 Dim nomelibro As String = Nothing
-                Dim testopars As String = Nothing
+                Dim carattere As String = Nothing
                 ' Reads digits and dots from the second character on, stopping at the first other
                 ' character. For example "[3.1 ..." gives "3.1", which opens "A3.1.rtf".
                 For i2 As Integer = 2 To 20
-                    testopars = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i2, 1)
+                    carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i2, 1)
 
-                    Select Case testopars
+                    Select Case carattere
                         Case "0" To "9"
-                            nomelibro = nomelibro & testopars
+                            nomelibro = nomelibro & carattere
                         Case "."
-                            nomelibro = nomelibro & testopars
+                            nomelibro = nomelibro & carattere
                         Case Else
                             Exit For
                     End Select
@@ -410,7 +408,7 @@ Public Class TacAppendixForm
 
     Private Sub CaricaFiltro(filtro As String)
 
-        Dim conteg2 As Integer = 1
+        Dim posizione As Integer = 1
 
         For i1 = 0 To 140
             vetfilter(i1) = Nothing
@@ -422,8 +420,8 @@ Public Class TacAppendixForm
         ' count. Filters longer than 141 characters would overrun vetfilter.
         For i1 = 0 To filtro.Length - 1
 
-            vetfilter(i1) = Mid$(filtro, conteg2, 2)
-            conteg2 = conteg2 + 2
+            vetfilter(i1) = Mid$(filtro, posizione, 2)
+            posizione = posizione + 2
 
         Next
 
@@ -542,7 +540,7 @@ Public Class TacAppendixForm
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub ScrollBar()
+    Private Sub PosizionaControlli()
 
 
         DGVsintomi.Left = 20
