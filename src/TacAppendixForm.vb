@@ -11,12 +11,12 @@ Public Class TacAppendixForm
     ''' <summary>
     ''' Per-letter counters of ticked rows, refilled by CaricaFiltro.
     ''' </summary>
-    Dim ca As Integer = 0
-    Dim cb As Integer = 0
-    Dim cc As Integer = 0
-    Dim cd As Integer = 0
-    Dim ce As Integer = 0
-    Dim cf As Integer = 0
+    Dim ContaA As Integer = 0
+    Dim ContaB As Integer = 0
+    Dim ContaC As Integer = 0
+    Dim ContaE As Integer = 0
+    Dim ContaF As Integer = 0
+    Dim ContaD As Integer = 0
 
     Dim GrigliaCaricata As Boolean = False
 
@@ -218,8 +218,8 @@ Public Class TacAppendixForm
 
         End If
     End Sub
-    Private Sub CountCriteriA3_1()
-        ca = 0
+    Private Sub ContaCriteriA()
+        ContaA = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
@@ -232,7 +232,7 @@ Public Class TacAppendixForm
                     If VetCriteri(X) = "A" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            ca += 1
+                            ContaA += 1
 
                         End If
 
@@ -245,8 +245,8 @@ Public Class TacAppendixForm
         Next
 
     End Sub
-    Private Sub CountCriteriA3_2()
-        cb = 0
+    Private Sub ContaCriteriB()
+        ContaB = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
@@ -256,7 +256,7 @@ Public Class TacAppendixForm
                     If VetCriteri(X) = "B" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            cb += 1
+                            ContaB += 1
 
                         End If
 
@@ -268,8 +268,8 @@ Public Class TacAppendixForm
             End If
         Next
     End Sub
-    Private Sub CountCriteriA3_C()
-        cc = 0
+    Private Sub ContaCriteriC()
+        ContaC = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
@@ -279,7 +279,7 @@ Public Class TacAppendixForm
                     If VetCriteri(X) = "C" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            cc += 1
+                            ContaC += 1
 
                         End If
 
@@ -292,20 +292,20 @@ Public Class TacAppendixForm
         Next
     End Sub
 
-    Private Sub CountCriteriA3_4()
-        cd = 0
+    Private Sub ContaCriteriE()
+        ContaE = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
 
                 For X As Integer = 0 To 90
 
-                    ' cd counts the "E" letter, not "D". None of the patterns loaded on this form
-                    ' contains "E", so cd stays 0.
+                    ' ContaE counts the "E" letter. None of the patterns loaded on this form
+                    ' contains "E", so ContaE stays 0.
                     If VetCriteri(X) = "E" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            cd += 1
+                            ContaE += 1
 
                         End If
 
@@ -317,20 +317,20 @@ Public Class TacAppendixForm
             End If
         Next
     End Sub
-    Private Sub CountCriteriA3_3()
-        ce = 0
+    Private Sub ContaCriteriF()
+        ContaF = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
 
                 For X As Integer = 0 To 90
 
-                    ' ce counts the "F" letter. None of the patterns loaded on this form contains
-                    ' "F", so ce stays 0.
+                    ' ContaF counts the "F" letter. None of the patterns loaded on this form
+                    ' contains "F", so ContaF stays 0.
                     If VetCriteri(X) = "F" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            ce += 1
+                            ContaF += 1
 
                         End If
 
@@ -343,20 +343,20 @@ Public Class TacAppendixForm
         Next
     End Sub
 
-    Private Sub CountCriteriD_A3_2()
-        cf = 0
+    Private Sub ContaCriteriD()
+        ContaD = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
 
                 For X As Integer = 0 To 90
 
-                    ' cf is the counter for the "D" letter. The diagnosis rules compare cf with 1
+                    ' ContaD counts the "D" letter. The diagnosis rules compare it with 1
                     ' or 2.
                     If VetCriteri(X) = "D" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            cf += 1
+                            ContaD += 1
 
                         End If
 
@@ -427,12 +427,12 @@ Public Class TacAppendixForm
 
         ' Every counter is recomputed from the letter and code pair just loaded. Callers read the
         ' counters only after this returns.
-        Call CountCriteriA3_1()
-        Call CountCriteriA3_2()
-        Call CountCriteriA3_C()
-        Call CountCriteriD_A3_2()
-        Call CountCriteriA3_4()
-        Call CountCriteriA3_3()
+        Call ContaCriteriA()
+        Call ContaCriteriB()
+        Call ContaCriteriC()
+        Call ContaCriteriD()
+        Call ContaCriteriE()
+        Call ContaCriteriF()
 
     End Sub
     Private Sub Contatti_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -784,7 +784,7 @@ Public Class TacAppendixForm
         ' 15. A match needs both A rows, at least one B row or the C row, and the D row.
         Call CaricaFiltro("0304070809101112131415")
 
-        If ca = 2 And (cb >= 1 Or cc = 1) And cf = 1 Then
+        If ContaA = 2 And (ContaB >= 1 Or ContaC = 1) And ContaD = 1 Then
             Call InserisciCriterio("A3.1 Cluster headache (alternative criteria)")
         End If
 
@@ -793,10 +793,10 @@ Public Class TacAppendixForm
     Private Sub ArrayCriterioA3_2()
 
         Call CaricaVetCriteri("AABBBBBBBCDD")
-        ' A = 19, 20; B = 23 to 29; C = 30; D = 31, 32. Both D rows must be ticked (cf = 2).
+        ' A = 19, 20; B = 23 to 29; C = 30; D = 31, 32. Both D rows must be ticked (ContaD = 2).
         Call CaricaFiltro("192023242526272829303132")
 
-        If ca = 2 And (cb >= 1 Or cc = 1) And cf = 2 Then
+        If ContaA = 2 And (ContaB >= 1 Or ContaC = 1) And ContaD = 2 Then
             Call InserisciCriterio("A3.2 Paroxysmal hemicrania (alternative criteria)")
         End If
 
@@ -806,10 +806,10 @@ Public Class TacAppendixForm
 
         ' Letters are not reloaded here, so this pass pairs its codes with the "AABBBBBBBCDD"
         ' pattern left by ArrayCriterioA3_2. That gives A = 36, 37; B = 39 to 45; C = 46. It must
-        ' therefore run after ArrayCriterioA3_2. The rule does not test cf.
+        ' therefore run after ArrayCriterioA3_2. The rule does not test ContaD.
         Call CaricaFiltro("36373940414243444546")
 
-        If ca = 2 And (cb >= 1 Or cc = 1) Then
+        If ContaA = 2 And (ContaB >= 1 Or ContaC = 1) Then
             Call InserisciCriterio("A.3.3 Short-lasting unilateral neuralgiform headache attacks (alternative criteria)")
         End If
 
@@ -821,7 +821,7 @@ Public Class TacAppendixForm
         ' A = 50, 51; B = 54 to 60; C = 61; D = 62.
         Call CaricaFiltro("5051545556575859606162")
 
-        If ca = 2 And (cb >= 1 Or cc = 1) And cf = 1 Then
+        If ContaA = 2 And (ContaB >= 1 Or ContaC = 1) And ContaD = 1 Then
             Call InserisciCriterio("A3.4 Hemicrania continua (alternative criteria)")
         End If
 
