@@ -14,14 +14,14 @@ Public Class A5
     Dim ContaH As Integer = 0
 
     Dim CodiciTreCifre As Boolean = False
-    Dim RicercaAttiva As Boolean = False
+    Dim GrigliaCaricata As Boolean = False
 
     Private Sub A5_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         DiagnosticState.InitializeTexts()
         ResizeControls()
 
-        If Not RicercaAttiva = True Then
+        If Not GrigliaCaricata = True Then
             ' Creates the rows that the file read below fills by position.
             For j As Integer = 0 To 118
                 DGVsintomi.Rows.Add()
@@ -55,15 +55,15 @@ Public Class A5
         LblSfondo.Left = DGVsintomi.Left - 7
 
         Dim computer As New Microsoft.VisualBasic.Devices.Computer
-        Dim FILEINPUT As System.IO.StreamReader = computer.FileSystem.OpenTextFileReader("Y5.txt")
+        Dim reader As System.IO.StreamReader = computer.FileSystem.OpenTextFileReader("Y5.txt")
         Dim Num As String = Nothing
         Dim r As Integer = 0
 
         ' Each line of Y5.txt fills the next row, and only rows 0 to 118 exist, so a longer file
         ' fails here. Cells(2) gets the row index as a code padded to two digits: row 7 gives
         ' "07", row 104 gives "104". The criterion strings depend on these codes.
-        Do While Not FILEINPUT.EndOfStream
-            DGVsintomi.Rows(r).Cells(0).Value = FILEINPUT.ReadLine()
+        Do While Not reader.EndOfStream
+            DGVsintomi.Rows(r).Cells(0).Value = reader.ReadLine()
             Num = r.ToString()
             If Num.Length = 1 Then
                 Num = "0" & Num
@@ -71,7 +71,7 @@ Public Class A5
             DGVsintomi.Rows(r).Cells(2).Value = Num
             r += 1
         Loop
-        FILEINPUT.Close()
+        reader.Close()
 
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
@@ -138,30 +138,30 @@ Public Class A5
         If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor = Color.Red Then
 
             Try
-                Dim lc As String = Nothing
-                Dim so As String = Nothing
+                Dim nomeLibro As String = Nothing
+                Dim carattere As String = Nothing
 
                 For i As Integer = 2 To 20
 
-                    so = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
+                    carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
 
-                    Select Case so
+                    Select Case carattere
                         Case "0" To "9"
-                            lc = lc + so
+                            nomeLibro = nomeLibro + carattere
                         Case "."
-                            lc = lc + so
+                            nomeLibro = nomeLibro + carattere
                         Case Else
                             Exit For
                     End Select
 
                 Next
 
-                lc = "A" & lc
+                nomeLibro = "A" & nomeLibro
 
                 Me.Visible = False
-                Dim Z2 As New ZLibro
-                Z2.RTBLibro.LoadFile(lc & ".rtf")
-                Z2.ShowDialog()
+                Dim schedaLibro As New ZLibro
+                schedaLibro.RTBLibro.LoadFile(nomeLibro & ".rtf")
+                schedaLibro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
 
@@ -417,7 +417,7 @@ Public Class A5
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         DiagnosticState.TickedCodes = Nothing
 
-        Dim rtb As ZLibro
+        Dim schedaLibro As ZLibro
 
         ' Saves the ticked rows as three digits each, as rows 100 and up need: rows 7 and 13 give
         ' "007013", for SelezionaDaWorkingGroup on a later load of this form.
@@ -428,9 +428,9 @@ Public Class A5
         Next
 
         Me.Visible = False
-        rtb = New ZLibro
-        rtb.RTBLibro.LoadFile("Working Groups.rtf")
-        rtb.ShowDialog()
+        schedaLibro = New ZLibro
+        schedaLibro.RTBLibro.LoadFile("Working Groups.rtf")
+        schedaLibro.ShowDialog()
         Me.Visible = True
 
     End Sub
@@ -467,9 +467,9 @@ Public Class A5
         Next
 
         Me.Visible = False
-        Dim Z2 As New ZLibro
-        Z2.RTBLibro.LoadFile("FA5.rtf")
-        Z2.ShowDialog()
+        Dim schedaLibro As New ZLibro
+        schedaLibro.RTBLibro.LoadFile("FA5.rtf")
+        schedaLibro.ShowDialog()
         Me.Visible = True
 
     End Sub
@@ -688,8 +688,8 @@ Public Class A5
 
     Private Sub BHide_Click(sender As Object, e As EventArgs) Handles BHide.Click
         Me.Visible = False
-        Dim RiferimentiB2 As New Hide
-        RiferimentiB2.ShowDialog()
+        Dim schedaNascondi As New Hide
+        schedaNascondi.ShowDialog()
         Me.Visible = True
     End Sub
 
