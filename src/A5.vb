@@ -1,7 +1,7 @@
 Imports App
 
 Public Class A5
-    Dim art(90) As String
+    Dim Gruppi(90) As String
     Dim Capitoli(140) As String
 
     Dim ContaA As Integer = 0
@@ -216,7 +216,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "A" Then
+                    If Gruppi(j) = "A" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaA += 1
                     End If
                 Next
@@ -230,7 +230,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "B" Then
+                    If Gruppi(j) = "B" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaB += 1
                     End If
                 Next
@@ -244,7 +244,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "C" Then
+                    If Gruppi(j) = "C" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaC += 1
                     End If
                 Next
@@ -261,7 +261,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "E" Then
+                    If Gruppi(j) = "E" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaE += 1
                     End If
                 Next
@@ -275,7 +275,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "F" Then
+                    If Gruppi(j) = "F" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaF += 1
                     End If
                 Next
@@ -292,7 +292,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "D" Then
+                    If Gruppi(j) = "D" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaD += 1
                     End If
                 Next
@@ -306,7 +306,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "G" Then
+                    If Gruppi(j) = "G" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaG += 1
                     End If
                 Next
@@ -320,7 +320,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "H" Then
+                    If Gruppi(j) = "H" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaH += 1
                     End If
                 Next
@@ -354,16 +354,16 @@ Public Class A5
     ''' <summary>
     ''' Stores one group letter per slot, parallel to Capitoli. Every slot is cleared first so
     ''' letters from the previous criterion cannot carry over. A pattern longer than 91 letters
-    ''' overflows art.
+    ''' overflows Gruppi.
     ''' </summary>
-    Private Sub CaricaArt(ByVal b As String)
+    Private Sub CaricaGruppi(ByVal b As String)
 
         For i As Integer = 0 To 90
-            art(i) = Nothing
+            Gruppi(i) = Nothing
         Next
 
         For i As Integer = 0 To b.Length - 1
-            art(i) = Mid(b, i + 1, 1)
+            Gruppi(i) = Mid(b, i + 1, 1)
         Next
     End Sub
 
@@ -371,8 +371,8 @@ Public Class A5
     ''' Splits a into row codes of two characters, or three when CodiciTreCifre is True, then
     ''' recomputes all eight group counters. Example: "949697" gives 94, 96 and 97. The loop runs
     ''' a.Length times, so slots past the last code get empty strings. These are never counted
-    ''' because CaricaArt leaves the matching art slots as Nothing. The pattern given to CaricaArt
-    ''' must have one letter per code, and CaricaArt must run first.
+    ''' because CaricaGruppi leaves the matching Gruppi slots as Nothing. The pattern given to
+    ''' CaricaGruppi must have one letter per code, and CaricaGruppi must run first.
     ''' </summary>
     Private Sub CaricaCapitolo(ByVal a As String)
         Dim i As Integer = 1
@@ -728,7 +728,7 @@ Public Class A5
     ''' diagnosis needs at least one B row, all three D rows and exactly one of the two E rows.
     ''' </summary>
     Private Sub CriterioA5111()
-        CaricaArt("BBBBBDDDEE")
+        CaricaGruppi("BBBBBDDDEE")
         CaricaCapitolo("07080910111314151718")
         If ContaB >= 1 And ContaD = 3 And ContaE = 1 Then
             Selezione("A5.1.1.1 Delayed-onset acute headache attributed to moderate or severe traumatic injury to the head")
@@ -739,7 +739,7 @@ Public Class A5
     ''' Groups: B 25-29, D 30 and 32, E 34-39, G 41-43, H 45-46. No B row may be ticked.
     ''' </summary>
     Private Sub CriterioA5121()
-        CaricaArt("BBBBBDDEEEEEEGGGHH")
+        CaricaGruppi("BBBBBDDEEEEEEGGGHH")
         CaricaCapitolo("252627282930323435363738394142434546")
         If ContaB = 0 And (ContaD >= 1 Or ContaE >= 2) And ContaG = 3 And ContaH = 1 Then
             Selezione("A5.1.2.1 Delayed-onset acute headache attributed to mild traumatic injury to the head")
@@ -750,7 +750,7 @@ Public Class A5
     ''' Groups: B 54-58, D 60-62, E 63, with the same rule as A5.1.1.1.
     ''' </summary>
     Private Sub CriterioA5211()
-        CaricaArt("BBBBBDDDE")
+        CaricaGruppi("BBBBBDDDE")
         CaricaCapitolo("545556575860616263")
         If ContaB >= 1 And ContaD = 3 And ContaE = 1 Then
             Selezione("A5.2.1.1 Delayed-onset persistent headache attributed to moderate or severe traumatic injury to the head")
@@ -761,7 +761,7 @@ Public Class A5
     ''' Groups: A 70-74, B 76-77, C 79-84, D 86-88, E 89.
     ''' </summary>
     Private Sub CriterioA5221()
-        CaricaArt("AAAAABBCCCCCCDDDE")
+        CaricaGruppi("AAAAABBCCCCCCDDDE")
         CaricaCapitolo("7071727374767779808182838486878889")
         If ContaA = 0 And (ContaB >= 1 Or ContaC >= 2) And ContaD = 3 And ContaE = 1 Then
             Selezione("A5.2.2.1 Delayed-onset persistent headache attributed to mild traumatic injury to the head")
@@ -772,7 +772,7 @@ Public Class A5
     ''' Groups: A 94, B 96-97. It needs the A row and both B rows.
     ''' </summary>
     Private Sub CriterioA57()
-        CaricaArt("ABB")
+        CaricaGruppi("ABB")
         CaricaCapitolo("949697")
         If ContaA = 1 And ContaB = 2 Then
             Selezione("A5.7Headache attibuted to radiosurgery of the brain")
@@ -786,7 +786,7 @@ Public Class A5
     Private Sub CriterioA58()
         CodiciTreCifre = True
 
-        CaricaArt("AABB")
+        CaricaGruppi("AABB")
         CaricaCapitolo("104105107108")
         If ContaB >= 1 And ContaA = 1 Then
             Selezione("A5.8 Acute headache attibuted to other trauma or injury to the head and/or neck")
@@ -799,7 +799,7 @@ Public Class A5
     Private Sub CriterioA59()
         CodiciTreCifre = True
 
-        CaricaArt("AAB")
+        CaricaGruppi("AAB")
         CaricaCapitolo("115116117")
         If ContaB >= 1 And ContaA = 1 Then
             Selezione("A5.9 Persistent headache attibuted to other trauma or injury to the head and/or neck")
