@@ -5,7 +5,7 @@ Public Class A1
     ''' code. The Conta routines scan only slots 0 to 90, so sintomi entries above 90 are never
     ''' read.
     ''' </summary>
-    Dim testiConSintomi(90) As String, sintomi(140) As String
+    Dim lettere(90) As String, sintomi(140) As String
     Dim contA As Integer = 0, contB As Integer = 0, contC As Integer = 0, contD As Integer = 0, contE As Integer = 0, contF As Integer = 0
     ''' <summary>
     ''' IdoneoAlternativo is cleared by CaricaTestiElaborati and set by the chronic alternative
@@ -15,7 +15,7 @@ Public Class A1
 
 
     Private Sub A1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Dim buffer As String = Nothing, appo As Integer = 0, linea As String = Nothing
+        Dim buffer As String = Nothing
         App.DiagnosticState.InitializeTexts()
         CaricaPosizioneControlli()
         'crea le 92 righe nella griglia dei sintomi
@@ -93,20 +93,20 @@ Public Class A1
             FileOpen(2, "QAY1.txt", OpenMode.Input)
             Dim posizione2 As Integer = 0
             Do While Not EOF(2)
-                ' Each line of QAY1.txt must be a row index; CInt throws on text that is not
-                ' numeric.
-                posizione2 = CInt(LineInput(2))
+                ' Each line of QAY1.txt must be a row index; text that is not numeric
+                ' throws.
+                posizione2 = LineInput(2)
                 DGVsintomi.Rows(posizione2).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(posizione2).Cells(1).Value = Chr(252)
             Loop
             FileClose(2)
         Else
             'se diagnosi totale deseleziona tutte le caselle
-            For araig As Integer = 0 To DGVsintomi.Rows.Count - 1
+            For i As Integer = 0 To DGVsintomi.Rows.Count - 1
                 ' Only black rows lose their mark; rows of any other colour keep their cell 1
                 ' value.
-                If DGVsintomi.Rows(araig).Cells(0).Style.ForeColor = Color.Black Then
-                    DGVsintomi.Rows(araig).Cells(1).Value = Nothing
+                If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.Black Then
+                    DGVsintomi.Rows(i).Cells(1).Value = Nothing
                 End If
             Next
         End If
@@ -156,27 +156,27 @@ Public Class A1
             Try
 
                 'restituisci il numero di pagina cui corrisponde il criterio specifico
-                Dim sP As String = Nothing, cP As String = Nothing
+                Dim pagina As String = Nothing, carattere As String = Nothing
                 ' Collects the digits and dots after the first character, up to character 20,
                 ' stopping at the first other character. For example, "A1.3 Chronic..." gives
                 ' "1.3", so "A1.3.rtf" is loaded.
                 For I As Integer = 2 To 20
-                    cP = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, I, 1)
-                    Select Case cP
+                    carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, I, 1)
+                    Select Case carattere
                         Case "0" To "9"
-                            sP = sP & cP
+                            pagina = pagina & carattere
                         Case "."
-                            sP = sP & cP
+                            pagina = pagina & carattere
                         Case Else
                             Exit For
                     End Select
                 Next
 
-                sP = "A" & sP
+                pagina = "A" & pagina
                 Me.Visible = False
-                Dim aprifile As New ZLibro()
-                aprifile.RTBLibro.LoadFile(sP & ".rtf")
-                aprifile.ShowDialog()
+                Dim formLibro As New ZLibro()
+                formLibro.RTBLibro.LoadFile(pagina & ".rtf")
+                formLibro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
             Catch
@@ -199,7 +199,7 @@ Public Class A1
             If DGVsintomi.Rows(riga).Cells(1).Value = Chr(252) Then
                 Dim p As Integer = 0
                 Do
-                    If testiConSintomi(p) = "A" Then
+                    If lettere(p) = "A" Then
                         If sintomi(p) = DGVsintomi.Rows(riga).Cells(2).Value Then contA += 1
                     End If
                     p += 1
@@ -213,7 +213,7 @@ Public Class A1
             If DGVsintomi.Rows(riga).Cells(1).Value = Chr(252) Then
                 Dim p As Integer = 0
                 Do
-                    If testiConSintomi(p) = "B" Then
+                    If lettere(p) = "B" Then
                         If sintomi(p) = DGVsintomi.Rows(riga).Cells(2).Value Then contB += 1
                     End If
                     p += 1
@@ -227,7 +227,7 @@ Public Class A1
             If DGVsintomi.Rows(riga).Cells(1).Value = Chr(252) Then
                 Dim p As Integer = 0
                 Do
-                    If testiConSintomi(p) = "C" Then
+                    If lettere(p) = "C" Then
                         If sintomi(p) = DGVsintomi.Rows(riga).Cells(2).Value Then contC += 1
                     End If
                     p += 1
@@ -241,7 +241,7 @@ Public Class A1
             If DGVsintomi.Rows(riga).Cells(1).Value = Chr(252) Then
                 Dim p As Integer = 0
                 Do
-                    If testiConSintomi(p) = "E" Then
+                    If lettere(p) = "E" Then
                         If sintomi(p) = DGVsintomi.Rows(riga).Cells(2).Value Then contE += 1
                     End If
                     p += 1
@@ -255,7 +255,7 @@ Public Class A1
             If DGVsintomi.Rows(riga).Cells(1).Value = Chr(252) Then
                 Dim p As Integer = 0
                 Do
-                    If testiConSintomi(p) = "F" Then
+                    If lettere(p) = "F" Then
                         If sintomi(p) = DGVsintomi.Rows(riga).Cells(2).Value Then contF += 1
                     End If
                     p += 1
@@ -269,7 +269,7 @@ Public Class A1
             If DGVsintomi.Rows(riga).Cells(1).Value = Chr(252) Then
                 Dim p As Integer = 0
                 Do
-                    If testiConSintomi(p) = "D" Then
+                    If lettere(p) = "D" Then
                         If sintomi(p) = DGVsintomi.Rows(riga).Cells(2).Value Then contD += 1
                     End If
                     p += 1
@@ -303,10 +303,10 @@ Public Class A1
     Private Sub Sequenziador(criteri As String)
         'inserisci ogni criterio nell'array testi
         For n As Integer = 0 To 90
-            testiConSintomi(n) = Nothing
+            lettere(n) = Nothing
         Next
         For n As Integer = 0 To criteri.Length - 1
-            testiConSintomi(n) = Mid(criteri, n + 1, 1)
+            lettere(n) = Mid(criteri, n + 1, 1)
         Next
     End Sub
 
@@ -479,7 +479,7 @@ Public Class A1
 
 #Region "Lettura e conteggio dei codici presenti nella diagnosi is fin tot"
     Private Sub SequenzializzaTesti()
-        Dim app As Integer = 0
+        Dim riga As Integer = 0
         'cicla tutte e righe e mette il colore di default per tutti i criteri
         For I As Integer = 0 To DGVsintomi.Rows.Count - 1
             DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.Black
@@ -489,16 +489,16 @@ Public Class A1
         FileOpen(1, "ZA1.txt", OpenMode.Input) 'scrive i titoli delle colonne
         Do While Not EOF(1)
             ' Val accepts a line with trailing text or an empty line, which becomes 0. The AA1.txt
-            ' loop below uses CInt alone, which throws on such lines.
-            app = CInt(Val(LineInput(1)))
-            DGVsintomi.Rows(app).Cells(0).Style.ForeColor = Color.DimGray
+            ' loop below converts the line directly, which throws on such lines.
+            riga = Val(LineInput(1))
+            DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
         'accede al file e annota tutti i testi contrassegnati come elementi possibili
         FileOpen(7, "AA1.txt", OpenMode.Input)
         Do While Not EOF(7)
-            app = CInt(LineInput(7))
-            DGVsintomi.Rows(app).Cells(0).Style.ForeColor = Color.Red
+            riga = LineInput(7)
+            DGVsintomi.Rows(riga).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
     End Sub
@@ -511,14 +511,14 @@ Public Class A1
         Me.Cursor = Cursors.Hand
 
         'conta i criteri selezionati e mostra il suggerimento adatto
-        Dim RicFlag As Integer = 0
+        Dim selezionati As Integer = 0
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                RicFlag += 1
+                selezionati += 1
             End If
         Next
-        If RicFlag > 0 Then
+        If selezionati > 0 Then
             LblHelp.Text = "Click to reset all diagnostic criteria selected so far"
             LblHelp.Top = BDeseleziona.Top - LblHelp.Height
             ' Centres the hint over the button: when the hint is wider than the button, its left
@@ -596,12 +596,12 @@ Public Class A1
 
 #Region "Bottone diagnosi"
     Private Function TestoApparso() As String
-        Dim RicFlag As Integer = 0
+        Dim selezionati As Integer = 0
         For I As Integer = 0 To DGVsintomi.Rows.Count - 1
-            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then RicFlag += 1
+            If DGVsintomi.Rows(I).Cells(0).Style.ForeColor = Color.ForestGreen Then selezionati += 1
         Next
         ' Counts green rows only, so the message reports whether any criterion was ticked at all.
-        If RicFlag = 0 Then
+        If selezionati = 0 Then
             Return App.DiagnosticState.NoCriteriaMessage
         Else
             Return App.DiagnosticState.NoDiagnosisMessage
@@ -612,8 +612,8 @@ Public Class A1
 
     Private Sub BHide_Click(sender As Object, e As EventArgs) Handles BHide.Click
         Me.Visible = False
-        Dim s4 As New Hide
-        s4.ShowDialog()
+        Dim formHide As New Hide
+        formHide.ShowDialog()
         Me.Visible = True
 
     End Sub
