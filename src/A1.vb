@@ -625,17 +625,17 @@ Public Class A1
         CaricaTestiElaborati()
 
         'controlla tutti i criteri
-        testoA1Contralto()
+        testoA1PureMenstrual()
         testoA1Menstrual()
         testoA1NonMenstrual()
-        testoA2010MenstrualAv()
-        testoA2010MenstrualV()
-        testoA2010NonMenstrualA()
+        testoA1PureMenstrualAura()
+        testoA1MenstrualAura()
+        testoA1NonMenstrualAura()
         ' This test must run before the two A1.3.x tests, because they accept IdoneoAlternativo in
         ' place of their own A criterion.
         testoA1Cronica_ALTERNATIVO()
+        testoA131CronicaPause()
         testoA132CronicaContinuum()
-        testoA133CronicaPause()
         testoA1ValutatoAura()
         testoA1neve()
         testoA1Coliche()
@@ -656,7 +656,7 @@ Public Class A1
     End Sub
 
     'A criteria: codifica alfanumerica con testo che la riguarda.
-    Private Sub testoA1Contralto()
+    Private Sub testoA1PureMenstrual()
         Sequenziador("AA")
         Sintomiatore("0506")
         If contA = 2 Then
@@ -680,7 +680,7 @@ Public Class A1
         End If
     End Sub
 
-    Private Sub testoA2010MenstrualAv()
+    Private Sub testoA1PureMenstrualAura()
         Sequenziador("AA")
         Sintomiatore("1314")
         If contA = 2 Then
@@ -688,7 +688,7 @@ Public Class A1
         End If
     End Sub
 
-    Private Sub testoA2010MenstrualV()
+    Private Sub testoA1MenstrualAura()
         Sequenziador("AA")
         Sintomiatore("1718")
         If contA = 2 Then
@@ -696,7 +696,7 @@ Public Class A1
         End If
     End Sub
 
-    Private Sub testoA2010NonMenstrualA()
+    Private Sub testoA1NonMenstrualAura()
         Sequenziador("AA")
         Sintomiatore("1B1C")
         If contA = 2 Then
@@ -713,7 +713,7 @@ Public Class A1
         End If
     End Sub
 
-    Private Sub testoA132CronicaContinuum()
+    Private Sub testoA131CronicaPause()
         Sequenziador("AB")
         Sintomiatore("2829")
         ' Either the A code is ticked here or the alternative chronic criteria were already met,
@@ -723,7 +723,7 @@ Public Class A1
         End If
     End Sub
 
-    Private Sub testoA133CronicaPause()
+    Private Sub testoA132CronicaContinuum()
         Sequenziador("AB")
         Sintomiatore("2C2D")
         If (contA = 1 Or IdoneoAlternativo = True) And contB = 1 Then
