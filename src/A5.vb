@@ -1,7 +1,7 @@
 Imports App
 
 Public Class A5
-    Dim art(90) As String
+    Dim Gruppi(90) As String
     Dim Capitoli(140) As String
 
     Dim ContaA As Integer = 0
@@ -14,14 +14,14 @@ Public Class A5
     Dim ContaH As Integer = 0
 
     Dim CodiciTreCifre As Boolean = False
-    Dim RicercaAttiva As Boolean = False
+    Dim GrigliaCaricata As Boolean = False
 
     Private Sub A5_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         DiagnosticState.InitializeTexts()
         ResizeControls()
 
-        If Not RicercaAttiva = True Then
+        If Not GrigliaCaricata = True Then
             ' Creates the rows that the file read below fills by position.
             For j As Integer = 0 To 118
                 DGVsintomi.Rows.Add()
@@ -55,15 +55,15 @@ Public Class A5
         LblSfondo.Left = DGVsintomi.Left - 7
 
         Dim computer As New Microsoft.VisualBasic.Devices.Computer
-        Dim FILEINPUT As System.IO.StreamReader = computer.FileSystem.OpenTextFileReader("Y5.txt")
+        Dim reader As System.IO.StreamReader = computer.FileSystem.OpenTextFileReader("Y5.txt")
         Dim Num As String = Nothing
         Dim r As Integer = 0
 
         ' Each line of Y5.txt fills the next row, and only rows 0 to 118 exist, so a longer file
         ' fails here. Cells(2) gets the row index as a code padded to two digits: row 7 gives
         ' "07", row 104 gives "104". The criterion strings depend on these codes.
-        Do While Not FILEINPUT.EndOfStream
-            DGVsintomi.Rows(r).Cells(0).Value = FILEINPUT.ReadLine()
+        Do While Not reader.EndOfStream
+            DGVsintomi.Rows(r).Cells(0).Value = reader.ReadLine()
             Num = r.ToString()
             If Num.Length = 1 Then
                 Num = "0" & Num
@@ -71,7 +71,7 @@ Public Class A5
             DGVsintomi.Rows(r).Cells(2).Value = Num
             r += 1
         Loop
-        FILEINPUT.Close()
+        reader.Close()
 
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
@@ -138,30 +138,30 @@ Public Class A5
         If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor = Color.Red Then
 
             Try
-                Dim lc As String = Nothing
-                Dim so As String = Nothing
+                Dim nomeLibro As String = Nothing
+                Dim carattere As String = Nothing
 
                 For i As Integer = 2 To 20
 
-                    so = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
+                    carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
 
-                    Select Case so
+                    Select Case carattere
                         Case "0" To "9"
-                            lc = lc + so
+                            nomeLibro = nomeLibro + carattere
                         Case "."
-                            lc = lc + so
+                            nomeLibro = nomeLibro + carattere
                         Case Else
                             Exit For
                     End Select
 
                 Next
 
-                lc = "A" & lc
+                nomeLibro = "A" & nomeLibro
 
                 Me.Visible = False
-                Dim Z2 As New ZLibro
-                Z2.RTBLibro.LoadFile(lc & ".rtf")
-                Z2.ShowDialog()
+                Dim schedaLibro As New ZLibro
+                schedaLibro.RTBLibro.LoadFile(nomeLibro & ".rtf")
+                schedaLibro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
 
@@ -216,7 +216,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "A" Then
+                    If Gruppi(j) = "A" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaA += 1
                     End If
                 Next
@@ -230,7 +230,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "B" Then
+                    If Gruppi(j) = "B" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaB += 1
                     End If
                 Next
@@ -244,7 +244,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "C" Then
+                    If Gruppi(j) = "C" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaC += 1
                     End If
                 Next
@@ -261,7 +261,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "E" Then
+                    If Gruppi(j) = "E" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaE += 1
                     End If
                 Next
@@ -275,7 +275,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "F" Then
+                    If Gruppi(j) = "F" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaF += 1
                     End If
                 Next
@@ -292,7 +292,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "D" Then
+                    If Gruppi(j) = "D" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaD += 1
                     End If
                 Next
@@ -306,7 +306,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "G" Then
+                    If Gruppi(j) = "G" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaG += 1
                     End If
                 Next
@@ -320,7 +320,7 @@ Public Class A5
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If art(j) = "H" Then
+                    If Gruppi(j) = "H" Then
                         If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaH += 1
                     End If
                 Next
@@ -354,16 +354,16 @@ Public Class A5
     ''' <summary>
     ''' Stores one group letter per slot, parallel to Capitoli. Every slot is cleared first so
     ''' letters from the previous criterion cannot carry over. A pattern longer than 91 letters
-    ''' overflows art.
+    ''' overflows Gruppi.
     ''' </summary>
-    Private Sub CaricaArt(ByVal b As String)
+    Private Sub CaricaGruppi(ByVal b As String)
 
         For i As Integer = 0 To 90
-            art(i) = Nothing
+            Gruppi(i) = Nothing
         Next
 
         For i As Integer = 0 To b.Length - 1
-            art(i) = Mid(b, i + 1, 1)
+            Gruppi(i) = Mid(b, i + 1, 1)
         Next
     End Sub
 
@@ -371,8 +371,8 @@ Public Class A5
     ''' Splits a into row codes of two characters, or three when CodiciTreCifre is True, then
     ''' recomputes all eight group counters. Example: "949697" gives 94, 96 and 97. The loop runs
     ''' a.Length times, so slots past the last code get empty strings. These are never counted
-    ''' because CaricaArt leaves the matching art slots as Nothing. The pattern given to CaricaArt
-    ''' must have one letter per code, and CaricaArt must run first.
+    ''' because CaricaGruppi leaves the matching Gruppi slots as Nothing. The pattern given to
+    ''' CaricaGruppi must have one letter per code, and CaricaGruppi must run first.
     ''' </summary>
     Private Sub CaricaCapitolo(ByVal a As String)
         Dim i As Integer = 1
@@ -417,7 +417,7 @@ Public Class A5
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         DiagnosticState.TickedCodes = Nothing
 
-        Dim rtb As ZLibro
+        Dim schedaLibro As ZLibro
 
         ' Saves the ticked rows as three digits each, as rows 100 and up need: rows 7 and 13 give
         ' "007013", for SelezionaDaWorkingGroup on a later load of this form.
@@ -428,9 +428,9 @@ Public Class A5
         Next
 
         Me.Visible = False
-        rtb = New ZLibro
-        rtb.RTBLibro.LoadFile("Working Groups.rtf")
-        rtb.ShowDialog()
+        schedaLibro = New ZLibro
+        schedaLibro.RTBLibro.LoadFile("Working Groups.rtf")
+        schedaLibro.ShowDialog()
         Me.Visible = True
 
     End Sub
@@ -467,9 +467,9 @@ Public Class A5
         Next
 
         Me.Visible = False
-        Dim Z2 As New ZLibro
-        Z2.RTBLibro.LoadFile("FA5.rtf")
-        Z2.ShowDialog()
+        Dim schedaLibro As New ZLibro
+        schedaLibro.RTBLibro.LoadFile("FA5.rtf")
+        schedaLibro.ShowDialog()
         Me.Visible = True
 
     End Sub
@@ -688,8 +688,8 @@ Public Class A5
 
     Private Sub BHide_Click(sender As Object, e As EventArgs) Handles BHide.Click
         Me.Visible = False
-        Dim RiferimentiB2 As New Hide
-        RiferimentiB2.ShowDialog()
+        Dim schedaNascondi As New Hide
+        schedaNascondi.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -728,7 +728,7 @@ Public Class A5
     ''' diagnosis needs at least one B row, all three D rows and exactly one of the two E rows.
     ''' </summary>
     Private Sub CriterioA5111()
-        CaricaArt("BBBBBDDDEE")
+        CaricaGruppi("BBBBBDDDEE")
         CaricaCapitolo("07080910111314151718")
         If ContaB >= 1 And ContaD = 3 And ContaE = 1 Then
             Selezione("A5.1.1.1 Delayed-onset acute headache attributed to moderate or severe traumatic injury to the head")
@@ -739,7 +739,7 @@ Public Class A5
     ''' Groups: B 25-29, D 30 and 32, E 34-39, G 41-43, H 45-46. No B row may be ticked.
     ''' </summary>
     Private Sub CriterioA5121()
-        CaricaArt("BBBBBDDEEEEEEGGGHH")
+        CaricaGruppi("BBBBBDDEEEEEEGGGHH")
         CaricaCapitolo("252627282930323435363738394142434546")
         If ContaB = 0 And (ContaD >= 1 Or ContaE >= 2) And ContaG = 3 And ContaH = 1 Then
             Selezione("A5.1.2.1 Delayed-onset acute headache attributed to mild traumatic injury to the head")
@@ -750,7 +750,7 @@ Public Class A5
     ''' Groups: B 54-58, D 60-62, E 63, with the same rule as A5.1.1.1.
     ''' </summary>
     Private Sub CriterioA5211()
-        CaricaArt("BBBBBDDDE")
+        CaricaGruppi("BBBBBDDDE")
         CaricaCapitolo("545556575860616263")
         If ContaB >= 1 And ContaD = 3 And ContaE = 1 Then
             Selezione("A5.2.1.1 Delayed-onset persistent headache attributed to moderate or severe traumatic injury to the head")
@@ -761,7 +761,7 @@ Public Class A5
     ''' Groups: A 70-74, B 76-77, C 79-84, D 86-88, E 89.
     ''' </summary>
     Private Sub CriterioA5221()
-        CaricaArt("AAAAABBCCCCCCDDDE")
+        CaricaGruppi("AAAAABBCCCCCCDDDE")
         CaricaCapitolo("7071727374767779808182838486878889")
         If ContaA = 0 And (ContaB >= 1 Or ContaC >= 2) And ContaD = 3 And ContaE = 1 Then
             Selezione("A5.2.2.1 Delayed-onset persistent headache attributed to mild traumatic injury to the head")
@@ -772,7 +772,7 @@ Public Class A5
     ''' Groups: A 94, B 96-97. It needs the A row and both B rows.
     ''' </summary>
     Private Sub CriterioA57()
-        CaricaArt("ABB")
+        CaricaGruppi("ABB")
         CaricaCapitolo("949697")
         If ContaA = 1 And ContaB = 2 Then
             Selezione("A5.7Headache attibuted to radiosurgery of the brain")
@@ -786,7 +786,7 @@ Public Class A5
     Private Sub CriterioA58()
         CodiciTreCifre = True
 
-        CaricaArt("AABB")
+        CaricaGruppi("AABB")
         CaricaCapitolo("104105107108")
         If ContaB >= 1 And ContaA = 1 Then
             Selezione("A5.8 Acute headache attibuted to other trauma or injury to the head and/or neck")
@@ -799,7 +799,7 @@ Public Class A5
     Private Sub CriterioA59()
         CodiciTreCifre = True
 
-        CaricaArt("AAB")
+        CaricaGruppi("AAB")
         CaricaCapitolo("115116117")
         If ContaB >= 1 And ContaA = 1 Then
             Selezione("A5.9 Persistent headache attibuted to other trauma or injury to the head and/or neck")

@@ -11,25 +11,23 @@ Public Class TacAppendixForm
     ''' <summary>
     ''' Per-letter counters of ticked rows, refilled by CaricaFiltro.
     ''' </summary>
-    Dim ca As Integer = 0
-    Dim cb As Integer = 0
-    Dim cc As Integer = 0
-    Dim cd As Integer = 0
-    Dim ce As Integer = 0
-    Dim cf As Integer = 0
+    Dim ContaA As Integer = 0
+    Dim ContaB As Integer = 0
+    Dim ContaC As Integer = 0
+    Dim ContaE As Integer = 0
+    Dim ContaF As Integer = 0
+    Dim ContaD As Integer = 0
 
-    Dim filtered As Boolean = False
+    Dim GrigliaCaricata As Boolean = False
 
 
     Private Sub TacAppendixForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Call DiagnosticState.InitializeTexts()
-        Call ScrollBar()
+        Call PosizionaControlli()
 
         Dim rigacitata As String = Nothing
-        Dim rigani As Integer = 0
-        Dim carattere As String = Nothing
 
-        If filtered = False Then
+        If GrigliaCaricata = False Then
 
 
             For d = 0 To 65
@@ -67,15 +65,15 @@ Public Class TacAppendixForm
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
 
-        Dim fileartFile1 As New Microsoft.VisualBasic.Devices.Computer
+        Dim computer As New Microsoft.VisualBasic.Devices.Computer
 
-        Dim readFile1 As System.IO.StreamReader = fileartFile1.FileSystem.OpenTextFileReader("Y3.txt")
+        Dim reader As System.IO.StreamReader = computer.FileSystem.OpenTextFileReader("Y3.txt")
         Dim j As Integer = 0
 
         ' Each line becomes one row, in order. A file with more lines than the 66 rows added above
         ' would throw.
-        Do Until readFile1.EndOfStream = True
-            DGVsintomi.Rows(j).Cells(0).Value = readFile1.ReadLine()
+        Do Until reader.EndOfStream = True
+            DGVsintomi.Rows(j).Cells(0).Value = reader.ReadLine()
 
             ' The code is the row index padded to two digits, for example 7 -> "07" and 42 ->
             ' "42". Filters and TickedCodes are built from these fixed-width codes, and only 66
@@ -92,7 +90,7 @@ Public Class TacAppendixForm
         Loop
 
 
-        readFile1.Close()
+        reader.Close()
         LblSelect.Text = DiagnosticState.SelectHint
         LblSelect.Left = DGVsintomi.Left
 
@@ -100,7 +98,7 @@ Public Class TacAppendixForm
 
         DGVsintomi.RowsDefaultCellStyle.WrapMode = DataGridViewTriState.True
         DGVsintomi.AutoSizeRowsMode = Windows.Forms.DataGridViewAutoSizeRowsMode.AllCellsExceptHeaders
-        Call ScrollBar()
+        Call PosizionaControlli()
 
         ' Every row is reset to black first. Then rows listed in ZA3.txt turn dim grey (they
         ' cannot be ticked) and rows listed in AA3.txt turn red (clicking them opens a text).
@@ -114,14 +112,14 @@ Public Class TacAppendixForm
         DGVsintomi.Rows(0).Cells(0).Selected = False
         If DiagnosticState.FromSearch Then
 
-            ' Each line is a row index. CInt throws on a non-numeric line, and an index past the
-            ' last row throws too.
+            ' Each line is a row index. A non-numeric line throws, and so does an index past the
+            ' last row.
             FileOpen(2, "QAY3.txt", OpenMode.Input, OpenAccess.Default, OpenShare.Default)
 
             Dim r As Integer = 0
             While Not EOF(2)
                 rigacitata = LineInput(2)
-                r = CInt(rigacitata)
+                r = rigacitata
                 DGVsintomi.Rows(r).Cells(0).Style.ForeColor = Color.ForestGreen
                 DGVsintomi.Rows(r).Cells(1).Value = Chr(252)
             End While
@@ -154,17 +152,17 @@ Public Class TacAppendixForm
         If DGVsintomi.Rows(e.RowIndex).Cells(0).Style.ForeColor = Color.Red Then
             Try
                 Dim nomelibro As String = Nothing
-                Dim testopars As String = Nothing
+                Dim carattere As String = Nothing
                 ' Reads digits and dots from the second character on, stopping at the first other
                 ' character. For example "[3.1 ..." gives "3.1", which opens "A3.1.rtf".
                 For i2 As Integer = 2 To 20
-                    testopars = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i2, 1)
+                    carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i2, 1)
 
-                    Select Case testopars
+                    Select Case carattere
                         Case "0" To "9"
-                            nomelibro = nomelibro & testopars
+                            nomelibro = nomelibro & carattere
                         Case "."
-                            nomelibro = nomelibro & testopars
+                            nomelibro = nomelibro & carattere
                         Case Else
                             Exit For
                     End Select
@@ -220,8 +218,8 @@ Public Class TacAppendixForm
 
         End If
     End Sub
-    Private Sub CountCriteriA3_1()
-        ca = 0
+    Private Sub ContaCriteriA()
+        ContaA = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
@@ -234,7 +232,7 @@ Public Class TacAppendixForm
                     If VetCriteri(X) = "A" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            ca += 1
+                            ContaA += 1
 
                         End If
 
@@ -247,8 +245,8 @@ Public Class TacAppendixForm
         Next
 
     End Sub
-    Private Sub CountCriteriA3_2()
-        cb = 0
+    Private Sub ContaCriteriB()
+        ContaB = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
@@ -258,7 +256,7 @@ Public Class TacAppendixForm
                     If VetCriteri(X) = "B" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            cb += 1
+                            ContaB += 1
 
                         End If
 
@@ -270,8 +268,8 @@ Public Class TacAppendixForm
             End If
         Next
     End Sub
-    Private Sub CountCriteriA3_C()
-        cc = 0
+    Private Sub ContaCriteriC()
+        ContaC = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
@@ -281,7 +279,7 @@ Public Class TacAppendixForm
                     If VetCriteri(X) = "C" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            cc += 1
+                            ContaC += 1
 
                         End If
 
@@ -294,20 +292,20 @@ Public Class TacAppendixForm
         Next
     End Sub
 
-    Private Sub CountCriteriA3_4()
-        cd = 0
+    Private Sub ContaCriteriE()
+        ContaE = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
 
                 For X As Integer = 0 To 90
 
-                    ' cd counts the "E" letter, not "D". None of the patterns loaded on this form
-                    ' contains "E", so cd stays 0.
+                    ' ContaE counts the "E" letter. None of the patterns loaded on this form
+                    ' contains "E", so ContaE stays 0.
                     If VetCriteri(X) = "E" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            cd += 1
+                            ContaE += 1
 
                         End If
 
@@ -319,20 +317,20 @@ Public Class TacAppendixForm
             End If
         Next
     End Sub
-    Private Sub CountCriteriA3_3()
-        ce = 0
+    Private Sub ContaCriteriF()
+        ContaF = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
 
                 For X As Integer = 0 To 90
 
-                    ' ce counts the "F" letter. None of the patterns loaded on this form contains
-                    ' "F", so ce stays 0.
+                    ' ContaF counts the "F" letter. None of the patterns loaded on this form
+                    ' contains "F", so ContaF stays 0.
                     If VetCriteri(X) = "F" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            ce += 1
+                            ContaF += 1
 
                         End If
 
@@ -345,20 +343,20 @@ Public Class TacAppendixForm
         Next
     End Sub
 
-    Private Sub CountCriteriD_A3_2()
-        cf = 0
+    Private Sub ContaCriteriD()
+        ContaD = 0
         For I1 As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(I1).Cells(1).Value = Chr(252) Then
 
 
                 For X As Integer = 0 To 90
 
-                    ' cf is the counter for the "D" letter. The diagnosis rules compare cf with 1
+                    ' ContaD counts the "D" letter. The diagnosis rules compare it with 1
                     ' or 2.
                     If VetCriteri(X) = "D" Then
                         If vetfilter(X) = DGVsintomi.Rows(I1).Cells(2).Value Then
                             'Se Il criterio è presente
-                            cf += 1
+                            ContaD += 1
 
                         End If
 
@@ -410,7 +408,7 @@ Public Class TacAppendixForm
 
     Private Sub CaricaFiltro(filtro As String)
 
-        Dim conteg2 As Integer = 1
+        Dim posizione As Integer = 1
 
         For i1 = 0 To 140
             vetfilter(i1) = Nothing
@@ -422,19 +420,19 @@ Public Class TacAppendixForm
         ' count. Filters longer than 141 characters would overrun vetfilter.
         For i1 = 0 To filtro.Length - 1
 
-            vetfilter(i1) = Mid$(filtro, conteg2, 2)
-            conteg2 = conteg2 + 2
+            vetfilter(i1) = Mid$(filtro, posizione, 2)
+            posizione = posizione + 2
 
         Next
 
         ' Every counter is recomputed from the letter and code pair just loaded. Callers read the
         ' counters only after this returns.
-        Call CountCriteriA3_1()
-        Call CountCriteriA3_2()
-        Call CountCriteriA3_C()
-        Call CountCriteriD_A3_2()
-        Call CountCriteriA3_4()
-        Call CountCriteriA3_3()
+        Call ContaCriteriA()
+        Call ContaCriteriB()
+        Call ContaCriteriC()
+        Call ContaCriteriD()
+        Call ContaCriteriE()
+        Call ContaCriteriF()
 
     End Sub
     Private Sub Contatti_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -542,7 +540,7 @@ Public Class TacAppendixForm
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub ScrollBar()
+    Private Sub PosizionaControlli()
 
 
         DGVsintomi.Left = 20
@@ -786,7 +784,7 @@ Public Class TacAppendixForm
         ' 15. A match needs both A rows, at least one B row or the C row, and the D row.
         Call CaricaFiltro("0304070809101112131415")
 
-        If ca = 2 And (cb >= 1 Or cc = 1) And cf = 1 Then
+        If ContaA = 2 And (ContaB >= 1 Or ContaC = 1) And ContaD = 1 Then
             Call InserisciCriterio("A3.1 Cluster headache (alternative criteria)")
         End If
 
@@ -795,10 +793,10 @@ Public Class TacAppendixForm
     Private Sub ArrayCriterioA3_2()
 
         Call CaricaVetCriteri("AABBBBBBBCDD")
-        ' A = 19, 20; B = 23 to 29; C = 30; D = 31, 32. Both D rows must be ticked (cf = 2).
+        ' A = 19, 20; B = 23 to 29; C = 30; D = 31, 32. Both D rows must be ticked (ContaD = 2).
         Call CaricaFiltro("192023242526272829303132")
 
-        If ca = 2 And (cb >= 1 Or cc = 1) And cf = 2 Then
+        If ContaA = 2 And (ContaB >= 1 Or ContaC = 1) And ContaD = 2 Then
             Call InserisciCriterio("A3.2 Paroxysmal hemicrania (alternative criteria)")
         End If
 
@@ -808,10 +806,10 @@ Public Class TacAppendixForm
 
         ' Letters are not reloaded here, so this pass pairs its codes with the "AABBBBBBBCDD"
         ' pattern left by ArrayCriterioA3_2. That gives A = 36, 37; B = 39 to 45; C = 46. It must
-        ' therefore run after ArrayCriterioA3_2. The rule does not test cf.
+        ' therefore run after ArrayCriterioA3_2. The rule does not test ContaD.
         Call CaricaFiltro("36373940414243444546")
 
-        If ca = 2 And (cb >= 1 Or cc = 1) Then
+        If ContaA = 2 And (ContaB >= 1 Or ContaC = 1) Then
             Call InserisciCriterio("A.3.3 Short-lasting unilateral neuralgiform headache attacks (alternative criteria)")
         End If
 
@@ -823,7 +821,7 @@ Public Class TacAppendixForm
         ' A = 50, 51; B = 54 to 60; C = 61; D = 62.
         Call CaricaFiltro("5051545556575859606162")
 
-        If ca = 2 And (cb >= 1 Or cc = 1) And cf = 1 Then
+        If ContaA = 2 And (ContaB >= 1 Or ContaC = 1) And ContaD = 1 Then
             Call InserisciCriterio("A3.4 Hemicrania continua (alternative criteria)")
         End If
 
