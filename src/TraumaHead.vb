@@ -30,7 +30,6 @@ Public Class TraumaHead
 
     Private Sub TraumaHead_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim stringa As String = Nothing
-        Dim valueHex As Integer = Nothing
         Dim StreamFolder As StreamReader
         Dim MyFolder As Microsoft.VisualBasic.Devices.Computer
         Dim LinCnt As Integer
@@ -169,7 +168,6 @@ Public Class TraumaHead
     '-----------------------> 42  5 . 1 
     Private Sub DGVsintomi_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
         Dim Codice_Diagnosi As String = Nothing
-        Dim MyControl As String = Nothing
         Dim Libro As ZLibro
 
         ' Red rows are not ticked. Clicking one opens its reference text instead.
@@ -204,7 +202,6 @@ Public Class TraumaHead
             Try
                 'Format 5.6 = 5 . 6  i.e.: format di lunghezza variabile
                 Dim LetChar As String = Nothing
-                Dim RecChar As String = Nothing
 
                 ' Takes the leading digits and dots, up to 20 characters. For example, "5.1.1
                 ' Acute ..." gives "5.1.1", which loads "5.1.1.rtf", and "5. ..." gives "5..rtf".
