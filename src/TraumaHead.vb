@@ -30,8 +30,8 @@ Public Class TraumaHead
 
     Private Sub TraumaHead_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim stringa As String = Nothing
-        Dim StreamFolder As StreamReader
-        Dim MyFolder As Microsoft.VisualBasic.Devices.Computer
+        Dim Reader As StreamReader
+        Dim MyComputer As Microsoft.VisualBasic.Devices.Computer
         Dim LinCnt As Integer
 
         ' Creates the fixed 119 rows (0 to 118). 5.txt must not have more lines than this.
@@ -77,15 +77,15 @@ Public Class TraumaHead
         Label2.Text = "The International Classification of Headache Disorders, 3rd edition"
 
         '**************************
-        MyFolder = New Microsoft.VisualBasic.Devices.Computer
+        MyComputer = New Microsoft.VisualBasic.Devices.Computer
         ' Relative path, so the file is looked up in the current working directory. Each line
         ' becomes the text of one row.
-        StreamFolder = MyFolder.FileSystem.OpenTextFileReader("5.txt")
+        Reader = MyComputer.FileSystem.OpenTextFileReader("5.txt")
 
         LinCnt = 0
 
-        Do Until StreamFolder.EndOfStream
-            DGVsintomi.Rows(LinCnt).Cells(0).Value = StreamFolder.ReadLine
+        Do Until Reader.EndOfStream
+            DGVsintomi.Rows(LinCnt).Cells(0).Value = Reader.ReadLine
 
             ' Column 2 gets the row index as uppercase hex. Row 10 becomes "A", then "0A" after
             ' padding. The rule strings below refer to rows by these codes.
@@ -97,7 +97,7 @@ Public Class TraumaHead
 
             LinCnt = LinCnt + 1
         Loop
-        StreamFolder.Close()
+        Reader.Close()
         '**************************
 
         LblSelect.Text = App.DiagnosticState.SelectHint
