@@ -29,7 +29,7 @@ Public Class TraumaHead
     Dim FirstExecute As Boolean = False
 
     Private Sub TraumaHead_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim stringa As String = Nothing
+        Dim Codice As String = Nothing
         Dim Reader As StreamReader
         Dim MyComputer As Microsoft.VisualBasic.Devices.Computer
         Dim LinCnt As Integer
@@ -89,11 +89,11 @@ Public Class TraumaHead
 
             ' Column 2 gets the row index as uppercase hex. Row 10 becomes "A", then "0A" after
             ' padding. The rule strings below refer to rows by these codes.
-            stringa = Hex(LinCnt)
+            Codice = Hex(LinCnt)
 
-            If stringa.Length = 1 Then stringa = "0" & stringa
+            If Codice.Length = 1 Then Codice = "0" & Codice
 
-            DGVsintomi.Rows(LinCnt).Cells(2).Value = stringa
+            DGVsintomi.Rows(LinCnt).Cells(2).Value = Codice
 
             LinCnt = LinCnt + 1
         Loop
@@ -120,13 +120,12 @@ Public Class TraumaHead
             ' QA5.txt lists decimal row indices, one per line, that are shown as ticked again.
             FileOpen(2, "QA5.txt", OpenMode.Input)
 
-            ' This local shadows the CntB field. The field keeps its value.
-            Dim CntB As Integer = 0
+            Dim Riga As Integer = 0
 
             Do Until EOF(2)
-                CntB = LineInput(2)
-                DGVsintomi.Rows(CntB).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(CntB).Cells(1).Value = Chr(252)
+                Riga = LineInput(2)
+                DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(Riga).Cells(1).Value = Chr(252)
             Loop
 
             FileClose(2)
@@ -774,7 +773,7 @@ Public Class TraumaHead
     ''' become Red. Both files hold decimal row indices, one per line.
     ''' </summary>
     Private Sub String_To_Array_Content()
-        Dim chrZero As Integer = 0
+        Dim Riga As Integer = 0
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.Black
@@ -784,16 +783,16 @@ Public Class TraumaHead
         FileOpen(1, "Z5.txt", OpenMode.Input)
         Do Until EOF(1)
             ' Val reads the leading number of the line, so text after the number is ignored.
-            chrZero = Val(LineInput(1))
-            DGVsintomi.Rows(chrZero).Cells(0).Style.ForeColor = Color.DimGray
+            Riga = Val(LineInput(1))
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
 
         ' Applied after Z5.txt, so a row listed in both files ends up Red.
         FileOpen(7, "A5.txt", OpenMode.Input)
         Do Until EOF(7)
-            chrZero = LineInput(7)
-            DGVsintomi.Rows(chrZero).Cells(0).Style.ForeColor = Color.Red
+            Riga = LineInput(7)
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
     End Sub
