@@ -200,18 +200,18 @@ Public Class TraumaHead
         Else
             Try
                 'Format 5.6 = 5 . 6  i.e.: format di lunghezza variabile
-                Dim LetChar As String = Nothing
+                Dim Carattere As String = Nothing
 
                 ' Takes the leading digits and dots, up to 20 characters. For example, "5.1.1
                 ' Acute ..." gives "5.1.1", which loads "5.1.1.rtf", and "5. ..." gives "5..rtf".
                 For i As Integer = 1 To 20 'Perchè non può essere più lungo di  20!
-                    LetChar = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
+                    Carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
 
-                    Select Case LetChar
+                    Select Case Carattere
                         Case "0" To "9"
-                            Codice_Diagnosi = Codice_Diagnosi + LetChar
+                            Codice_Diagnosi = Codice_Diagnosi + Carattere
                         Case "."
-                            Codice_Diagnosi = Codice_Diagnosi + LetChar
+                            Codice_Diagnosi = Codice_Diagnosi + Carattere
                         Case Else
                             Exit For
                     End Select
