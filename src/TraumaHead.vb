@@ -10,9 +10,9 @@ Public Class TraumaHead
     ''' Letter group (A to F) for each position of the current rule's code list. Holds at most 91
     ''' letters.
     ''' </summary>
-    Dim OcchioA(90) As String
+    Dim Gruppi(90) As String
     ''' <summary>
-    ''' Two-character row codes of the current rule, in the same order as the letters in OcchioA.
+    ''' Two-character row codes of the current rule, in the same order as the letters in Gruppi.
     ''' </summary>
     Dim ArrCriteriSelezionati(140) As String
     ''' <summary>
@@ -247,7 +247,7 @@ Public Class TraumaHead
             ' A row counts as ticked by the Chr(252) in column 1, not by its colour.
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "A" Then
+                    If Gruppi(j) = "A" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntA = CntA + 1
                         End If
@@ -262,7 +262,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "B" Then
+                    If Gruppi(j) = "B" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntB = CntB + 1
                         End If
@@ -277,7 +277,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "C" Then
+                    If Gruppi(j) = "C" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntC = CntC + 1
                         End If
@@ -292,7 +292,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "D" Then
+                    If Gruppi(j) = "D" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntD = CntD + 1
                         End If
@@ -307,7 +307,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "E" Then
+                    If Gruppi(j) = "E" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntE = CntE + 1
                         End If
@@ -323,7 +323,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "F" Then
+                    If Gruppi(j) = "F" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntF = CntF + 1
                         End If
@@ -341,11 +341,11 @@ Public Class TraumaHead
     ''' </summary>
     Private Sub AzzeraELiberaStringaDiGiudizio(ByVal S As String)
         For i As Integer = 0 To 90
-            OcchioA(i) = Nothing
+            Gruppi(i) = Nothing
         Next
 
         For i As Integer = 0 To S.Length - 1
-            OcchioA(i) = Mid(S, i + 1, 1)
+            Gruppi(i) = Mid(S, i + 1, 1)
         Next
 
     End Sub
@@ -363,13 +363,13 @@ Public Class TraumaHead
 
         ' Runs S.Length times, but only the first S.Length / 2 slots receive codes. The remaining
         ' slots get "" because Mid is past the end of the string. A code is counted only when
-        ' OcchioA has a letter at the same position.
+        ' Gruppi has a letter at the same position.
         For i As Integer = 0 To S.Length - 1
             ArrCriteriSelezionati(i) = Mid(S, Cnt, 2)
             Cnt = Cnt + 2
         Next
 
-        ' The counts use OcchioA, so AzzeraELiberaStringaDiGiudizio must be called before this
+        ' The counts use Gruppi, so AzzeraELiberaStringaDiGiudizio must be called before this
         ' method.
         ContaCriterioA()
         ContaCriterioB()
