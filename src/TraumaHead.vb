@@ -24,7 +24,7 @@ Public Class TraumaHead
     ''' the subtype's own A criterion.
     ''' </summary>
     Dim TraumaticInjuryT As Boolean = False
-    Dim WhiplashT As Boolean = False
+    Dim PersistentInjuryT As Boolean = False
     Dim CraniotomyT As Boolean = False
     Dim FirstExecute As Boolean = False
 
@@ -390,7 +390,7 @@ Public Class TraumaHead
     Private Sub AzzeraVariabiliGlobali()
         App.DiagnosticState.DiagnosisCount = 0
         TraumaticInjuryT = False
-        WhiplashT = False
+        PersistentInjuryT = False
         CraniotomyT = False
 
         ' Clears slots 0 to 200.
@@ -483,7 +483,7 @@ Public Class TraumaHead
 
     ''' <summary>
     ''' Order matters. CriterioA sets TraumaticInjuryT before SottoDiv9 and SottoDiv9v2 read it.
-    ''' CriterioAv2 sets WhiplashT before SottoDiv9v3 and SottoDiv9v4 read it. CriterioC sets
+    ''' CriterioAv2 sets PersistentInjuryT before SottoDiv9v3 and SottoDiv9v4 read it. CriterioC sets
     ''' CraniotomyT before CriterioCv3 reads it.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click 'Diagnosis
@@ -537,7 +537,7 @@ Public Class TraumaHead
         If CntA = 2 And CntB = 1 And CntC = 1 Then
             DiagnosiCriterio("5.2 Persistent headache attributed to traumatic injury to the head")
             ' Read by SottoDiv9v3 and SottoDiv9v4.
-            WhiplashT = True
+            PersistentInjuryT = True
         End If
     End Sub
 
@@ -545,7 +545,7 @@ Public Class TraumaHead
         AzzeraELiberaStringaDiGiudizio("ABBBBB")
         AzzeraELiberaArray("3638393A3B3C")
 
-        If (CntA = 1 Or WhiplashT = True) And CntB >= 1 Then
+        If (CntA = 1 Or PersistentInjuryT = True) And CntB >= 1 Then
             DiagnosiCriterio("5.2.1 Persistent headache attributed to moderate or severe traumatic injury to the head")
         End If
     End Sub
@@ -554,7 +554,7 @@ Public Class TraumaHead
         AzzeraELiberaStringaDiGiudizio("ABBBBBCCDDDDDD")
         AzzeraELiberaArray("3F424344454648494B4C4D4E4F5051")
 
-        If (CntA = 1 Or WhiplashT = True) And CntB = 0 And (CntC >= 1 Or CntD >= 2) Then
+        If (CntA = 1 Or PersistentInjuryT = True) And CntB = 0 And (CntC >= 1 Or CntD >= 2) Then
             DiagnosiCriterio("5.2.2 Persistent headache attributed to mild traumatic injury to the head")
         End If
     End Sub
