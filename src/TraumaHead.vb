@@ -837,12 +837,12 @@ Public Class TraumaHead
     End Function
 
     Private Sub BHide_Click(sender As Object, e As EventArgs) Handles BHide.Click
-        Dim ZHide As Hide
+        Dim FinestraNascondi As Hide
 
         Me.Visible = False
 
-        ZHide = New Hide
-        ZHide.ShowDialog()
+        FinestraNascondi = New Hide
+        FinestraNascondi.ShowDialog()
 
         Me.Visible = True
     End Sub
