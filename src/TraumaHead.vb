@@ -109,7 +109,7 @@ Public Class TraumaHead
 
         DGVLayout()
         ' Sets every row back to Black on Gainsboro, then applies the DimGray and Red lists.
-        String_To_Array_Content()
+        ColoraRighe()
         ' TickedCodes holds the codes of rows ticked before this form was left, for example
         ' "040A" for rows 4 and 10.
         If App.DiagnosticState.TickedCodes <> Nothing Then Code_of_selected_diagnostic_criterion()
@@ -772,7 +772,7 @@ Public Class TraumaHead
     ''' Resets every row to Black. Rows listed in Z5.txt become DimGray and rows listed in A5.txt
     ''' become Red. Both files hold decimal row indices, one per line.
     ''' </summary>
-    Private Sub String_To_Array_Content()
+    Private Sub ColoraRighe()
         Dim Riga As Integer = 0
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
