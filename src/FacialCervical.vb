@@ -14,7 +14,6 @@ Public Class FacialCervical
     Private Sub FacialCervical_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim Records As String = Nothing
         Dim i, Indice As Integer
-        Dim Riga As String = Nothing
         DiagnosticState.InitializeTexts()
         ImpostaCoordinate()
         If PrimoAvvio = False Then
@@ -293,7 +292,6 @@ Public Class FacialCervical
     ''' </summary>
     Private Sub CarB(ByVal P As String)
         Dim Inizio As Integer = 1
-        Dim Fine As Integer = 0
         For Indice = 0 To 140
             Codici(Indice) = Nothing
         Next
