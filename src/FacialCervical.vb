@@ -49,16 +49,16 @@ Public Class FacialCervical
         LblSfondo.Height = DGVsintomi.Height + 34
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
-        Dim ComputerA As New Microsoft.VisualBasic.Devices.Computer
-        Dim MyString As System.IO.StreamReader
-        MyString = ComputerA.FileSystem.OpenTextFileReader("11.txt")
+        Dim MyComputer As New Microsoft.VisualBasic.Devices.Computer
+        Dim Reader As System.IO.StreamReader
+        Reader = MyComputer.FileSystem.OpenTextFileReader("11.txt")
 
         Indice = 0
 
         ' 11.txt must not have more than the 172 rows added above. One more line would index past
         ' the last row.
-        Do While Not MyString.EndOfStream
-            DGVsintomi.Rows(Indice).Cells(0).Value = MyString.ReadLine()
+        Do While Not Reader.EndOfStream
+            DGVsintomi.Rows(Indice).Cells(0).Value = Reader.ReadLine()
             ' Column 2 holds the row index as two uppercase hex digits. These are the codes that
             ' CarB, TickedCodes and the Desele routines compare against. For example, row 10
             ' gives "A", which is padded to "0A", and row 171 gives "AB".
@@ -68,7 +68,7 @@ Public Class FacialCervical
             Indice = Indice + 1
         Loop
 
-        MyString.Close()
+        Reader.Close()
         LblSelect.Text = DiagnosticState.SelectHint
 
         LblSelect.Left = DGVsintomi.Left
