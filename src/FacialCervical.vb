@@ -12,8 +12,8 @@ Public Class FacialCervical
     Dim PrimoAvvio As Boolean = False
 
     Private Sub FacialCervical_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Dim Records As String = Nothing
-        Dim i, Indice As Integer
+        Dim Codice As String = Nothing
+        Dim i, Riga As Integer
         DiagnosticState.InitializeTexts()
         ImpostaCoordinate()
         If PrimoAvvio = False Then
@@ -53,19 +53,19 @@ Public Class FacialCervical
         Dim Reader As System.IO.StreamReader
         Reader = MyComputer.FileSystem.OpenTextFileReader("11.txt")
 
-        Indice = 0
+        Riga = 0
 
         ' 11.txt must not have more than the 172 rows added above. One more line would index past
         ' the last row.
         Do While Not Reader.EndOfStream
-            DGVsintomi.Rows(Indice).Cells(0).Value = Reader.ReadLine()
+            DGVsintomi.Rows(Riga).Cells(0).Value = Reader.ReadLine()
             ' Column 2 holds the row index as two uppercase hex digits. These are the codes that
             ' CarB, TickedCodes and the Desele routines compare against. For example, row 10
             ' gives "A", which is padded to "0A", and row 171 gives "AB".
-            Records = Hex(Indice)
-            If Records.Length = 1 Then Records = "0" + Records
-            DGVsintomi.Rows(Indice).Cells(2).Value = Records
-            Indice = Indice + 1
+            Codice = Hex(Riga)
+            If Codice.Length = 1 Then Codice = "0" + Codice
+            DGVsintomi.Rows(Riga).Cells(2).Value = Codice
+            Riga = Riga + 1
         Loop
 
         Reader.Close()
@@ -88,18 +88,18 @@ Public Class FacialCervical
         ' QA11.txt holds one decimal row index per line. Each index must be below the row count.
         If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA11.txt", OpenMode.Input)
-            Indice = 0
+            Riga = 0
             Do Until EOF(2)
-                Indice = LineInput(2)
-                DGVsintomi.Rows(Indice).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(Indice).Cells(1).Value = Chr(252)
+                Riga = LineInput(2)
+                DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(Riga).Cells(1).Value = Chr(252)
             Loop
             FileClose(2)
         Else
             ' VerificaSelezione has just set every row it did not list back to Black, so this
             ' clears the mark column on all of those rows.
-            For Indice = 0 To (DGVsintomi.Rows.Count - 1)
-                If DGVsintomi.Rows(Indice).Cells(0).Style.ForeColor = Color.Black Then DGVsintomi.Rows(Indice).Cells(1).Value = Nothing
+            For Riga = 0 To (DGVsintomi.Rows.Count - 1)
+                If DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.Black Then DGVsintomi.Rows(Riga).Cells(1).Value = Nothing
             Next
         End If
 
@@ -348,9 +348,9 @@ Public Class FacialCervical
     ''' </summary>
     Private Sub AzzeraSelezione()
         DiagnosticState.DiagnosisCount = 0
-        Dim Indice As Integer
-        For Indice = 0 To 200
-            DiagnosticState.Diagnoses(Indice) = Nothing
+        Dim i As Integer
+        For i = 0 To 200
+            DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
 
@@ -398,7 +398,7 @@ Public Class FacialCervical
     ''' files decide the other colours.
     ''' </summary>
     Private Sub VerificaSelezione()
-        Dim Indice As Integer = 0
+        Dim Riga As Integer = 0
 
         For N = 0 To (DGVsintomi.Rows.Count - 1)
             DGVsintomi.Rows(N).Cells(0).Style.ForeColor = Color.Black
@@ -406,15 +406,15 @@ Public Class FacialCervical
         Next
         FileOpen(1, "Z11.txt", OpenMode.Input)
         Do Until EOF(1)
-            Indice = Val(LineInput(1))
-            DGVsintomi.Rows(Indice).Cells(0).Style.ForeColor = Color.DimGray
+            Riga = Val(LineInput(1))
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
 
         FileOpen(7, "A11.txt", OpenMode.Input)
         Do Until EOF(7)
-            Indice = LineInput(7)
-            DGVsintomi.Rows(Indice).Cells(0).Style.ForeColor = Color.Red
+            Riga = LineInput(7)
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
 
