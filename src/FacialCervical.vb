@@ -141,28 +141,28 @@ Public Class FacialCervical
             End If
         Else
             Try
-                Dim Zcifre As String
-                Dim Zcar As String = Nothing
-                Dim Zindice As Integer
+                Dim Cifre As String
+                Dim Carattere As String = Nothing
+                Dim i As Integer
                 ' Takes the leading digits and dots of the row text, up to 20 characters. For
                 ' example, "11.2.1 Cervicogenic headache" opens "11.2.1.rtf". If a file is missing
                 ' or cannot be loaded, control passes to the Catch block, which only shows the
                 ' form again.
-                For Zindice = 1 To 20
-                    Zcar = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, Zindice, 1)
-                    Select Case Zcar
+                For i = 1 To 20
+                    Carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
+                    Select Case Carattere
                         Case "0" To "9"
-                            Zcifre = Zcifre + Zcar
+                            Cifre = Cifre + Carattere
                         Case "."
-                            Zcifre = Zcifre + Zcar
+                            Cifre = Cifre + Carattere
                         Case Else
                             Exit For
                     End Select
-                Next Zindice
+                Next i
 
                 Me.Visible = False
                 Dim Zhelp11 As New ZLibro
-                Zhelp11.RTBLibro.LoadFile(Zcifre + ".rtf")
+                Zhelp11.RTBLibro.LoadFile(Cifre + ".rtf")
                 Zhelp11.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
