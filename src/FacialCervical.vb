@@ -161,9 +161,9 @@ Public Class FacialCervical
                 Next i
 
                 Me.Visible = False
-                Dim Zhelp11 As New ZLibro
-                Zhelp11.RTBLibro.LoadFile(Cifre + ".rtf")
-                Zhelp11.ShowDialog()
+                Dim Libro As New ZLibro
+                Libro.RTBLibro.LoadFile(Cifre + ".rtf")
+                Libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
             Catch
@@ -446,25 +446,25 @@ Public Class FacialCervical
             End If
         Next
         Me.Visible = False
-        Dim V As New ZLibro
-        V.RTBLibro.LoadFile("Working Groups" + ".rtf")
-        V.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("Working Groups" + ".rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
     Private Sub LblMigraine_Click(sender As Object, e As EventArgs) Handles LblMigraine.Click
         Me.Visible = False
-        Dim Zhelp10 As New ZLibro
-        Zhelp10.RTBLibro.LoadFile("11..rtf")
-        Zhelp10.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("11..rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
     Private Sub BHelp0_Click(sender As Object, e As EventArgs) Handles BHelp0.Click
         Me.Visible = False
-        Dim Zhelp10 As New ZLibro
-        Zhelp10.RTBLibro.LoadFile("11..rtf")
-        Zhelp10.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("11..rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -650,9 +650,9 @@ Public Class FacialCervical
             End If
         Next
         Me.Visible = False
-        Dim Zhelp11 As New ZLibro
-        Zhelp11.RTBLibro.LoadFile("BF" + ".rtf")
-        Zhelp11.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("BF" + ".rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
