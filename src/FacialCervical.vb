@@ -470,8 +470,8 @@ Public Class FacialCervical
 
     Private Sub BHide_Click(sender As Object, e As EventArgs) Handles BHide.Click
         Me.Visible = False
-        Dim Z As New Hide
-        Z.ShowDialog()
+        Dim FinestraNascondi As New Hide
+        FinestraNascondi.ShowDialog()
         Me.Visible = True
 
 
