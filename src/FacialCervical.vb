@@ -681,12 +681,12 @@ Public Class FacialCervical
         ' With no match, the message tells apart nothing ticked from criteria ticked that fit no
         ' diagnosis.
         If DiagnosticState.DiagnosisCount = 0 Then
-            Dim DiagnosiT As New DiagnosiT
-            DiagnosiT.LblDiagnosi.Text = Diagnosi()
-            DiagnosiT.ShowDialog()
+            Dim FinestraDiagnosi As New DiagnosiT
+            FinestraDiagnosi.LblDiagnosi.Text = Diagnosi()
+            FinestraDiagnosi.ShowDialog()
         Else
-            Dim DiagnosiT As New DiagnosiT
-            DiagnosiT.ShowDialog()
+            Dim FinestraDiagnosi As New DiagnosiT
+            FinestraDiagnosi.ShowDialog()
         End If
     End Sub
 
@@ -748,19 +748,19 @@ Public Class FacialCervical
 
     End Sub
     Private Sub CarA11_3_3()
-        Dim Ricerca As String = Nothing
-        Ricerca = "11.3.3 Headache attributed to ocular inflammatory disorder"
+        Dim NomeDiagnosi As String = Nothing
+        NomeDiagnosi = "11.3.3 Headache attributed to ocular inflammatory disorder"
         CarA("ABCCDDE")
         CarB("484A4C4D4F5051")
         ' Reading the two branches together, A plus any two of B, C, D and E gives a match.
         If NA = 1 Then
             If NB = 1 And NC >= 1 Or NB = 1 And ND >= 1 Or
                 NC >= 1 And ND >= 1 Then
-                AggiungiSelezione(Ricerca)
+                AggiungiSelezione(NomeDiagnosi)
             Else
                 If NB = 1 And NE = 1 Or NC >= 1 And NE = 1 Or
                     ND >= 1 And NE = 1 Then
-                    AggiungiSelezione(Ricerca)
+                    AggiungiSelezione(NomeDiagnosi)
                 End If
             End If
         End If
