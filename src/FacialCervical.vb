@@ -302,11 +302,11 @@ Public Class FacialCervical
         DeseleI()
         DeseleII()
         DeseleIII()
-        DeseleviD()
+        DeseleIV()
         DeseleV()
         DeseleVI()
     End Sub
-    Private Sub DeseleviD()
+    Private Sub DeseleIV()
         Dim N As Integer
         ND = 0
         For N = 0 To (DGVsintomi.Rows.Count - 1)
