@@ -12,9 +12,8 @@ Public Class FacialCervical
     Dim PrimoAvvio As Boolean = False
 
     Private Sub FacialCervical_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Dim Records As String = Nothing
-        Dim i, Indice As Integer
-        Dim Riga As String = Nothing
+        Dim Codice As String = Nothing
+        Dim i, Riga As Integer
         DiagnosticState.InitializeTexts()
         ImpostaCoordinate()
         If PrimoAvvio = False Then
@@ -50,26 +49,26 @@ Public Class FacialCervical
         LblSfondo.Height = DGVsintomi.Height + 34
         LblSfondo.Top = DGVsintomi.Top - 27
         LblSfondo.Left = DGVsintomi.Left - 7
-        Dim ComputerA As New Microsoft.VisualBasic.Devices.Computer
-        Dim MyString As System.IO.StreamReader
-        MyString = ComputerA.FileSystem.OpenTextFileReader("11.txt")
+        Dim MyComputer As New Microsoft.VisualBasic.Devices.Computer
+        Dim Reader As System.IO.StreamReader
+        Reader = MyComputer.FileSystem.OpenTextFileReader("11.txt")
 
-        Indice = 0
+        Riga = 0
 
         ' 11.txt must not have more than the 172 rows added above. One more line would index past
         ' the last row.
-        Do While Not MyString.EndOfStream
-            DGVsintomi.Rows(Indice).Cells(0).Value = MyString.ReadLine()
+        Do While Not Reader.EndOfStream
+            DGVsintomi.Rows(Riga).Cells(0).Value = Reader.ReadLine()
             ' Column 2 holds the row index as two uppercase hex digits. These are the codes that
             ' CarB, TickedCodes and the Desele routines compare against. For example, row 10
             ' gives "A", which is padded to "0A", and row 171 gives "AB".
-            Records = Hex(Indice)
-            If Records.Length = 1 Then Records = "0" + Records
-            DGVsintomi.Rows(Indice).Cells(2).Value = Records
-            Indice = Indice + 1
+            Codice = Hex(Riga)
+            If Codice.Length = 1 Then Codice = "0" + Codice
+            DGVsintomi.Rows(Riga).Cells(2).Value = Codice
+            Riga = Riga + 1
         Loop
 
-        MyString.Close()
+        Reader.Close()
         LblSelect.Text = DiagnosticState.SelectHint
 
         LblSelect.Left = DGVsintomi.Left
@@ -89,18 +88,18 @@ Public Class FacialCervical
         ' QA11.txt holds one decimal row index per line. Each index must be below the row count.
         If DiagnosticState.FromSearch = True Then
             FileOpen(2, "QA11.txt", OpenMode.Input)
-            Indice = 0
+            Riga = 0
             Do Until EOF(2)
-                Indice = LineInput(2)
-                DGVsintomi.Rows(Indice).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(Indice).Cells(1).Value = Chr(252)
+                Riga = LineInput(2)
+                DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(Riga).Cells(1).Value = Chr(252)
             Loop
             FileClose(2)
         Else
             ' VerificaSelezione has just set every row it did not list back to Black, so this
             ' clears the mark column on all of those rows.
-            For Indice = 0 To (DGVsintomi.Rows.Count - 1)
-                If DGVsintomi.Rows(Indice).Cells(0).Style.ForeColor = Color.Black Then DGVsintomi.Rows(Indice).Cells(1).Value = Nothing
+            For Riga = 0 To (DGVsintomi.Rows.Count - 1)
+                If DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.Black Then DGVsintomi.Rows(Riga).Cells(1).Value = Nothing
             Next
         End If
 
@@ -142,29 +141,29 @@ Public Class FacialCervical
             End If
         Else
             Try
-                Dim Zcifre As String
-                Dim Zcar As String = Nothing
-                Dim Zindice As Integer
+                Dim Cifre As String
+                Dim Carattere As String = Nothing
+                Dim i As Integer
                 ' Takes the leading digits and dots of the row text, up to 20 characters. For
                 ' example, "11.2.1 Cervicogenic headache" opens "11.2.1.rtf". If a file is missing
                 ' or cannot be loaded, control passes to the Catch block, which only shows the
                 ' form again.
-                For Zindice = 1 To 20
-                    Zcar = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, Zindice, 1)
-                    Select Case Zcar
+                For i = 1 To 20
+                    Carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
+                    Select Case Carattere
                         Case "0" To "9"
-                            Zcifre = Zcifre + Zcar
+                            Cifre = Cifre + Carattere
                         Case "."
-                            Zcifre = Zcifre + Zcar
+                            Cifre = Cifre + Carattere
                         Case Else
                             Exit For
                     End Select
-                Next Zindice
+                Next i
 
                 Me.Visible = False
-                Dim Zhelp11 As New ZLibro
-                Zhelp11.RTBLibro.LoadFile(Zcifre + ".rtf")
-                Zhelp11.ShowDialog()
+                Dim Libro As New ZLibro
+                Libro.RTBLibro.LoadFile(Cifre + ".rtf")
+                Libro.ShowDialog()
                 Me.Visible = True
                 DGVsintomi.Rows(e.RowIndex).Cells(0).Selected = False
             Catch
@@ -293,7 +292,6 @@ Public Class FacialCervical
     ''' </summary>
     Private Sub CarB(ByVal P As String)
         Dim Inizio As Integer = 1
-        Dim Fine As Integer = 0
         For Indice = 0 To 140
             Codici(Indice) = Nothing
         Next
@@ -304,11 +302,11 @@ Public Class FacialCervical
         DeseleI()
         DeseleII()
         DeseleIII()
-        DeseleviD()
+        DeseleIV()
         DeseleV()
         DeseleVI()
     End Sub
-    Private Sub DeseleviD()
+    Private Sub DeseleIV()
         Dim N As Integer
         ND = 0
         For N = 0 To (DGVsintomi.Rows.Count - 1)
@@ -350,9 +348,9 @@ Public Class FacialCervical
     ''' </summary>
     Private Sub AzzeraSelezione()
         DiagnosticState.DiagnosisCount = 0
-        Dim Indice As Integer
-        For Indice = 0 To 200
-            DiagnosticState.Diagnoses(Indice) = Nothing
+        Dim i As Integer
+        For i = 0 To 200
+            DiagnosticState.Diagnoses(i) = Nothing
         Next
     End Sub
 
@@ -400,7 +398,7 @@ Public Class FacialCervical
     ''' files decide the other colours.
     ''' </summary>
     Private Sub VerificaSelezione()
-        Dim Indice As Integer = 0
+        Dim Riga As Integer = 0
 
         For N = 0 To (DGVsintomi.Rows.Count - 1)
             DGVsintomi.Rows(N).Cells(0).Style.ForeColor = Color.Black
@@ -408,15 +406,15 @@ Public Class FacialCervical
         Next
         FileOpen(1, "Z11.txt", OpenMode.Input)
         Do Until EOF(1)
-            Indice = Val(LineInput(1))
-            DGVsintomi.Rows(Indice).Cells(0).Style.ForeColor = Color.DimGray
+            Riga = Val(LineInput(1))
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
 
         FileOpen(7, "A11.txt", OpenMode.Input)
         Do Until EOF(7)
-            Indice = LineInput(7)
-            DGVsintomi.Rows(Indice).Cells(0).Style.ForeColor = Color.Red
+            Riga = LineInput(7)
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
 
@@ -448,32 +446,32 @@ Public Class FacialCervical
             End If
         Next
         Me.Visible = False
-        Dim V As New ZLibro
-        V.RTBLibro.LoadFile("Working Groups" + ".rtf")
-        V.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("Working Groups" + ".rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
     Private Sub LblMigraine_Click(sender As Object, e As EventArgs) Handles LblMigraine.Click
         Me.Visible = False
-        Dim Zhelp10 As New ZLibro
-        Zhelp10.RTBLibro.LoadFile("11..rtf")
-        Zhelp10.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("11..rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
     Private Sub BHelp0_Click(sender As Object, e As EventArgs) Handles BHelp0.Click
         Me.Visible = False
-        Dim Zhelp10 As New ZLibro
-        Zhelp10.RTBLibro.LoadFile("11..rtf")
-        Zhelp10.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("11..rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
     Private Sub BHide_Click(sender As Object, e As EventArgs) Handles BHide.Click
         Me.Visible = False
-        Dim Z As New Hide
-        Z.ShowDialog()
+        Dim FinestraNascondi As New Hide
+        FinestraNascondi.ShowDialog()
         Me.Visible = True
 
 
@@ -652,9 +650,9 @@ Public Class FacialCervical
             End If
         Next
         Me.Visible = False
-        Dim Zhelp11 As New ZLibro
-        Zhelp11.RTBLibro.LoadFile("BF" + ".rtf")
-        Zhelp11.ShowDialog()
+        Dim Libro As New ZLibro
+        Libro.RTBLibro.LoadFile("BF" + ".rtf")
+        Libro.ShowDialog()
         Me.Visible = True
     End Sub
 
@@ -683,12 +681,12 @@ Public Class FacialCervical
         ' With no match, the message tells apart nothing ticked from criteria ticked that fit no
         ' diagnosis.
         If DiagnosticState.DiagnosisCount = 0 Then
-            Dim DiagnosiT As New DiagnosiT
-            DiagnosiT.LblDiagnosi.Text = Diagnosi()
-            DiagnosiT.ShowDialog()
+            Dim FinestraDiagnosi As New DiagnosiT
+            FinestraDiagnosi.LblDiagnosi.Text = Diagnosi()
+            FinestraDiagnosi.ShowDialog()
         Else
-            Dim DiagnosiT As New DiagnosiT
-            DiagnosiT.ShowDialog()
+            Dim FinestraDiagnosi As New DiagnosiT
+            FinestraDiagnosi.ShowDialog()
         End If
     End Sub
 
@@ -750,19 +748,19 @@ Public Class FacialCervical
 
     End Sub
     Private Sub CarA11_3_3()
-        Dim Ricerca As String = Nothing
-        Ricerca = "11.3.3 Headache attributed to ocular inflammatory disorder"
+        Dim NomeDiagnosi As String = Nothing
+        NomeDiagnosi = "11.3.3 Headache attributed to ocular inflammatory disorder"
         CarA("ABCCDDE")
         CarB("484A4C4D4F5051")
         ' Reading the two branches together, A plus any two of B, C, D and E gives a match.
         If NA = 1 Then
             If NB = 1 And NC >= 1 Or NB = 1 And ND >= 1 Or
                 NC >= 1 And ND >= 1 Then
-                AggiungiSelezione(Ricerca)
+                AggiungiSelezione(NomeDiagnosi)
             Else
                 If NB = 1 And NE = 1 Or NC >= 1 And NE = 1 Or
                     ND >= 1 And NE = 1 Then
-                    AggiungiSelezione(Ricerca)
+                    AggiungiSelezione(NomeDiagnosi)
                 End If
             End If
         End If

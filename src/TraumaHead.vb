@@ -10,9 +10,9 @@ Public Class TraumaHead
     ''' Letter group (A to F) for each position of the current rule's code list. Holds at most 91
     ''' letters.
     ''' </summary>
-    Dim OcchioA(90) As String
+    Dim Gruppi(90) As String
     ''' <summary>
-    ''' Two-character row codes of the current rule, in the same order as the letters in OcchioA.
+    ''' Two-character row codes of the current rule, in the same order as the letters in Gruppi.
     ''' </summary>
     Dim ArrCriteriSelezionati(140) As String
     ''' <summary>
@@ -24,15 +24,14 @@ Public Class TraumaHead
     ''' the subtype's own A criterion.
     ''' </summary>
     Dim TraumaticInjuryT As Boolean = False
-    Dim WhiplashT As Boolean = False
+    Dim PersistentInjuryT As Boolean = False
     Dim CraniotomyT As Boolean = False
     Dim FirstExecute As Boolean = False
 
     Private Sub TraumaHead_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim stringa As String = Nothing
-        Dim valueHex As Integer = Nothing
-        Dim StreamFolder As StreamReader
-        Dim MyFolder As Microsoft.VisualBasic.Devices.Computer
+        Dim Codice As String = Nothing
+        Dim Reader As StreamReader
+        Dim MyComputer As Microsoft.VisualBasic.Devices.Computer
         Dim LinCnt As Integer
 
         ' Creates the fixed 119 rows (0 to 118). 5.txt must not have more lines than this.
@@ -78,27 +77,27 @@ Public Class TraumaHead
         Label2.Text = "The International Classification of Headache Disorders, 3rd edition"
 
         '**************************
-        MyFolder = New Microsoft.VisualBasic.Devices.Computer
+        MyComputer = New Microsoft.VisualBasic.Devices.Computer
         ' Relative path, so the file is looked up in the current working directory. Each line
         ' becomes the text of one row.
-        StreamFolder = MyFolder.FileSystem.OpenTextFileReader("5.txt")
+        Reader = MyComputer.FileSystem.OpenTextFileReader("5.txt")
 
         LinCnt = 0
 
-        Do Until StreamFolder.EndOfStream
-            DGVsintomi.Rows(LinCnt).Cells(0).Value = StreamFolder.ReadLine
+        Do Until Reader.EndOfStream
+            DGVsintomi.Rows(LinCnt).Cells(0).Value = Reader.ReadLine
 
             ' Column 2 gets the row index as uppercase hex. Row 10 becomes "A", then "0A" after
             ' padding. The rule strings below refer to rows by these codes.
-            stringa = Hex(LinCnt)
+            Codice = Hex(LinCnt)
 
-            If stringa.Length = 1 Then stringa = "0" & stringa
+            If Codice.Length = 1 Then Codice = "0" & Codice
 
-            DGVsintomi.Rows(LinCnt).Cells(2).Value = stringa
+            DGVsintomi.Rows(LinCnt).Cells(2).Value = Codice
 
             LinCnt = LinCnt + 1
         Loop
-        StreamFolder.Close()
+        Reader.Close()
         '**************************
 
         LblSelect.Text = App.DiagnosticState.SelectHint
@@ -110,7 +109,7 @@ Public Class TraumaHead
 
         DGVLayout()
         ' Sets every row back to Black on Gainsboro, then applies the DimGray and Red lists.
-        String_To_Array_Content()
+        ColoraRighe()
         ' TickedCodes holds the codes of rows ticked before this form was left, for example
         ' "040A" for rows 4 and 10.
         If App.DiagnosticState.TickedCodes <> Nothing Then Code_of_selected_diagnostic_criterion()
@@ -121,13 +120,12 @@ Public Class TraumaHead
             ' QA5.txt lists decimal row indices, one per line, that are shown as ticked again.
             FileOpen(2, "QA5.txt", OpenMode.Input)
 
-            ' This local shadows the CntB field. The field keeps its value.
-            Dim CntB As Integer = 0
+            Dim Riga As Integer = 0
 
             Do Until EOF(2)
-                CntB = LineInput(2)
-                DGVsintomi.Rows(CntB).Cells(0).Style.ForeColor = Color.ForestGreen
-                DGVsintomi.Rows(CntB).Cells(1).Value = Chr(252)
+                Riga = LineInput(2)
+                DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.ForestGreen
+                DGVsintomi.Rows(Riga).Cells(1).Value = Chr(252)
             Loop
 
             FileClose(2)
@@ -169,7 +167,6 @@ Public Class TraumaHead
     '-----------------------> 42  5 . 1 
     Private Sub DGVsintomi_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DGVsintomi.CellMouseClick
         Dim Codice_Diagnosi As String = Nothing
-        Dim MyControl As String = Nothing
         Dim Libro As ZLibro
 
         ' Red rows are not ticked. Clicking one opens its reference text instead.
@@ -203,19 +200,18 @@ Public Class TraumaHead
         Else
             Try
                 'Format 5.6 = 5 . 6  i.e.: format di lunghezza variabile
-                Dim LetChar As String = Nothing
-                Dim RecChar As String = Nothing
+                Dim Carattere As String = Nothing
 
                 ' Takes the leading digits and dots, up to 20 characters. For example, "5.1.1
                 ' Acute ..." gives "5.1.1", which loads "5.1.1.rtf", and "5. ..." gives "5..rtf".
                 For i As Integer = 1 To 20 'Perchè non può essere più lungo di  20!
-                    LetChar = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
+                    Carattere = Mid(DGVsintomi.Rows(e.RowIndex).Cells(0).Value, i, 1)
 
-                    Select Case LetChar
+                    Select Case Carattere
                         Case "0" To "9"
-                            Codice_Diagnosi = Codice_Diagnosi + LetChar
+                            Codice_Diagnosi = Codice_Diagnosi + Carattere
                         Case "."
-                            Codice_Diagnosi = Codice_Diagnosi + LetChar
+                            Codice_Diagnosi = Codice_Diagnosi + Carattere
                         Case Else
                             Exit For
                     End Select
@@ -251,7 +247,7 @@ Public Class TraumaHead
             ' A row counts as ticked by the Chr(252) in column 1, not by its colour.
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "A" Then
+                    If Gruppi(j) = "A" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntA = CntA + 1
                         End If
@@ -266,7 +262,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "B" Then
+                    If Gruppi(j) = "B" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntB = CntB + 1
                         End If
@@ -281,7 +277,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "C" Then
+                    If Gruppi(j) = "C" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntC = CntC + 1
                         End If
@@ -296,7 +292,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "D" Then
+                    If Gruppi(j) = "D" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntD = CntD + 1
                         End If
@@ -311,7 +307,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "E" Then
+                    If Gruppi(j) = "E" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntE = CntE + 1
                         End If
@@ -327,7 +323,7 @@ Public Class TraumaHead
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
-                    If OcchioA(j) = "F" Then
+                    If Gruppi(j) = "F" Then
                         If ArrCriteriSelezionati(j) = DGVsintomi.Rows(i).Cells(2).Value Then
                             CntF = CntF + 1
                         End If
@@ -345,11 +341,11 @@ Public Class TraumaHead
     ''' </summary>
     Private Sub AzzeraELiberaStringaDiGiudizio(ByVal S As String)
         For i As Integer = 0 To 90
-            OcchioA(i) = Nothing
+            Gruppi(i) = Nothing
         Next
 
         For i As Integer = 0 To S.Length - 1
-            OcchioA(i) = Mid(S, i + 1, 1)
+            Gruppi(i) = Mid(S, i + 1, 1)
         Next
 
     End Sub
@@ -367,13 +363,13 @@ Public Class TraumaHead
 
         ' Runs S.Length times, but only the first S.Length / 2 slots receive codes. The remaining
         ' slots get "" because Mid is past the end of the string. A code is counted only when
-        ' OcchioA has a letter at the same position.
+        ' Gruppi has a letter at the same position.
         For i As Integer = 0 To S.Length - 1
             ArrCriteriSelezionati(i) = Mid(S, Cnt, 2)
             Cnt = Cnt + 2
         Next
 
-        ' The counts use OcchioA, so AzzeraELiberaStringaDiGiudizio must be called before this
+        ' The counts use Gruppi, so AzzeraELiberaStringaDiGiudizio must be called before this
         ' method.
         ContaCriterioA()
         ContaCriterioB()
@@ -394,7 +390,7 @@ Public Class TraumaHead
     Private Sub AzzeraVariabiliGlobali()
         App.DiagnosticState.DiagnosisCount = 0
         TraumaticInjuryT = False
-        WhiplashT = False
+        PersistentInjuryT = False
         CraniotomyT = False
 
         ' Clears slots 0 to 200.
@@ -487,7 +483,7 @@ Public Class TraumaHead
 
     ''' <summary>
     ''' Order matters. CriterioA sets TraumaticInjuryT before SottoDiv9 and SottoDiv9v2 read it.
-    ''' CriterioAv2 sets WhiplashT before SottoDiv9v3 and SottoDiv9v4 read it. CriterioC sets
+    ''' CriterioAv2 sets PersistentInjuryT before SottoDiv9v3 and SottoDiv9v4 read it. CriterioC sets
     ''' CraniotomyT before CriterioCv3 reads it.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click 'Diagnosis
@@ -541,7 +537,7 @@ Public Class TraumaHead
         If CntA = 2 And CntB = 1 And CntC = 1 Then
             DiagnosiCriterio("5.2 Persistent headache attributed to traumatic injury to the head")
             ' Read by SottoDiv9v3 and SottoDiv9v4.
-            WhiplashT = True
+            PersistentInjuryT = True
         End If
     End Sub
 
@@ -549,7 +545,7 @@ Public Class TraumaHead
         AzzeraELiberaStringaDiGiudizio("ABBBBB")
         AzzeraELiberaArray("3638393A3B3C")
 
-        If (CntA = 1 Or WhiplashT = True) And CntB >= 1 Then
+        If (CntA = 1 Or PersistentInjuryT = True) And CntB >= 1 Then
             DiagnosiCriterio("5.2.1 Persistent headache attributed to moderate or severe traumatic injury to the head")
         End If
     End Sub
@@ -558,7 +554,7 @@ Public Class TraumaHead
         AzzeraELiberaStringaDiGiudizio("ABBBBBCCDDDDDD")
         AzzeraELiberaArray("3F424344454648494B4C4D4E4F5051")
 
-        If (CntA = 1 Or WhiplashT = True) And CntB = 0 And (CntC >= 1 Or CntD >= 2) Then
+        If (CntA = 1 Or PersistentInjuryT = True) And CntB = 0 And (CntC >= 1 Or CntD >= 2) Then
             DiagnosiCriterio("5.2.2 Persistent headache attributed to mild traumatic injury to the head")
         End If
     End Sub
@@ -776,8 +772,8 @@ Public Class TraumaHead
     ''' Resets every row to Black. Rows listed in Z5.txt become DimGray and rows listed in A5.txt
     ''' become Red. Both files hold decimal row indices, one per line.
     ''' </summary>
-    Private Sub String_To_Array_Content()
-        Dim chrZero As Integer = 0
+    Private Sub ColoraRighe()
+        Dim Riga As Integer = 0
 
         For i As Integer = 0 To DGVsintomi.Rows.Count - 1
             DGVsintomi.Rows(i).Cells(0).Style.ForeColor = Color.Black
@@ -787,16 +783,16 @@ Public Class TraumaHead
         FileOpen(1, "Z5.txt", OpenMode.Input)
         Do Until EOF(1)
             ' Val reads the leading number of the line, so text after the number is ignored.
-            chrZero = Val(LineInput(1))
-            DGVsintomi.Rows(chrZero).Cells(0).Style.ForeColor = Color.DimGray
+            Riga = Val(LineInput(1))
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.DimGray
         Loop
         FileClose(1)
 
         ' Applied after Z5.txt, so a row listed in both files ends up Red.
         FileOpen(7, "A5.txt", OpenMode.Input)
         Do Until EOF(7)
-            chrZero = LineInput(7)
-            DGVsintomi.Rows(chrZero).Cells(0).Style.ForeColor = Color.Red
+            Riga = LineInput(7)
+            DGVsintomi.Rows(Riga).Cells(0).Style.ForeColor = Color.Red
         Loop
         FileClose(7)
     End Sub
@@ -841,12 +837,12 @@ Public Class TraumaHead
     End Function
 
     Private Sub BHide_Click(sender As Object, e As EventArgs) Handles BHide.Click
-        Dim ZHide As Hide
+        Dim FinestraNascondi As Hide
 
         Me.Visible = False
 
-        ZHide = New Hide
-        ZHide.ShowDialog()
+        FinestraNascondi = New Hide
+        FinestraNascondi.ShowDialog()
 
         Me.Visible = True
     End Sub
