@@ -2,7 +2,7 @@ Imports App
 
 Public Class A5
     Dim Gruppi(90) As String
-    Dim Capitoli(140) As String
+    Dim Codici(140) As String
 
     Dim ContaA As Integer = 0
     Dim ContaB As Integer = 0
@@ -207,7 +207,7 @@ Public Class A5
 
     ''' <summary>
     ''' ContaA becomes the number of ticked rows (Chr(252) in Cells(1)) whose code sits in a
-    ''' Capitoli slot marked "A". Each counter is zeroed on entry, and all eight run for every
+    ''' Codici slot marked "A". Each counter is zeroed on entry, and all eight run for every
     ''' criterion, so a letter absent from the pattern always reads 0.
     ''' </summary>
     Sub SelezioneGruppo1()
@@ -217,7 +217,7 @@ Public Class A5
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
                     If Gruppi(j) = "A" Then
-                        If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaA += 1
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaA += 1
                     End If
                 Next
             End If
@@ -231,7 +231,7 @@ Public Class A5
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
                     If Gruppi(j) = "B" Then
-                        If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaB += 1
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaB += 1
                     End If
                 Next
             End If
@@ -245,7 +245,7 @@ Public Class A5
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
                     If Gruppi(j) = "C" Then
-                        If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaC += 1
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaC += 1
                     End If
                 Next
             End If
@@ -262,7 +262,7 @@ Public Class A5
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
                     If Gruppi(j) = "E" Then
-                        If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaE += 1
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaE += 1
                     End If
                 Next
             End If
@@ -276,7 +276,7 @@ Public Class A5
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
                     If Gruppi(j) = "F" Then
-                        If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaF += 1
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaF += 1
                     End If
                 Next
             End If
@@ -293,7 +293,7 @@ Public Class A5
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
                     If Gruppi(j) = "D" Then
-                        If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaD += 1
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaD += 1
                     End If
                 Next
             End If
@@ -307,7 +307,7 @@ Public Class A5
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
                     If Gruppi(j) = "G" Then
-                        If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaG += 1
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaG += 1
                     End If
                 Next
             End If
@@ -321,7 +321,7 @@ Public Class A5
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
                 For j As Integer = 0 To 90
                     If Gruppi(j) = "H" Then
-                        If Capitoli(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaH += 1
+                        If Codici(j) = DGVsintomi.Rows(i).Cells(2).Value Then ContaH += 1
                     End If
                 Next
             End If
@@ -352,7 +352,7 @@ Public Class A5
     End Sub
 
     ''' <summary>
-    ''' Stores one group letter per slot, parallel to Capitoli. Every slot is cleared first so
+    ''' Stores one group letter per slot, parallel to Codici. Every slot is cleared first so
     ''' letters from the previous criterion cannot carry over. A pattern longer than 91 letters
     ''' overflows Gruppi.
     ''' </summary>
@@ -374,21 +374,21 @@ Public Class A5
     ''' because CaricaGruppi leaves the matching Gruppi slots as Nothing. The pattern given to
     ''' CaricaGruppi must have one letter per code, and CaricaGruppi must run first.
     ''' </summary>
-    Private Sub CaricaCapitolo(ByVal a As String)
+    Private Sub CaricaCodici(ByVal a As String)
         Dim i As Integer = 1
 
         For j As Integer = 0 To 140
-            Capitoli(j) = Nothing
+            Codici(j) = Nothing
         Next
 
         If CodiciTreCifre = False Then
             For o As Integer = 0 To a.Length - 1
-                Capitoli(o) = Mid(a, i, 2)
+                Codici(o) = Mid(a, i, 2)
                 i = i + 2
             Next
         Else
             For y As Integer = 0 To a.Length - 1
-                Capitoli(y) = Mid(a, i, 3)
+                Codici(y) = Mid(a, i, 3)
                 i = i + 3
             Next
         End If
@@ -729,7 +729,7 @@ Public Class A5
     ''' </summary>
     Private Sub CriterioA5111()
         CaricaGruppi("BBBBBDDDEE")
-        CaricaCapitolo("07080910111314151718")
+        CaricaCodici("07080910111314151718")
         If ContaB >= 1 And ContaD = 3 And ContaE = 1 Then
             Selezione("A5.1.1.1 Delayed-onset acute headache attributed to moderate or severe traumatic injury to the head")
         End If
@@ -740,7 +740,7 @@ Public Class A5
     ''' </summary>
     Private Sub CriterioA5121()
         CaricaGruppi("BBBBBDDEEEEEEGGGHH")
-        CaricaCapitolo("252627282930323435363738394142434546")
+        CaricaCodici("252627282930323435363738394142434546")
         If ContaB = 0 And (ContaD >= 1 Or ContaE >= 2) And ContaG = 3 And ContaH = 1 Then
             Selezione("A5.1.2.1 Delayed-onset acute headache attributed to mild traumatic injury to the head")
         End If
@@ -751,7 +751,7 @@ Public Class A5
     ''' </summary>
     Private Sub CriterioA5211()
         CaricaGruppi("BBBBBDDDE")
-        CaricaCapitolo("545556575860616263")
+        CaricaCodici("545556575860616263")
         If ContaB >= 1 And ContaD = 3 And ContaE = 1 Then
             Selezione("A5.2.1.1 Delayed-onset persistent headache attributed to moderate or severe traumatic injury to the head")
         End If
@@ -762,7 +762,7 @@ Public Class A5
     ''' </summary>
     Private Sub CriterioA5221()
         CaricaGruppi("AAAAABBCCCCCCDDDE")
-        CaricaCapitolo("7071727374767779808182838486878889")
+        CaricaCodici("7071727374767779808182838486878889")
         If ContaA = 0 And (ContaB >= 1 Or ContaC >= 2) And ContaD = 3 And ContaE = 1 Then
             Selezione("A5.2.2.1 Delayed-onset persistent headache attributed to mild traumatic injury to the head")
         End If
@@ -773,21 +773,21 @@ Public Class A5
     ''' </summary>
     Private Sub CriterioA57()
         CaricaGruppi("ABB")
-        CaricaCapitolo("949697")
+        CaricaCodici("949697")
         If ContaA = 1 And ContaB = 2 Then
             Selezione("A5.7Headache attibuted to radiosurgery of the brain")
         End If
     End Sub
 
     ''' <summary>
-    ''' Rows from 100 up carry three-digit codes, so the flag is switched before CaricaCapitolo. It
+    ''' Rows from 100 up carry three-digit codes, so the flag is switched before CaricaCodici. It
     ''' stays True for every criterion run after this one. Groups: A 104-105, B 107-108.
     ''' </summary>
     Private Sub CriterioA58()
         CodiciTreCifre = True
 
         CaricaGruppi("AABB")
-        CaricaCapitolo("104105107108")
+        CaricaCodici("104105107108")
         If ContaB >= 1 And ContaA = 1 Then
             Selezione("A5.8 Acute headache attibuted to other trauma or injury to the head and/or neck")
         End If
@@ -800,7 +800,7 @@ Public Class A5
         CodiciTreCifre = True
 
         CaricaGruppi("AAB")
-        CaricaCapitolo("115116117")
+        CaricaCodici("115116117")
         If ContaB >= 1 And ContaA = 1 Then
             Selezione("A5.9 Persistent headache attibuted to other trauma or injury to the head and/or neck")
         End If
