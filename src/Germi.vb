@@ -186,7 +186,7 @@ Public Class Germi
     ''' Counts ticked rows whose hex id equals a code tagged "A". The other five counters do the
     ''' same for B to F. A code listed twice under one letter counts twice.
     ''' </summary>
-    Private Sub Counter9Ael1()
+    Private Sub Counter9A()
         Q_A = 0
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -201,7 +201,7 @@ Public Class Germi
         Next
     End Sub
 
-    Private Sub Counter9Ael2()
+    Private Sub Counter9B()
         Q_B = 0
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -216,7 +216,7 @@ Public Class Germi
         Next
     End Sub
 
-    Private Sub Counter9Ael3()
+    Private Sub Counter9C()
         Q_C = 0
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -231,7 +231,7 @@ Public Class Germi
         Next
     End Sub
 
-    Private Sub Counter9Ael4()
+    Private Sub Counter9D()
         Q_D = 0
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -246,7 +246,7 @@ Public Class Germi
         Next
     End Sub
 
-    Private Sub Counter9Ael5()
+    Private Sub Counter9E()
         Q_E = 0
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -261,7 +261,7 @@ Public Class Germi
         Next
     End Sub
 
-    Private Sub Counter9Ael6()
+    Private Sub Counter9F()
         Q_F = 0
         For i = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(i).Cells(1).Value = Chr(252) Then
@@ -323,12 +323,12 @@ Public Class Germi
             posizione = posizione + 2
         Next
 
-        Counter9Ael1()
-        Counter9Ael2()
-        Counter9Ael3()
-        Counter9Ael4()
-        Counter9Ael5()
-        Counter9Ael6()
+        Counter9A()
+        Counter9B()
+        Counter9C()
+        Counter9D()
+        Counter9E()
+        Counter9F()
     End Sub
 
 
