@@ -104,7 +104,7 @@ Public Class Nervi
         ' Comparing a String with Nothing treats Nothing as empty, so an empty TickedCodes also
         ' skips the restore.
         If DiagnosticState.TickedCodes <> Nothing Then
-            Call TogliLeSelezioni()
+            Call RipristinaSelezione()
         End If
 
         ' The grid selects its first cell by default; clearing it keeps row 0 from showing
@@ -143,7 +143,7 @@ Public Class Nervi
     ''' Walks the rows and the saved string together, and X advances only on a match, so the saved
     ''' codes must be in the ascending row order the buttons write them in.
     ''' </summary>
-    Private Sub TogliLeSelezioni()
+    Private Sub RipristinaSelezione()
         Dim X As Integer = 1
         For l = 0 To DGVsintomi.Rows.Count - 1
             If Mid(DiagnosticState.TickedCodes, X, 3) = DGVsintomi.Rows(l).Cells(2).Value Then
@@ -300,7 +300,7 @@ Public Class Nervi
     ''' <summary>
     ''' DiagnosisCount is both the number of matches so far and the next free slot.
     ''' </summary>
-    Private Sub TrasformaInStringaPerRicerca(ByVal stringa As String)
+    Private Sub AggiungiDiagnosi(ByVal stringa As String)
         DiagnosticState.Diagnoses(DiagnosticState.DiagnosisCount) = stringa
         DiagnosticState.DiagnosisCount += 1
     End Sub
@@ -366,7 +366,7 @@ Public Class Nervi
 
     ''' <summary>
     ''' Saves the codes of green rows into TickedCodes in row order before leaving, so the next
-    ''' Load can restore them through TogliLeSelezioni.
+    ''' Load can restore them through RipristinaSelezione.
     ''' </summary>
     Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
 
@@ -752,7 +752,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("ABBBB")
         CodiceEsadecDivisoInNumeri("00500700800900A")
         If A1 = 1 And B1 = 4 Then                ''' E' 13.1.1
-            TrasformaInStringaPerRicerca("13.1.1 Trigeminal neuralgia")
+            AggiungiDiagnosi("13.1.1 Trigeminal neuralgia")
             DiagN13_1_1 = True
         End If
     End Sub
@@ -763,7 +763,7 @@ Public Class Nervi
         ' Child of 13.1.1: its own group A criterion or a matched 13.1.1 stands in for A, and
         ' exactly one B must be ticked.
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.1.1.1 Classical trigeminal neuralgia")
+            AggiungiDiagnosi("13.1.1.1 Classical trigeminal neuralgia")
         End If
     End Sub
 
@@ -771,7 +771,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("012013")
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.1.1.1.1 Classical trigeminal neuralgia, purely paroxysmal")
+            AggiungiDiagnosi("13.1.1.1.1 Classical trigeminal neuralgia, purely paroxysmal")
         End If
     End Sub
 
@@ -779,7 +779,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("016017")
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.1.1.1.2 Classical trigeminal neuralgia with concomitant continous pain")
+            AggiungiDiagnosi("13.1.1.1.2 Classical trigeminal neuralgia with concomitant continous pain")
         End If
     End Sub
 
@@ -787,7 +787,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("01A01B")
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.1.1.2 Secondary trigeminal neuralgia")
+            AggiungiDiagnosi("13.1.1.2 Secondary trigeminal neuralgia")
         End If
     End Sub
 
@@ -795,7 +795,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("ABB")
         CodiceEsadecDivisoInNumeri("01F021022")
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 2 Then
-            TrasformaInStringaPerRicerca("13.1.1.2.1 Trigeminal neuralgia attributed to multiple sclerosis")
+            AggiungiDiagnosi("13.1.1.2.1 Trigeminal neuralgia attributed to multiple sclerosis")
         End If
     End Sub
 
@@ -803,7 +803,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("ABB")
         CodiceEsadecDivisoInNumeri("026028029")
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 2 Then
-            TrasformaInStringaPerRicerca("13.1.1.2.2 Trigeminal neuralgia attributed to space occuping lesion")
+            AggiungiDiagnosi("13.1.1.2.2 Trigeminal neuralgia attributed to space occuping lesion")
         End If
     End Sub
 
@@ -811,7 +811,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("ABB")
         CodiceEsadecDivisoInNumeri("02D02F030")
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 2 Then
-            TrasformaInStringaPerRicerca("13.1.1.2.3 Trigeminal neuralgia attributed to other cause")
+            AggiungiDiagnosi("13.1.1.2.3 Trigeminal neuralgia attributed to other cause")
         End If
     End Sub
 
@@ -819,7 +819,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("034035")
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.1.1.3 Idiopathic trigeminal neuralgia")
+            AggiungiDiagnosi("13.1.1.3 Idiopathic trigeminal neuralgia")
         End If
     End Sub
 
@@ -827,7 +827,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("03903A")
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.1.1.3.1 Idiopathic trigeminal neuralgia, purely paroxysmal")
+            AggiungiDiagnosi("13.1.1.3.1 Idiopathic trigeminal neuralgia, purely paroxysmal")
         End If
     End Sub
 
@@ -835,7 +835,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("03D03E")
         If (A1 = 1 Or DiagN13_1_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.1.1.3.2 Idiopathic trigeminal neuralgia with concomitant continous pain")
+            AggiungiDiagnosi("13.1.1.3.2 Idiopathic trigeminal neuralgia with concomitant continous pain")
         End If
     End Sub
 
@@ -844,7 +844,7 @@ Public Class Nervi
         CodiceEsadecDivisoInNumeri("043045046047")
         ' Any one of the three group B criteria is enough here.
         If A1 = 1 And B1 >= 1 Then
-            TrasformaInStringaPerRicerca("13.1.2.1 Painful trigeminal neuropathy attributed to herpes zoster")
+            AggiungiDiagnosi("13.1.2.1 Painful trigeminal neuropathy attributed to herpes zoster")
         End If
     End Sub
 
@@ -852,7 +852,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAA")
         CodiceEsadecDivisoInNumeri("04B04C04D")
         If A1 = 3 Then
-            TrasformaInStringaPerRicerca("13.1.2.2 Trigeminal post-herpetic neuralgia")
+            AggiungiDiagnosi("13.1.2.2 Trigeminal post-herpetic neuralgia")
         End If
     End Sub
 
@@ -860,7 +860,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAA")
         CodiceEsadecDivisoInNumeri("051052054055")
         If A1 = 4 Then
-            TrasformaInStringaPerRicerca("13.1.2.3 Painful post traumatic trigeminal neuropathy")
+            AggiungiDiagnosi("13.1.2.3 Painful post traumatic trigeminal neuropathy")
         End If
     End Sub
 
@@ -868,7 +868,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAA")
         CodiceEsadecDivisoInNumeri("05905A05C05D")
         If A1 = 4 Then
-            TrasformaInStringaPerRicerca("13.1.2.4 Painful trigeminal neuropathy attributed to other disorder")
+            AggiungiDiagnosi("13.1.2.4 Painful trigeminal neuropathy attributed to other disorder")
         End If
     End Sub
 
@@ -876,7 +876,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAA")
         CodiceEsadecDivisoInNumeri("061062063")
         If A1 = 3 Then
-            TrasformaInStringaPerRicerca("13.1.2.5 Idiopathic painful trigeminal neuropathy")
+            AggiungiDiagnosi("13.1.2.5 Idiopathic painful trigeminal neuropathy")
         End If
     End Sub
 
@@ -884,7 +884,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAAA")
         CodiceEsadecDivisoInNumeri("06906B06C06D06E")
         If A1 = 5 Then
-            TrasformaInStringaPerRicerca("13.2.1 Glossopharyngeal neuralgia")
+            AggiungiDiagnosi("13.2.1 Glossopharyngeal neuralgia")
             DiagN13_2_1 = True
         End If
     End Sub
@@ -893,7 +893,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("072073")
         If (A1 = 1 Or DiagN13_2_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.2.1.1 Classical glossopharyngeal neuralgia")
+            AggiungiDiagnosi("13.2.1.1 Classical glossopharyngeal neuralgia")
         End If
     End Sub
 
@@ -901,7 +901,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("076077")
         If (A1 = 1 Or DiagN13_2_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.2.1.2 Secondary glossopharyngeal neuralgia")
+            AggiungiDiagnosi("13.2.1.2 Secondary glossopharyngeal neuralgia")
         End If
     End Sub
 
@@ -909,7 +909,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("07A07B")
         If (A1 = 1 Or DiagN13_2_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.2.1.3 Idiopathic glossopharyngeal neuralgia")
+            AggiungiDiagnosi("13.2.1.3 Idiopathic glossopharyngeal neuralgia")
         End If
     End Sub
 
@@ -917,7 +917,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAA")
         CodiceEsadecDivisoInNumeri("081082084085")
         If A1 = 4 Then
-            TrasformaInStringaPerRicerca("13.2.2.1 Painful glossopharyngeal neuropathy attributed to a known cause")
+            AggiungiDiagnosi("13.2.2.1 Painful glossopharyngeal neuropathy attributed to a known cause")
         End If
     End Sub
 
@@ -925,7 +925,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AA")
         CodiceEsadecDivisoInNumeri("08908A")
         If A1 = 2 Then
-            TrasformaInStringaPerRicerca("13.2.2.2 Idiopathic glossopharyngeal neuropathy")
+            AggiungiDiagnosi("13.2.2.2 Idiopathic glossopharyngeal neuropathy")
         End If
     End Sub
 
@@ -933,7 +933,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAAA")
         CodiceEsadecDivisoInNumeri("090092093094095")
         If A1 = 5 Then
-            TrasformaInStringaPerRicerca("13.3.1 Nervus intermedius neuralgia")
+            AggiungiDiagnosi("13.3.1 Nervus intermedius neuralgia")
             DiagN13_3_1 = True
         End If
     End Sub
@@ -942,7 +942,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("09909A")
         If (A1 = 1 Or DiagN13_3_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.3.1.1 Classical nervus intermedius neuralgia")
+            AggiungiDiagnosi("13.3.1.1 Classical nervus intermedius neuralgia")
         End If
     End Sub
 
@@ -950,7 +950,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("09D09E")
         If (A1 = 1 Or DiagN13_3_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.3.1.2 Secondary nervus intermedius neuralgia")
+            AggiungiDiagnosi("13.3.1.2 Secondary nervus intermedius neuralgia")
         End If
     End Sub
 
@@ -958,7 +958,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AB")
         CodiceEsadecDivisoInNumeri("0A10A2")
         If (A1 = 1 Or DiagN13_3_1 = True) And B1 = 1 Then
-            TrasformaInStringaPerRicerca("13.3.1.3 Idiopatic nervus intermedius neuralgia")
+            AggiungiDiagnosi("13.3.1.3 Idiopatic nervus intermedius neuralgia")
         End If
     End Sub
 
@@ -966,7 +966,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("ABBB")
         CodiceEsadecDivisoInNumeri("0A80AA0AB0AC")
         If A1 = 1 And B1 >= 1 Then
-            TrasformaInStringaPerRicerca("13.3.2.1 Painful nervus intermedius neuropathy attributed to herpes zoster")
+            AggiungiDiagnosi("13.3.2.1 Painful nervus intermedius neuropathy attributed to herpes zoster")
         End If
     End Sub
 
@@ -974,7 +974,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAA")
         CodiceEsadecDivisoInNumeri("0B10B20B3")
         If A1 = 3 Then
-            TrasformaInStringaPerRicerca("13.3.2.2 Post-herpetic neuralgia of nervus intermedius")
+            AggiungiDiagnosi("13.3.2.2 Post-herpetic neuralgia of nervus intermedius")
         End If
     End Sub
 
@@ -982,7 +982,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAA")
         CodiceEsadecDivisoInNumeri("0B70B80B9")
         If A1 = 3 Then
-            TrasformaInStringaPerRicerca("13.3.2.3 Painful nervus intermedius neuropathy attributed to other disorder")
+            AggiungiDiagnosi("13.3.2.3 Painful nervus intermedius neuropathy attributed to other disorder")
         End If
     End Sub
 
@@ -990,7 +990,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AA")
         CodiceEsadecDivisoInNumeri("0BD0BE")
         If A1 = 2 Then
-            TrasformaInStringaPerRicerca("13.3.2.4 Idiopatic painful nervus intermedius neuropathy")
+            AggiungiDiagnosi("13.3.2.4 Idiopatic painful nervus intermedius neuropathy")
         End If
     End Sub
 
@@ -1000,7 +1000,7 @@ Public Class Nervi
         ' Letters "ABBBCDDE" give A = 0C2, B = 0C4 to 0C6, C = 0C8, D = 0CA and 0CB, E = 0CC. A
         ' match needs A, at least two B, C, at least one D and E.
         If A1 = 1 And B1 >= 2 And C1 = 1 And D1 >= 1 And E1 = 1 Then
-            TrasformaInStringaPerRicerca("13.4 Occipital neuralgia")
+            AggiungiDiagnosi("13.4 Occipital neuralgia")
         End If
     End Sub
 
@@ -1008,7 +1008,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAA")
         CodiceEsadecDivisoInNumeri("0D00D10D20D3")
         If A1 = 4 Then
-            TrasformaInStringaPerRicerca("13.5 Neck-tongue syndrome")
+            AggiungiDiagnosi("13.5 Neck-tongue syndrome")
         End If
     End Sub
 
@@ -1016,7 +1016,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAA")
         CodiceEsadecDivisoInNumeri("0D70D80DA0DB")
         If A1 = 4 Then
-            TrasformaInStringaPerRicerca("13.6 Painful optic neuritis")
+            AggiungiDiagnosi("13.6 Painful optic neuritis")
         End If
     End Sub
 
@@ -1024,7 +1024,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAA")
         CodiceEsadecDivisoInNumeri("0DF0E00E20E3")
         If A1 = 4 Then
-            TrasformaInStringaPerRicerca("13.7 Headache attributed to ischaemic ocular motor nerve palsy")
+            AggiungiDiagnosi("13.7 Headache attributed to ischaemic ocular motor nerve palsy")
         End If
     End Sub
 
@@ -1032,7 +1032,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAAA")
         CodiceEsadecDivisoInNumeri("0E70E90EA0EC0ED")
         If A1 = 5 Then
-            TrasformaInStringaPerRicerca("13.8 Tolosa-Hunt syndrome")
+            AggiungiDiagnosi("13.8 Tolosa-Hunt syndrome")
         End If
     End Sub
 
@@ -1041,7 +1041,7 @@ Public Class Nervi
         CodiceEsadecDivisoInNumeri("0F10F20F40F60F7")
         ' A = 0F1 and 0F2, B = 0F4, C = 0F6 and 0F7: both A, the B, and at least one C.
         If A1 = 2 And B1 = 1 And C1 >= 1 Then
-            TrasformaInStringaPerRicerca("13.9 Paratrigeminal oculosympathetic (Reader's) syndrome")
+            AggiungiDiagnosi("13.9 Paratrigeminal oculosympathetic (Reader's) syndrome")
         End If
     End Sub
 
@@ -1049,7 +1049,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAA")
         CodiceEsadecDivisoInNumeri("0FB0FD0FE0FF")
         If A1 = 4 Then
-            TrasformaInStringaPerRicerca("13.10 Recurrent painful ophthalmoplegic neuropathy")
+            AggiungiDiagnosi("13.10 Recurrent painful ophthalmoplegic neuropathy")
         End If
     End Sub
 
@@ -1057,7 +1057,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAAA")
         CodiceEsadecDivisoInNumeri("103104106107108")
         If A1 = 5 Then
-            TrasformaInStringaPerRicerca("13.11 Burning mouth syndrome (BMS)")
+            AggiungiDiagnosi("13.11 Burning mouth syndrome (BMS)")
         End If
     End Sub
 
@@ -1065,7 +1065,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAAAA")
         CodiceEsadecDivisoInNumeri("10C10D10F110111112")
         If A1 = 6 Then
-            TrasformaInStringaPerRicerca("13.12 Persistent idiopathic facial pain (PIFP)")
+            AggiungiDiagnosi("13.12 Persistent idiopathic facial pain (PIFP)")
         End If
     End Sub
 
@@ -1073,7 +1073,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAA")
         CodiceEsadecDivisoInNumeri("11811911A")
         If A1 = 3 Then
-            TrasformaInStringaPerRicerca("13.13.1 Central neuropathic pain attributed to multiple sclerosis")
+            AggiungiDiagnosi("13.13.1 Central neuropathic pain attributed to multiple sclerosis")
         End If
     End Sub
 
@@ -1081,7 +1081,7 @@ Public Class Nervi
         CodiceEsadecDivisoInCaratteri("AAAA")
         CodiceEsadecDivisoInNumeri("11E11F121122")
         If A1 = 4 Then
-            TrasformaInStringaPerRicerca("13.13.2 Central post-stroke pain (CPSP)")
+            AggiungiDiagnosi("13.13.2 Central post-stroke pain (CPSP)")
         End If
     End Sub
 
