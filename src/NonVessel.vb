@@ -317,11 +317,11 @@ Public Class NonVessel
     End Sub
 
     ''' <summary>
-    ''' The nth letter names the criterion group of the nth code passed to ClearZ7. The letter
+    ''' The nth letter names the criterion group of the nth code passed to CaricaCodici. The letter
     ''' string may hold at most 91 letters. Slots past its length stay Nothing and therefore never
     ''' match a letter.
     ''' </summary>
-    Sub ClearA7(ByVal lettere As String)
+    Sub CaricaLettere(ByVal lettere As String)
         Dim ik As Integer
         For ik = 0 To 90
             LettereCriteri(ik) = Nothing
@@ -340,7 +340,7 @@ Public Class NonVessel
     ''' LettereCriteri. For example, "00400500600800900A" gives "004", "005", "006", "008", "009" and "00A".
     ''' Paired with "ABBCCC", 004 counts as A; 005 and 006 count as B; the last three count as C.
     ''' </summary>
-    Sub ClearZ7(ByVal codici As String)
+    Sub CaricaCodici(ByVal codici As String)
         Dim ik As Integer
         Dim i As Integer
 
@@ -358,8 +358,8 @@ Public Class NonVessel
             i = i + 3
 
         Next
-        ' The six counts are recomputed only here, so callers must pass the letters to ClearA7
-        ' before passing the codes to ClearZ7. Otherwise the counts are built from the previous
+        ' The six counts are recomputed only here, so callers must pass the letters to CaricaLettere
+        ' before passing the codes to CaricaCodici. Otherwise the counts are built from the previous
         ' letters.
         SelectA()
         SelectB()
@@ -701,8 +701,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisPQ013()      '7.1 Headache attributed to increased cerebrospinal fluid (CSF) pressure
-        ClearA7("ABBCCC")
-        ClearZ7("00400500600800900A")
+        CaricaLettere("ABBCCC")
+        CaricaCodici("00400500600800900A")
 
 
         If A7count = 1 Then
@@ -726,8 +726,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisPQ0136()      '7.1.1 Headache attributed to idiopathic intracranial hypertension (IIH)
-        ClearA7("BBCDD")
-        ClearZ7("010011013015016")
+        CaricaLettere("BBCDD")
+        CaricaCodici("010011013015016")
 
 
         If B7count = 2 Then
@@ -747,8 +747,8 @@ Public Class NonVessel
 
 
     Private Sub DiagnosisAQ014()      '7.1.2 Headache attributed to intracranial hypertension secondary to metabolic, toxic or hormonal cause
-        ClearA7("ABCDD")
-        ClearZ7("01A01B01D01F020")
+        CaricaLettere("ABCDD")
+        CaricaCodici("01A01B01D01F020")
 
 
         If A7count = 1 Or Diagnosi7_1 = True Then
@@ -772,8 +772,8 @@ Public Class NonVessel
 
 
     Private Sub DiagnosisAQ015()      '7.1.3 Headache attributed to intracranial hypertension secondary to chromosomal disorder
-        ClearA7("ACBBB")
-        ClearZ7("024025027028029")
+        CaricaLettere("ACBBB")
+        CaricaCodici("024025027028029")
 
 
         If A7count = 1 Or Diagnosi7_1 = True Then
@@ -793,8 +793,8 @@ Public Class NonVessel
 
 
     Private Sub DiagnosisAQ016()      '7.1.4 Headache attributed to intracranial hypertension secondary to hydrocephalus
-        ClearA7("ADBCC")
-        ClearZ7("02D02E030032033")
+        CaricaLettere("ADBCC")
+        CaricaCodici("02D02E030032033")
 
 
         If A7count = 1 Or Diagnosi7_1 = True Then
@@ -813,8 +813,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisPQ017()      '7.2 Headache attributed to low cerebrospinal fluid (CSF) pressure
-        ClearA7("AAB")
-        ClearZ7("03903A03B")
+        CaricaLettere("AAB")
+        CaricaCodici("03903A03B")
 
         If A7count >= 1 Then
             If B7count = 1 Then
@@ -828,8 +828,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisPQ0174()      '7.2.1 Post dural puncture headache
-        ClearA7("ABB")
-        ClearZ7("03F040041")
+        CaricaLettere("ABB")
+        CaricaCodici("03F040041")
 
         If A7count = 1 Or Diagnosi7_2 = True Then
 
@@ -843,8 +843,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ01()      '7.2.2 Cerebrospinal fluid (CSF) fistula headache
-        ClearA7("ABB")
-        ClearZ7("045046047")
+        CaricaLettere("ABB")
+        CaricaCodici("045046047")
 
         If A7count = 1 Or Diagnosi7_2 = True Then
 
@@ -858,8 +858,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ017()      '7.2.3 Headache attributed to spontaneous intracranial hypotension
-        ClearA7("ABB")
-        ClearZ7("04B04C04D")
+        CaricaLettere("ABB")
+        CaricaCodici("04B04C04D")
 
         If A7count = 1 Or Diagnosi7_2 = True Then
 
@@ -873,8 +873,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ022()      '7.3 Headache attributed to non-infectious inflammatory intracranial disease
-        ClearA7("ABBB")
-        ClearZ7("052054055056")
+        CaricaLettere("ABBB")
+        CaricaCodici("052054055056")
 
         If A7count = 1 Then
 
@@ -889,8 +889,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ02()      '7.3.1 Headache attributed to neurosarcoidosis
-        ClearA7("ABCCD")
-        ClearZ7("05B05D05F060061")
+        CaricaLettere("ABCCD")
+        CaricaCodici("05B05D05F060061")
 
 
         If A7count = 1 Then
@@ -922,8 +922,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ03()   '7.3.2 Headache attributed to aseptic (non-infectious) meningitis
-        ClearA7("ABCCD")
-        ClearZ7("06606806A06B06C")
+        CaricaLettere("ABCCD")
+        CaricaCodici("06606806A06B06C")
 
 
         If A7count = 1 Then
@@ -953,8 +953,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ036()      '7.3.3 Headache attributed to other (non-infectious) inflammatory intracranial disease
-        ClearA7("ABBB")
-        ClearZ7("071073074075")
+        CaricaLettere("ABBB")
+        CaricaCodici("071073074075")
 
         If A7count = 1 And B7count >= 1 Then
 
@@ -965,8 +965,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ038()      '7.3.4 Headache attributed to lymphocytic hypophysitis
-        ClearA7("ABBB")
-        ClearZ7("07A07C07D07E")
+        CaricaLettere("ABBB")
+        CaricaCodici("07A07C07D07E")
 
         If A7count = 1 And B7count >= 1 Then
 
@@ -977,8 +977,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ05()      '7.3.5 Syndrome of transient headache and neurological deficits with cerebrospinal fluid lymphocytosis (HANDL)
-        ClearA7("ABBBC")
-        ClearZ7("082085086087088")
+        CaricaLettere("ABBBC")
+        CaricaCodici("082085086087088")
 
         If A7count = 1 And B7count >= 1 And C7count = 1 Then
 
@@ -989,8 +989,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ058()      '7.4 Headache attributed to intracranial neoplasia
-        ClearA7("ABBB")
-        ClearZ7("090092093094")
+        CaricaLettere("ABBB")
+        CaricaCodici("090092093094")
 
         If A7count = 1 And B7count >= 1 Then
 
@@ -1005,8 +1005,8 @@ Public Class NonVessel
     ''' one pair.
     ''' </summary>
     Private Sub DiagnosisPQ0586()      '7.4.1 Headache attributed to intracranial neoplasm
-        ClearA7("ABCCDDDD")
-        ClearZ7("09909B09D09E0A00A10A20A3")
+        CaricaLettere("ABCCDDDD")
+        CaricaCodici("09909B09D09E0A00A10A20A3")
 
         If A7count = 1 And B7count = 1 And C7count >= 1 Then
 
@@ -1027,8 +1027,8 @@ Public Class NonVessel
 
 
     Private Sub DiagnosisAQ0586()      '7.4.1.1 Headache attributed to colloid cyst of the third ventricle
-        ClearA7("ABCC")
-        ClearZ7("0A80AA0AC0AD")
+        CaricaLettere("ABCC")
+        CaricaCodici("0A80AA0AC0AD")
 
         If A7count = 1 And B7count = 1 And C7count >= 1 Then
 
@@ -1039,8 +1039,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ06()      '7.4.2 Headache attributed to carcinomatous meningitis
-        ClearA7("ABCCD")
-        ClearZ7("0B20B40B60B70B8")
+        CaricaLettere("ABCCD")
+        CaricaCodici("0B20B40B60B70B8")
 
         If A7count = 1 And B7count = 1 And C7count >= 1 Then
 
@@ -1059,8 +1059,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ07()      '7.4.3 Headache attributed to hypothalamic or pituitary hyper or hyposecretion
-        ClearA7("ABCCDDD")
-        ClearZ7("0BD0BF0C10C20C40C50C6")
+        CaricaLettere("ABCCDDD")
+        CaricaCodici("0BD0BF0C10C20C40C50C6")
 
         If A7count = 1 And B7count = 1 And C7count >= 1 Then
 
@@ -1079,8 +1079,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ080()      '7.5 Headache attributed to intrathecal injection
-        ClearA7("ABBB")
-        ClearZ7("0CB0CD0CE0CF")
+        CaricaLettere("ABBB")
+        CaricaCodici("0CB0CD0CE0CF")
 
         If A7count = 1 And B7count >= 2 Then
 
@@ -1092,8 +1092,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisPQ08()    '7.6 Headache attributed to epileptic seizure
-        ClearA7("ABB")
-        ClearZ7("0D40D60D7")
+        CaricaLettere("ABB")
+        CaricaCodici("0D40D60D7")
 
         If A7count = 1 Then
 
@@ -1108,8 +1108,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ081()      '7.6.1 Ictal epileptic headache
-        ClearA7("ABCC")
-        ClearZ7("0DC0DE0E00E1")
+        CaricaLettere("ABCC")
+        CaricaCodici("0DC0DE0E00E1")
 
         If A7count = 1 And B7count = 1 And C7count >= 1 Then
 
@@ -1121,8 +1121,8 @@ Public Class NonVessel
 
 
     Private Sub DiagnosisPQ09()     '7.6.2 Post-ictal headache
-        ClearA7("ABB")
-        ClearZ7("0E60E80E9")
+        CaricaLettere("ABB")
+        CaricaCodici("0E60E80E9")
 
 
         If A7count = 1 Then
@@ -1138,8 +1138,8 @@ Public Class NonVessel
     End Sub
 
     Private Sub DiagnosisAQ091()     '7.7 Headache attributed to Chiari malformation type 1 (CM1)
-        ClearA7("ABBCCCD")
-        ClearZ7("0EE0F10F20F40F50F60F7")
+        CaricaLettere("ABBCCCD")
+        CaricaCodici("0EE0F10F20F40F50F60F7")
 
         If A7count = 1 And B7count >= 1 And C7count >= 1 Then
 
@@ -1161,8 +1161,8 @@ Public Class NonVessel
     ''' are the six possible pairs.
     ''' </summary>
     Private Sub DiagnosisAQ0910()     '7.8 Headache attributed to other non-vascular intracranial disorder
-        ClearA7("ABCCDE")
-        ClearZ7("0FC0FE100101102103")
+        CaricaLettere("ABCCDE")
+        CaricaCodici("0FC0FE100101102103")
 
         If A7count = 1 And B7count = 1 And C7count >= 1 Then
 
