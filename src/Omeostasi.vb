@@ -118,7 +118,7 @@ Public Class Omeostasi
         Sub_Gestlucedatagrid()
         'Elenco Linee MA preselezionate
         If DiagnosticState.TickedCodes <> Nothing Then
-            sub_GestLblpreselection()
+            sub_CaricaPreselezione()
         End If
 
         If DiagnosticState.FromSearch = True Then
@@ -475,7 +475,7 @@ Public Class Omeostasi
         FileClose(7)
     End Sub
     'carica preselection
-    Private Sub sub_GestLblpreselection()
+    Private Sub sub_CaricaPreselezione()
         Dim c As Integer = 1
 
         ' TickedCodes is a run of two-character codes. The read position only moves forward on
@@ -560,7 +560,7 @@ Public Class Omeostasi
         'selezione linee preselezionate
         For c = 0 To DGVsintomi.Rows.Count - 1
             If DGVsintomi.Rows(c).Cells(0).Style.ForeColor = Color.ForestGreen Then
-                ' Saves the ticked codes in ascending row order, as sub_GestLblpreselection
+                ' Saves the ticked codes in ascending row order, as sub_CaricaPreselezione
                 ' expects, so the ticks can be restored when this screen is opened again.
                 DiagnosticState.TickedCodes = DiagnosticState.TickedCodes + DGVsintomi.Rows(c).Cells(2).Value
             End If
