@@ -467,7 +467,7 @@ Public Class TraumaHead
     ''' Rows 04 and 05 form group A, rows 06 to 08 form group B, and rows 0A and 0B form group C.
     ''' Rule 5.1 needs both A rows, exactly one B row and exactly one C row.
     ''' </summary>
-    Private Sub CriterioA()
+    Private Sub Diagnosi5_1()
         AzzeraELiberaStringaDiGiudizio("AABBBCC")
         AzzeraELiberaArray("04050607080A0B")
 
@@ -482,22 +482,22 @@ Public Class TraumaHead
     End Sub
 
     ''' <summary>
-    ''' Order matters. CriterioA sets TraumaticInjuryT before SottoDiv9 and SottoDiv9v2 read it.
-    ''' CriterioAv2 sets PersistentInjuryT before SottoDiv9v3 and SottoDiv9v4 read it. CriterioC sets
-    ''' CraniotomyT before CriterioCv3 reads it.
+    ''' Order matters. Diagnosi5_1 sets TraumaticInjuryT before Diagnosi5_1_1 and Diagnosi5_1_2
+    ''' read it. Diagnosi5_2 sets PersistentInjuryT before Diagnosi5_2_1 and Diagnosi5_2_2 read it.
+    ''' Diagnosi5_5 sets CraniotomyT before Diagnosi5_6 reads it.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click 'Diagnosis
         AzzeraVariabiliGlobali()
-        CriterioA()
-        SottoDiv9()
-        SottoDiv9v2()
-        CriterioAv2()
-        SottoDiv9v3()
-        SottoDiv9v4()
-        CriterioB()
-        CriterioCv2()
-        CriterioC()
-        CriterioCv3()
+        Diagnosi5_1()
+        Diagnosi5_1_1()
+        Diagnosi5_1_2()
+        Diagnosi5_2()
+        Diagnosi5_2_1()
+        Diagnosi5_2_2()
+        Diagnosi5_3()
+        Diagnosi5_4()
+        Diagnosi5_5()
+        Diagnosi5_6()
 
         ' When no rule matched, the dialog shows the reason from CodeDiagnError instead of a list.
         If App.DiagnosticState.DiagnosisCount = 0 Then
@@ -510,7 +510,7 @@ Public Class TraumaHead
         End If
     End Sub
 
-    Private Sub SottoDiv9()
+    Private Sub Diagnosi5_1_1()
         AzzeraELiberaStringaDiGiudizio("ABBBBB")
         AzzeraELiberaArray("0F1112131415")
 
@@ -520,7 +520,7 @@ Public Class TraumaHead
         End If
     End Sub
 
-    Private Sub SottoDiv9v2()
+    Private Sub Diagnosi5_1_2()
         AzzeraELiberaStringaDiGiudizio("ABBBBBCCDDDDDD")
         AzzeraELiberaArray("181B1C1D1E1F2122242526272829")
 
@@ -530,18 +530,18 @@ Public Class TraumaHead
         End If
     End Sub
 
-    Private Sub CriterioAv2()
+    Private Sub Diagnosi5_2()
         AzzeraELiberaStringaDiGiudizio("AABBBC")
         AzzeraELiberaArray("2D2E2F303132")
 
         If CntA = 2 And CntB = 1 And CntC = 1 Then
             DiagnosiCriterio("5.2 Persistent headache attributed to traumatic injury to the head")
-            ' Read by SottoDiv9v3 and SottoDiv9v4.
+            ' Read by Diagnosi5_2_1 and Diagnosi5_2_2.
             PersistentInjuryT = True
         End If
     End Sub
 
-    Private Sub SottoDiv9v3()
+    Private Sub Diagnosi5_2_1()
         AzzeraELiberaStringaDiGiudizio("ABBBBB")
         AzzeraELiberaArray("3638393A3B3C")
 
@@ -550,7 +550,7 @@ Public Class TraumaHead
         End If
     End Sub
 
-    Private Sub SottoDiv9v4()
+    Private Sub Diagnosi5_2_2()
         AzzeraELiberaStringaDiGiudizio("ABBBBBCCDDDDDD")
         AzzeraELiberaArray("3F424344454648494B4C4D4E4F5051")
 
@@ -559,7 +559,7 @@ Public Class TraumaHead
         End If
     End Sub
 
-    Private Sub CriterioB()
+    Private Sub Diagnosi5_3()
 
         AzzeraELiberaStringaDiGiudizio("AABB")
         AzzeraELiberaArray("54555758")
@@ -569,7 +569,7 @@ Public Class TraumaHead
         End If
     End Sub
 
-    Private Sub CriterioCv2()
+    Private Sub Diagnosi5_4()
 
         AzzeraELiberaStringaDiGiudizio("AAA")
         AzzeraELiberaArray("5D5E5F")
@@ -579,19 +579,19 @@ Public Class TraumaHead
         End If
     End Sub
 
-    Private Sub CriterioC()
+    Private Sub Diagnosi5_5()
 
         AzzeraELiberaStringaDiGiudizio("ABBBCC")
         AzzeraELiberaArray("646667686A6B")
 
         If CntA = 1 And CntB = 1 And CntC = 1 Then
             DiagnosiCriterio("5.5 Acute headache attributed to craniotomy")
-            ' Read by CriterioCv3.
+            ' Read by Diagnosi5_6.
             CraniotomyT = True
         End If
     End Sub
 
-    Private Sub CriterioCv3()
+    Private Sub Diagnosi5_6()
 
         AzzeraELiberaStringaDiGiudizio("ABBBC")
         AzzeraELiberaArray("7072737475")
